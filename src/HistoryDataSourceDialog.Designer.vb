@@ -1,0 +1,241 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class HistoryDataSourceDialog
+    Inherits System.Windows.Forms.Form
+
+    'Form 重写 Dispose，以清理组件列表。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows 窗体设计器所必需的
+    Private components As System.ComponentModel.IContainer
+
+    '注意: 以下过程是 Windows 窗体设计器所必需的
+    '可以使用 Windows 窗体设计器修改它。  
+    '不要使用代码编辑器修改它。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.OK_Button = New System.Windows.Forms.Button()
+        Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.DateTimePicker_to = New System.Windows.Forms.DateTimePicker()
+        Me.DateTimePicker_from = New System.Windows.Forms.DateTimePicker()
+        Me.Label44 = New System.Windows.Forms.Label()
+        Me.Label46 = New System.Windows.Forms.Label()
+        Me.Label45 = New System.Windows.Forms.Label()
+        Me.Label43 = New System.Windows.Forms.Label()
+        Me.TextBox_minute_to = New System.Windows.Forms.TextBox()
+        Me.TextBox_minute_from = New System.Windows.Forms.TextBox()
+        Me.TextBox_hour_to = New System.Windows.Forms.TextBox()
+        Me.TextBox_hour_from = New System.Windows.Forms.TextBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.ComboBox_name = New System.Windows.Forms.ComboBox()
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(12, 232)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(411, 39)
+        Me.TableLayoutPanel1.TabIndex = 0
+        '
+        'OK_Button
+        '
+        Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.OK_Button.Location = New System.Drawing.Point(54, 3)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(97, 33)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "Yes"
+        '
+        'Cancel_Button
+        '
+        Me.Cancel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.Location = New System.Drawing.Point(263, 3)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(89, 33)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Cancel"
+        '
+        'DateTimePicker_to
+        '
+        Me.DateTimePicker_to.Font = New System.Drawing.Font("Arial Narrow", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DateTimePicker_to.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.DateTimePicker_to.Location = New System.Drawing.Point(113, 159)
+        Me.DateTimePicker_to.Name = "DateTimePicker_to"
+        Me.DateTimePicker_to.Size = New System.Drawing.Size(157, 29)
+        Me.DateTimePicker_to.TabIndex = 45
+        '
+        'DateTimePicker_from
+        '
+        Me.DateTimePicker_from.CalendarFont = New System.Drawing.Font("Arial Narrow", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DateTimePicker_from.Font = New System.Drawing.Font("Arial Narrow", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.DateTimePicker_from.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.DateTimePicker_from.Location = New System.Drawing.Point(113, 102)
+        Me.DateTimePicker_from.Name = "DateTimePicker_from"
+        Me.DateTimePicker_from.Size = New System.Drawing.Size(157, 29)
+        Me.DateTimePicker_from.TabIndex = 46
+        '
+        'Label44
+        '
+        Me.Label44.AutoSize = True
+        Me.Label44.Font = New System.Drawing.Font("宋体", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label44.Location = New System.Drawing.Point(48, 169)
+        Me.Label44.Name = "Label44"
+        Me.Label44.Size = New System.Drawing.Size(39, 19)
+        Me.Label44.TabIndex = 48
+        Me.Label44.Text = "To:"
+        '
+        'Label46
+        '
+        Me.Label46.AutoSize = True
+        Me.Label46.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label46.Location = New System.Drawing.Point(336, 162)
+        Me.Label46.Name = "Label46"
+        Me.Label46.Size = New System.Drawing.Size(13, 18)
+        Me.Label46.TabIndex = 50
+        Me.Label46.Text = ":"
+        '
+        'Label45
+        '
+        Me.Label45.AutoSize = True
+        Me.Label45.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label45.Location = New System.Drawing.Point(336, 106)
+        Me.Label45.Name = "Label45"
+        Me.Label45.Size = New System.Drawing.Size(13, 18)
+        Me.Label45.TabIndex = 47
+        Me.Label45.Text = ":"
+        '
+        'Label43
+        '
+        Me.Label43.AutoSize = True
+        Me.Label43.Font = New System.Drawing.Font("宋体", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label43.Location = New System.Drawing.Point(48, 112)
+        Me.Label43.Name = "Label43"
+        Me.Label43.Size = New System.Drawing.Size(59, 19)
+        Me.Label43.TabIndex = 49
+        Me.Label43.Text = "From:"
+        '
+        'TextBox_minute_to
+        '
+        Me.TextBox_minute_to.Font = New System.Drawing.Font("宋体", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TextBox_minute_to.Location = New System.Drawing.Point(354, 159)
+        Me.TextBox_minute_to.Name = "TextBox_minute_to"
+        Me.TextBox_minute_to.Size = New System.Drawing.Size(32, 29)
+        Me.TextBox_minute_to.TabIndex = 42
+        Me.TextBox_minute_to.Text = "59"
+        '
+        'TextBox_minute_from
+        '
+        Me.TextBox_minute_from.Font = New System.Drawing.Font("宋体", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TextBox_minute_from.Location = New System.Drawing.Point(354, 102)
+        Me.TextBox_minute_from.Name = "TextBox_minute_from"
+        Me.TextBox_minute_from.Size = New System.Drawing.Size(32, 29)
+        Me.TextBox_minute_from.TabIndex = 41
+        Me.TextBox_minute_from.Text = "00"
+        '
+        'TextBox_hour_to
+        '
+        Me.TextBox_hour_to.Font = New System.Drawing.Font("宋体", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TextBox_hour_to.Location = New System.Drawing.Point(296, 159)
+        Me.TextBox_hour_to.Name = "TextBox_hour_to"
+        Me.TextBox_hour_to.Size = New System.Drawing.Size(32, 29)
+        Me.TextBox_hour_to.TabIndex = 44
+        Me.TextBox_hour_to.Text = "23"
+        '
+        'TextBox_hour_from
+        '
+        Me.TextBox_hour_from.Font = New System.Drawing.Font("宋体", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TextBox_hour_from.Location = New System.Drawing.Point(296, 102)
+        Me.TextBox_hour_from.Name = "TextBox_hour_from"
+        Me.TextBox_hour_from.Size = New System.Drawing.Size(32, 29)
+        Me.TextBox_hour_from.TabIndex = 43
+        Me.TextBox_hour_from.Text = "00"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("宋体", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label1.ForeColor = System.Drawing.Color.Maroon
+        Me.Label1.Location = New System.Drawing.Point(106, 39)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(79, 19)
+        Me.Label1.TabIndex = 49
+        Me.Label1.Text = "Device:"
+        '
+        'ComboBox_name
+        '
+        Me.ComboBox_name.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_name.Font = New System.Drawing.Font("宋体", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.ComboBox_name.FormattingEnabled = True
+        Me.ComboBox_name.Location = New System.Drawing.Point(195, 34)
+        Me.ComboBox_name.Name = "ComboBox_name"
+        Me.ComboBox_name.Size = New System.Drawing.Size(121, 27)
+        Me.ComboBox_name.TabIndex = 51
+        '
+        'HistoryDataSourceDialog
+        '
+        Me.AcceptButton = Me.OK_Button
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.Cancel_Button
+        Me.ClientSize = New System.Drawing.Size(435, 291)
+        Me.Controls.Add(Me.ComboBox_name)
+        Me.Controls.Add(Me.DateTimePicker_to)
+        Me.Controls.Add(Me.DateTimePicker_from)
+        Me.Controls.Add(Me.Label44)
+        Me.Controls.Add(Me.Label46)
+        Me.Controls.Add(Me.Label45)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label43)
+        Me.Controls.Add(Me.TextBox_minute_to)
+        Me.Controls.Add(Me.TextBox_minute_from)
+        Me.Controls.Add(Me.TextBox_hour_to)
+        Me.Controls.Add(Me.TextBox_hour_from)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "HistoryDataSourceDialog"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "history data"
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents DateTimePicker_to As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePicker_from As System.Windows.Forms.DateTimePicker
+    Private WithEvents Label44 As System.Windows.Forms.Label
+    Private WithEvents Label46 As System.Windows.Forms.Label
+    Private WithEvents Label45 As System.Windows.Forms.Label
+    Private WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents TextBox_minute_to As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_minute_from As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_hour_to As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_hour_from As System.Windows.Forms.TextBox
+    Private WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_name As System.Windows.Forms.ComboBox
+
+End Class
