@@ -6,7 +6,6 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Const PKG_ALL_SIZE As Integer = 2063
 
     Protected Overrides Sub WndProc(ByRef m As Message)
         ' Any message whose WParam is 2 is dropped before the base form sees it.

@@ -55,6 +55,10 @@ Partial Public Class MainForm
     Private Const COM_STATUS_SEND_END As Byte = 2
     Private Const COM_STATUS_SEND_ERR As Byte = 3
     Private Const COM_STATUS_SEND_TIMEOUT As Byte = 4
+    Private Enum COM_SEND_STATUS As Byte
+        IDLE = 0
+        BUSY = 1
+    End Enum
     '数据包结果处理
     Private Const RESULT_OK As Byte = 0
     ''' <summary>
