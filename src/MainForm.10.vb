@@ -402,10 +402,7 @@ Partial Public Class MainForm
                     command.Parameters.Add(New OleDbParameter())
                     command.Parameters.Add(New OleDbParameter())
                     For i As Integer = 0 To devCount - 1
-                        ' The stored date uses the invariant day-first format, while the alarm
-                        ' list gets year-first text. Both come from one date_time, so every row of
-                        ' one disconnect shares a timestamp.
-                        command.Parameters(0).Value = date_time.ToString("dd/MM/yyyy HH:mm:ss", DateTimeFormatInfo.InvariantInfo)
+                        command.Parameters(0).Value = date_time
                         command.Parameters(1).Value = control_dev_list(i).Text
                         command.Parameters(2).Value = "communication disconnected"
                         Try

@@ -327,9 +327,7 @@ Partial Public Class MainForm
                         createDBC.Parameters.Add(New OleDb.OleDbParameter())
                         createDBC.Parameters.Add(New OleDb.OleDbParameter())
                         For i As Int32 = 0 To devCount - 1 Step 1
-                            ' Stored as text in invariant dd/MM/yyyy form, while the in-memory
-                            ' event below uses yyyy/MM/dd.
-                            createDBC.Parameters(0).Value = theTime.ToString("dd/MM/yyyy HH:mm:ss", System.Globalization.DateTimeFormatInfo.InvariantInfo)
+                            createDBC.Parameters(0).Value = theTime
                             createDBC.Parameters(1).Value = control_dev_list(i).Text
                             createDBC.Parameters(2).Value = "communication disconnected"
                             ' A failed insert is ignored so that the remaining devices are still

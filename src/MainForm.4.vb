@@ -207,10 +207,7 @@ Partial Public Class MainForm
                         insertCommand.Parameters.Add(New OleDbParameter())
                         insertCommand.Parameters.Add(New OleDbParameter())
                         insertCommand.Parameters.Add(New OleDbParameter())
-                        ' InvariantInfo keeps "/" and ":" as written, whatever the machine
-                        ' culture. The value is passed as text, so the database decides how to
-                        ' read it.
-                        insertCommand.Parameters(0).Value = datet.ToString("dd/MM/yyyy HH:mm:ss", System.Globalization.DateTimeFormatInfo.InvariantInfo)
+                        insertCommand.Parameters(0).Value = datet
                         insertCommand.Parameters(1).Value = real_site_temp
                         insertCommand.Parameters(2).Value = real_env_temp
                         insertCommand.Parameters(3).Value = intfan_speed.value
@@ -788,7 +785,7 @@ Partial Public Class MainForm
                         insertCommand.Parameters.Add(New OleDbParameter())
                         insertCommand.Parameters.Add(New OleDbParameter())
                         insertCommand.Parameters.Add(New OleDbParameter())
-                        insertCommand.Parameters(0).Value = alarm_time.ToString("dd/MM/yyyy HH:mm:ss", System.Globalization.DateTimeFormatInfo.InvariantInfo)
+                        insertCommand.Parameters(0).Value = alarm_time
                         insertCommand.Parameters(1).Value = control_dev_list(currentScanIndex).Text
                         ' These stored texts are separate literals from the event texts above and
                         ' lack the "!". Queries on the Alarm column must match them.

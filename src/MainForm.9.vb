@@ -218,19 +218,17 @@ Partial Public Class MainForm
                     dt = Date.Now
 
                     sql = New StringBuilder
-                    sql.Append("INSERT INTO [alarm]([Date],[Device],[Alarm]) ")
+                    sql.Append("INSERT INTO [alarm]([Date_time],[Device],[Alarm]) ")
                     sql.Append(" VALUES(?,?,?)")
                     ' OleDb binds "?" placeholders by position, so parameters 0, 1 and 2 must
-                    ' match Date, Device and Alarm in that order.
+                    ' match Date_time, Device and Alarm in that order.
                     crtRecord = New OleDbCommand(sql.ToString, DBConnection)
                     crtRecord.Parameters.Add(New OleDbParameter())
                     crtRecord.Parameters.Add(New OleDbParameter())
                     crtRecord.Parameters.Add(New OleDbParameter())
 
                     For i = 0 To devCount - 1
-                        ' Stored as dd/MM/yyyy text with the invariant culture, so the written
-                        ' format does not depend on the machine's regional settings.
-                        crtRecord.Parameters(0).Value = dt.ToString("dd/MM/yyyy HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo)
+                        crtRecord.Parameters(0).Value = dt
                         crtRecord.Parameters(1).Value = control_dev_list(i).Text
                         crtRecord.Parameters(2).Value = "communication disconnected"
                         Try
@@ -558,7 +556,7 @@ Partial Public Class MainForm
                         ' OleDb binds "?" placeholders by position, so the three parameters must
                         ' stay in column order: time, device, alarm text.
                         crtRecord.Parameters.Add(New OleDbParameter())
-                        crtRecord.Parameters(0).Value = dt.ToString("dd/MM/yyyy HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo)
+                        crtRecord.Parameters(0).Value = dt
                         crtRecord.Parameters.Add(New OleDbParameter())
                         crtRecord.Parameters.Add(New OleDbParameter())
 
@@ -606,7 +604,7 @@ Partial Public Class MainForm
                         sql.Append(" VALUES(?,?,?)")
                         crtRecord = New OleDbCommand(sql.ToString, DBConnection)
                         crtRecord.Parameters.Add(New OleDbParameter())
-                        crtRecord.Parameters(0).Value = dt.ToString("dd/MM/yyyy HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo)
+                        crtRecord.Parameters(0).Value = dt
                         crtRecord.Parameters.Add(New OleDbParameter())
                         crtRecord.Parameters.Add(New OleDbParameter())
 
