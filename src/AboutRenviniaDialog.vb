@@ -32,5 +32,6 @@ Public Class AboutRenviniaDialog
 
     Private Sub AboutRenviniaDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         RichTextBox1.Select(0, 0)
+        Timer_loop.Start()
     End Sub
 End Class

@@ -1,5 +1,10 @@
 Public Class Dialog_add_dev
     Public mainForm As MainForm
+    ''' <summary>
+    ''' The device the address and name checks skip: -1 (none) when adding; Dialog_edit_dev is given
+    ''' the edited device's position.
+    ''' </summary>
+    Public index As Integer = -1
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' A name of only spaces counts as empty.
@@ -9,12 +14,12 @@ Public Class Dialog_add_dev
         End If
 
         ' CByte cannot overflow here because the address control limits values to 1..254.
-        If mainForm.checkDevAddr(CByte(NumericUpDown_addr.Value), -1) Then
+        If mainForm.checkDevAddr(CByte(NumericUpDown_addr.Value), index) Then
             MessageBox.Show("设备地址重复！", "warning")
             Exit Sub
         End If
 
-        If mainForm.checkDevName(TextBox_dev_name.Text, -1) Then
+        If mainForm.checkDevName(TextBox_dev_name.Text, index) Then
             MessageBox.Show("设备名称重复！", "warning")
             Exit Sub
         End If
