@@ -317,9 +317,13 @@ Public Class FactorySettingDialog
         If MainForm.GetINI("Settings", "freeze_mode", True, path) Then
             RadioButton_freeze.Checked = True
             RadioButton_heat.Checked = False
-        Else
+        ElseIf MainForm.GetINI("Settings", "heat_mode", True, path) Then
             RadioButton_freeze.Checked = False
             RadioButton_heat.Checked = True
+        ElseIf MainForm.GetINI("Settings", "pid_mode", True, path) Then
+            RadioButton_pid.Checked = True
+        Else
+            RadioButton_heatandcool.Checked = True
         End If
 
         ' An empty string marks a missing key and selects the default below. These defaults must

@@ -539,6 +539,7 @@ Partial Public Class MainForm
             scanFormDatetime = CurveDisplayDialog.fromDateTime
             scanToDatetime = CurveDisplayDialog.toDateTime
             Dim iniFile As String = Application.StartupPath + "\Settings.ini"
+            ScanAllTime = CurveDisplayDialog.RadioButton_curve_display_now.Checked
 
             ' When "now" is chosen, scanFromTime and scanToTime keep their earlier INI values,
             ' though the fields above still take the dialog's values.
@@ -609,6 +610,7 @@ Partial Public Class MainForm
             scanFormDatetime = CurveDisplayDialog.fromDateTime
             scanToDatetime = CurveDisplayDialog.toDateTime
             Dim iniFile As String = Application.StartupPath + "\Settings.ini"
+            ScanAllTime = CurveDisplayDialog.RadioButton_curve_display_now.Checked
 
             If CurveDisplayDialog.RadioButton_curve_display_now.Checked Then
 

@@ -325,7 +325,7 @@ Partial Public Class MainForm
 
         If is_dev_alarm(index) = True Then
             If selectedAlarmIndex > 0 Then
-                If alarm_dev_index_list(selectedAlarmIndex) = index Then
+                If alarm_dev_index_list(selectedAlarmIndex - 1) = index Then
                     selectedAlarmIndex = 0
                     ComboBox_choose_alarm_dev.SelectedIndex = selectedAlarmIndex
                 End If
@@ -371,6 +371,9 @@ Partial Public Class MainForm
             End If
 
         End If
+        For i = 0 To alarmDevCount - 1
+            If alarm_dev_index_list(i) > index Then alarm_dev_index_list(i) -= 1
+        Next
 
 
         ' Every per-device list is indexed by device position. Each one must lose the entry at

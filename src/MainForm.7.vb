@@ -105,7 +105,7 @@ Partial Public Class MainForm
             dev_retry_count_list.Item(index) = 0
 
 
-            If RadioButton_open.Checked = True Then
+            If selectedSceneIndex = index AndAlso RadioButton_open.Checked = True Then
                 ' Changing Checked raises CheckedChanged on both buttons. operateCanceled is set
                 ' first so it is already true when those handlers run.
                 operateCanceled = True
@@ -119,7 +119,8 @@ Partial Public Class MainForm
                 Label_alarm_com.Text = "Connected"
             End If
 
-        Else
+        End If
+        If devLabelStr <> devName Then
             If is_dev_alarm.Item(index) = True Then
                 Dim i As Integer
 
