@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class ChangePasswordDialog
     ''' <summary>
-    ''' A wrong old password, two new ones that differ or a failed write is told and the dialog stays
+    ''' A wrong old password or two new ones that differ is told and the dialog stays
     ''' open.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -17,10 +17,7 @@ Public Class ChangePasswordDialog
             MessageBox.Show("The two new passwords differ!", "warning")
             Exit Sub
         End If
-        If MainForm.WriteINI("Settings", "password", TextBox_new_password.Text, iniPath) = 0 Then
-            MessageBox.Show("password save fail!", "warning")
-            Exit Sub
-        End If
+        MainForm.WriteINI("Settings", "password", TextBox_new_password.Text, iniPath)
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
