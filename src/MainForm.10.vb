@@ -377,10 +377,9 @@ Partial Public Class MainForm
             Try
                 comm.Open()
             Catch ex As Exception
-                ' After a failed Open, comm is a new default SerialPort whose IsOpen is False, so
-                ' the code below shows "Connect" again. portName and baudRate are applied afresh
-                ' on the next attempt.
-                comm = New SerialPort
+                ' After a failed Open, comm keeps the handler and settings Load gave it and its IsOpen
+                ' is False, so the code below shows "Connect" again. portName and baudRate are
+                ' applied afresh on the next attempt.
                 MessageBox.Show("open serial port error!")
             End Try
         Else

@@ -255,9 +255,8 @@ Partial Public Class MainForm
             Try
                 comm.Open()
             Catch ex As Exception
-                ' A fresh SerialPort replaces the one that failed to open. The next attempt sets
-                ' PortName and BaudRate again.
-                comm = New IO.Ports.SerialPort
+                ' The port that failed to open is kept, with the handler and settings Load gave it.
+                ' The next attempt sets PortName and BaudRate again.
                 MessageBox.Show("open serial port error!")
             End Try
         End If
