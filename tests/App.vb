@@ -26,6 +26,19 @@ Public Class App
         Assert.True(ready.WaitOne(30000), "MainForm was not shown")
     End Sub
 
+    ''' <summary>
+    ''' Quits through File > Quit as a user does, answering "Are you sure to quit?"; true once the
+    ''' program has ended (LoginForm closed). The process lives on for the next start, so the ended
+    ''' program's serial port is closed here, as the end of its process would.
+    ''' </summary>
+    Public Shared Function Quit() As Boolean
+        Click("ToolStripMenuItem_exit")
+        Answer()
+        Dim done = Ended(30000)
+        If done Then CallByName(GetValue(Main, "comm"), "Close", CallType.Method)
+        Return done
+    End Function
+
     ''' <summary>True once the program's message loop has ended (LoginForm closed).</summary>
     Public Shared Function Ended(timeoutMs As Integer) As Boolean
         Return ui.Join(timeoutMs)
