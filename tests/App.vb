@@ -35,7 +35,14 @@ Public Class App
         Click("ToolStripMenuItem_exit")
         Answer()
         Dim done = Ended(30000)
-        If done Then CallByName(GetValue(Main, "comm"), "Close", CallType.Method)
+        If done Then
+            CallByName(GetValue(Main, "comm"), "Close", CallType.Method)
+            ' Its windows go with it, as with its process; their thread has ended, so from here.
+            Control.CheckForIllegalCrossThreadCalls = False
+            For Each f In Application.OpenForms.Cast(Of Form)().ToArray()
+                f.Dispose()
+            Next
+        End If
         Return done
     End Function
 

@@ -17,7 +17,9 @@ Public Class Program
         App.Start()
     End Sub
 
+    ''' <summary>The program is quit before its controllers go, as a user quits before unplugging the bus.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        If Not App.Ended(0) Then App.Quit()
         Sim.Dispose()
     End Sub
 End Class
