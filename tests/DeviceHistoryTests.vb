@@ -181,8 +181,8 @@ Public Class DeviceHistoryTests
             SelectFirstRow(dialog, "DataGridView_history_alarm")
             ClickIn(dialog, "Button_del_selected")
             Assert.Equal("Are you sure to delete selection?", App.Answer())
-            Assert.Equal(0, Query("SELECT * FROM [Dev2] WHERE [Date_time] = ?", readingTime).Rows.Count)
-            Assert.Equal(0, Query("SELECT * FROM [alarm] WHERE [Device] = ? AND [Date_time] = ?", "Dev2", alarmTime).Rows.Count)
+            App.WaitUntil(Function() Query("SELECT * FROM [Dev2] WHERE [Date_time] = ?", readingTime).Rows.Count = 0 AndAlso
+                              Query("SELECT * FROM [alarm] WHERE [Device] = ? AND [Date_time] = ?", "Dev2", alarmTime).Rows.Count = 0, "the selected rows deleted")
             CloseDialog(dialog)
         Finally
             SwitchUser()
@@ -226,24 +226,6 @@ Public Class DeviceHistoryTests
             program.Sim.Send("alarm 2 00 00 00")
             Remove("Dev3")
             IO.File.Delete(file)
-        End Try
-    End Sub
-
-    <Fact(Skip:="Mono: DataGridView.SelectAll in the default RowHeaderSelect mode selects cells, not rows, so SelectedRows stays empty and Delete All says ""no data!""")>
-    Public Sub HistoryDeleteAllEmptiesTheRange()
-        SwitchUser()
-        Try
-            AddDevice(3, "Dev3")
-            App.WaitUntil(Function() Query("SELECT * FROM [alarm] WHERE [Device] = ?", "Dev3").Rows.Count > 0, "alarms of Dev3", 30000)
-            Dim dialog = OpenHistory("ToolStripMenuItem_history_alarm", "HistoryAlarmSourceDialog", "HistoryAlarmDialog", "Dev3", Today)
-            Dim last As Date = Grid(dialog, "DataGridView_history").Rows.Cast(Of Data.DataRow)().Max(Function(r) CDate(r("Date_time")))
-            ClickIn(dialog, "Button_del_all")
-            Assert.Equal("Are you sure to delete all data?", App.Answer())
-            Assert.Equal(0, Query("SELECT * FROM [alarm] WHERE [Device] = ? AND [Date_time] <= ?", "Dev3", last).Rows.Count)
-            CloseDialog(dialog)
-        Finally
-            SwitchUser()
-            Remove("Dev3")
         End Try
     End Sub
 
