@@ -11,7 +11,8 @@
 ' 1200, hardware 1, software 2, unit on); an argument with a space is a command, as on stdin.
 ' Commands (stdin, one a line; addresses and numbers in decimal, alarm bytes in hex):
 '   temp A T | env A T | fan A INT EXT | ver A HW SW | alarm A B0 B1 B2 |
-'   param A MODE FREEZE FSENS HEAT HSENS FANTIME FANINTERVAL HIGH LOW | silent A | answer A
+'   param A MODE FREEZE FSENS HEAT HSENS FANTIME FANINTERVAL HIGH LOW | silent A | answer A |
+'   rtn A N (the device answers every request with return code N, as a failing controller does; 0 ends it)
 ' Every request and reply is logged on stdout as "rx ~..." and "tx ~..." (SOI and EOI shown as ~ and
 ' left out), a silent device's request as "rx ~... silent".
 Imports System.IO
@@ -33,6 +34,7 @@ Module DeviceSimulator
         Public param As Byte() = {0, &H1, &H2C, 0, &H32, &H80, &H32, 0, &H64, 5, 24, 40, &H85}
         Public isOff As Boolean = False
         Public silent As Boolean = False
+        Public rtn As Byte = 0
         Public drilling As Boolean = False
         Public drillTemp As Double
     End Class
@@ -106,7 +108,9 @@ Module DeviceSimulator
             Dim lenid As Integer = Convert.ToInt32(req.Substring(9, 3), 16)
             Dim rtn As Byte = 0
             Dim data As Byte() = {}
-            If Sum(req.Substring(0, req.Length - 4)) <> Convert.ToInt32(req.Substring(req.Length - 4), 16) Then
+            If dev.rtn <> 0 Then
+                rtn = dev.rtn
+            ElseIf Sum(req.Substring(0, req.Length - 4)) <> Convert.ToInt32(req.Substring(req.Length - 4), 16) Then
                 rtn = 2
             ElseIf LengthCheck(lenid) <> Convert.ToInt32(req.Substring(8, 1), 16) Then
                 rtn = 3
@@ -198,6 +202,7 @@ Module DeviceSimulator
                                  v(5), v(6), Math.Abs(v(7)) Or If(v(7) < 0, &H80, 0), Math.Abs(v(8)) Or If(v(8) < 0, &H80, 0)}
                 Case "silent 0" : dev.silent = True
                 Case "answer 0" : dev.silent = False
+                Case "rtn 1" : dev.rtn = Val(w(2))
                 Case Else
                     Console.WriteLine("unknown command: " & line)
                     Return

@@ -9,12 +9,13 @@ Public Class App
     Public Shared Login As Form
     Public Shared Main As SolroLor.MainForm
     Private Shared ui As Thread
+    Private Shared forms As Object
 
     ''' <summary>Starts the program and waits until MainForm is shown and its Load has run.</summary>
     Public Shared Sub Start()
         Dim ready As New ManualResetEvent(False)
         ui = New Thread(Sub()
-                            Dim forms = MyForms()
+                            forms = MyForms()
                             Login = forms.GetType().GetProperty("LoginForm").GetValue(forms)
                             Main = GetValue(Login, "mainForm")
                             AddHandler Main.Shown, Sub() ready.Set()
@@ -39,7 +40,8 @@ Public Class App
             CallByName(GetValue(Main, "comm"), "Close", CallType.Method)
             ' Its windows go with it, as with its process; their thread has ended, so from here.
             Control.CheckForIllegalCrossThreadCalls = False
-            For Each f In Application.OpenForms.Cast(Of Form)().ToArray()
+            Dim defaults = forms.GetType().GetFields(Flags).Select(Function(f) TryCast(f.GetValue(forms), Form))
+            For Each f In Application.OpenForms.Cast(Of Form)().Concat(defaults).Where(Function(x) x IsNot Nothing).ToArray()
                 f.Dispose()
             Next
         End If
