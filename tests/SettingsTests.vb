@@ -52,7 +52,7 @@ Public Class SettingsTests
         ' Com > Setting, then Quit: the port and the devices are written by the quit itself.
         ChoosePort("ToolStripMenuItem_com_setting", program.Sim.Port)
         File.WriteAllLines(App.IniPath, File.ReadAllLines(App.IniPath).Where(Function(l) Not (l.StartsWith("dev") OrElse l.StartsWith("portName") OrElse l.StartsWith("baudRate"))))
-        Quit()
+        Assert.True(App.Quit())
         Assert.Equal({program.Sim.Port, "9600", "2", "1", "Dev1", "2", "Dev2"},
                      {"portName", "baudRate", "devCount", "devAddr0", "devName0", "devAddr1", "devName1"}.Select(Function(k) App.IniValue(k)))
 
@@ -91,7 +91,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub WithNoDevicesSavedTheStartOffersToAddOne()
         Dim saved = File.ReadAllLines(App.IniPath)
-        Quit()
+        Assert.True(App.Quit())
         File.WriteAllLines(App.IniPath, saved.Where(Function(l) Not l.StartsWith("dev")))
         App.Start()
         Dim d = App.WaitForm("Dialog_add_dev", 10000)
@@ -141,29 +141,6 @@ Public Class SettingsTests
         CurveTests.Gone(d)
         UserHelpTests.Technician()
         File.WriteAllLines(App.IniPath, saved)
-    End Sub
-
-    ' The MainForms of ended runs, kept referenced as their process would until its end: once
-    ' unreachable, Mono may finalize their fonts before the dialogs they owned, whose finalizers then lay
-    ' them out and end the process.
-    Private Shared ReadOnly ended As New List(Of Form)
-
-    ''' <summary>
-    ''' Quits as App.Quit does, and as the ended run's UI thread exits, destroys its MainForm's window
-    ''' there, as the end of the process would: otherwise that form stays in Application.OpenForms, and
-    ''' every modal dialog of the next run fails trying to disable it from the new thread.
-    ''' </summary>
-    Private Shared Sub Quit()
-        Dim main = App.Main, login = App.Login
-        ended.Add(main)
-        Dim drop As EventHandler = Nothing
-        drop = Sub()
-                   If Not login.IsDisposed Then Return
-                   RemoveHandler Application.ThreadExit, drop
-                   GetType(Control).GetMethod("DestroyHandle", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, Nothing)
-               End Sub
-        AddHandler Application.ThreadExit, drop
-        Assert.True(App.Quit())
     End Sub
 
     ''' <summary>Com > Setting (menu) or Series (toolbar): ComSettingDialog with a port chosen.</summary>
