@@ -276,9 +276,10 @@ Partial Public Class MainForm
 
                 If refresh_now Or selectedAlarmIndex = 0 Then
                     Dim rowCount As Integer = Me.DataGridView_alarm.RowCount
-                    ' A single blank row is filled in place instead of inserting above it.
+                    ' A single blank row is filled in place instead of inserting above it; the grid's
+                    ' new row is not, as the values written there are not kept.
                     If rowCount = 1 Then
-                        If Me.DataGridView_alarm(0, 0).Value = Nothing Then
+                        If Me.DataGridView_alarm(0, 0).Value = Nothing AndAlso Not Me.DataGridView_alarm.Rows(0).IsNewRow Then
                             Me.DataGridView_alarm(0, 0).Value = devName
                             Me.DataGridView_alarm(1, 0).Value = time
                             Me.DataGridView_alarm(2, 0).Value = text

@@ -20,6 +20,13 @@ Public Class App
                             Main = GetValue(Login, "mainForm")
                             AddHandler Main.Shown, Sub() ready.Set()
                             Application.Run(Login)
+                            ' The process lives on for the next start: the ended program's port and
+                            ' windows go here, on their own thread, as the end of its process would end them.
+                            CallByName(GetValue(Main, "comm"), "Close", CallType.Method)
+                            Dim defaults = forms.GetType().GetFields(Flags).Select(Function(f) TryCast(f.GetValue(forms), Form))
+                            For Each f In Application.OpenForms.Cast(Of Form)().Concat(defaults).Where(Function(x) x IsNot Nothing).ToArray()
+                                f.Dispose()
+                            Next
                         End Sub)
         ui.SetApartmentState(ApartmentState.STA)
         ui.IsBackground = True
@@ -29,23 +36,12 @@ Public Class App
 
     ''' <summary>
     ''' Quits through File > Quit as a user does, answering "Are you sure to quit?"; true once the
-    ''' program has ended (LoginForm closed). The process lives on for the next start, so the ended
-    ''' program's serial port is closed here, as the end of its process would.
+    ''' program has ended (LoginForm closed).
     ''' </summary>
     Public Shared Function Quit() As Boolean
         Click("ToolStripMenuItem_exit")
         Answer()
-        Dim done = Ended(30000)
-        If done Then
-            CallByName(GetValue(Main, "comm"), "Close", CallType.Method)
-            ' Its windows go with it, as with its process; their thread has ended, so from here.
-            Control.CheckForIllegalCrossThreadCalls = False
-            Dim defaults = forms.GetType().GetFields(Flags).Select(Function(f) TryCast(f.GetValue(forms), Form))
-            For Each f In Application.OpenForms.Cast(Of Form)().Concat(defaults).Where(Function(x) x IsNot Nothing).ToArray()
-                f.Dispose()
-            Next
-        End If
-        Return done
+        Return Ended(30000)
     End Function
 
     ''' <summary>True once the program's message loop has ended (LoginForm closed).</summary>

@@ -86,6 +86,11 @@ Public Class SerialTests
             Assert.True(App.Run(Function() CType(Item("control_alarm_list", 0), SolroLor.Control_alarm).getAlarm()))
             Assert.Contains("Dev1", App.Run(Function() CType(App.GetValue(App.Main, "ComboBox_choose_alarm_dev"), ComboBox).Items.Cast(Of String)().ToArray()))
             App.WaitUntil(Function() Enumerable.Range(0, 3).All(Function(i) AlarmCount("Dev1", texts(i)) > before(i)), "the alarm rows")
+            Dim grid = App.Run(Function() CType(App.GetValue(App.Main, "DataGridView_alarm"), DataGridView).Rows.Cast(Of DataGridViewRow)().
+                                   Select(Function(r) r.Cells(0).Value & "|" & r.Cells(2).Value).ToArray())
+            For Each t In texts
+                Assert.Contains("Dev1|" & t & "!", grid)
+            Next
             program.Sim.Send("alarm 1 00 00 00")
             App.WaitUntil(Function() lamps.All(Function(p) Lamp(p) Is App.GetValue(App.Main, "greenLamp")), "the lamps back to green")
         Finally
@@ -243,16 +248,6 @@ Public Class SerialTests
         Dim closing = App.DefaultForm("CloseDevDialog")
         Dim shown = False
         App.Run(Sub() AddHandler closing.VisibleChanged, Sub() shown = shown Or closing.Visible)
-        ' The ended program's process would take its windows with it. This one lives on, and Mono's
-        ' ShowDialog touches every open window, so they go on their own thread as its loop ends.
-        Dim ended = App.Main
-        Dim dispose As EventHandler = Nothing
-        dispose = Sub()
-                      RemoveHandler Application.ThreadExit, dispose
-                      closing.Dispose()
-                      ended.Dispose()
-                  End Sub
-        AddHandler Application.ThreadExit, dispose
         Dim n = program.Sim.Lines().Length
         Assert.True(App.Quit())
         program.Sim.WaitLog(Function(l) l.StartsWith("rx ~21016181A00601"), "the drill stop", 1000, n)

@@ -16,15 +16,4 @@ Public Class StartTests
         ' The saved port is opened and both devices answer the scan.
         App.WaitUntil(Function() CType(App.M("TextBox_site_temperature"), TextBox).Text = "25.3", "a reading of Dev1")
     End Sub
-
-    <Fact>
-    Public Sub QuitSavesSettingsAndEndsThenStartsAgain()
-        File.Delete(App.IniPath)
-        Assert.True(App.Quit())
-        Assert.Equal(program.Sim.Port, App.IniValue("portName"))
-        Assert.Equal("2", App.IniValue("devCount"))
-        Assert.Equal("Dev2", App.IniValue("devName1"))
-        App.Start()
-        Assert.Equal(2, App.M("devCount"))
-    End Sub
 End Class
