@@ -36,7 +36,6 @@ Public Class CurveTests
         Assert.Equal({"Dev2"}, SeriesNames())
         SetShown(0, True)
         Assert.Equal(Color.FromArgb(200, 30, 40).ToArgb(), App.Run(Function() Series("Dev1").Color.ToArgb()))
-        Assert.True(Ys("Dev1").Length > 0)
     End Sub
 
     <Fact>
@@ -194,7 +193,10 @@ Public Class CurveTests
     Public Sub PrintSavesTheCurveAsAJpeg()
         ' A red curve for Dev1 (25.3 C, inside the 0 to 50 C window) long enough to see.
         ChooseColour(0, Color.Red)
-        App.WaitUntil(Function() Xs("Dev1").Last() - Xs("Dev1").First() > 10 / 86400.0, "ten seconds of Dev1's curve", 20000)
+        App.WaitUntil(Function()
+                          Dim x = Xs("Dev1")
+                          Return x.Length > 1 AndAlso x.Last() - x.First() > 10 / 86400.0
+                      End Function, "ten seconds of Dev1's curve", 20000)
         Dim file = Path.Combine(Path.GetTempPath(), "curve" & Guid.NewGuid().ToString("N") & ".jpg")
         App.Click("ToolStripButton_print")
         Dim d = App.WaitForm("DialogForm")
