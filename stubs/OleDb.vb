@@ -74,10 +74,13 @@ Namespace Global.System.Data.OleDb
 
         Public Function ExecuteNonQuery() As Integer
             Dim selectInto As Match = Regex.Match(commandText, "^\s*select\s+\*\s+into\s+(\[[^\]]*\])\s+from\s+(\[[^\]]*\])\s*;?\s*$", RegexOptions.IgnoreCase)
-            If selectInto.Success Then Return CopyTable(selectInto.Groups(2).Value, selectInto.Groups(1).Value)
-            Using command As SqliteCommand = ToSqlite()
-                Return command.ExecuteNonQuery()
-            End Using
+            ' The program uses one connection from the serial thread and the UI thread, one statement at a time.
+            SyncLock connection
+                If selectInto.Success Then Return CopyTable(selectInto.Groups(2).Value, selectInto.Groups(1).Value)
+                Using command As SqliteCommand = ToSqlite()
+                    Return command.ExecuteNonQuery()
+                End Using
+            End SyncLock
         End Function
 
         ''' <summary>
@@ -90,9 +93,11 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Friend Function Fill(ByVal dataTable As DataTable) As Integer
-            Using command As SqliteCommand = ToSqlite(), adapter As New SqliteDataAdapter(command)
-                Return adapter.Fill(dataTable)
-            End Using
+            SyncLock connection
+                Using command As SqliteCommand = ToSqlite(), adapter As New SqliteDataAdapter(command)
+                    Return adapter.Fill(dataTable)
+                End Using
+            End SyncLock
         End Function
 
         ''' <summary>

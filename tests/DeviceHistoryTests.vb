@@ -219,7 +219,7 @@ Public Class DeviceHistoryTests
             SelectFirstRow(dialog, "DataGridView_history")
             ClickIn(dialog, "Button_del_selected")
             Assert.Equal("Are you sure to delete selection?", App.Answer())
-            Assert.Equal(0, Query("SELECT * FROM [alarm] WHERE [Device] = ? AND [Date_time] = ?", "Dev3", alarmTime).Rows.Count)
+            App.WaitUntil(Function() Query("SELECT * FROM [alarm] WHERE [Device] = ? AND [Date_time] = ?", "Dev3", alarmTime).Rows.Count = 0, "the selected row deleted")
             CloseDialog(dialog)
         Finally
             SwitchUser()
