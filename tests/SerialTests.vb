@@ -231,8 +231,9 @@ Public Class SerialTests
                 App.Click(change.Item1)
                 Dim dialog = App.WaitForm("WriteAddrDialog")
                 App.Run(Sub() CType(App.GetValue(dialog, "NumericUpDown_addr"), NumericUpDown).Value = change.Item2)
+                Dim n = program.Sim.Lines().Length
                 App.PressOk(dialog)
-                program.Sim.WaitLog(Function(l) l.StartsWith(change.Item3), "the address frame")
+                program.Sim.WaitLog(Function(l) l.StartsWith(change.Item3), "the address frame", from:=n)
                 App.WaitUntil(Function() CInt(Item("dev_addr_list", 1)) = change.Item2, "the new address")
                 program.Sim.WaitLog(Function(l) l.StartsWith("rx ~" & (&H2100 + change.Item2).ToString("X4") & "6142"), "Dev2 polled at " & change.Item2)
             Next
