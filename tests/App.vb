@@ -121,10 +121,14 @@ Public Class App
     ''' <summary>Waits for an open form whose type name is given (a dialog, or Mono's MessageBoxForm).</summary>
     Public Shared Function WaitForm(typeName As String, Optional timeoutMs As Integer = 15000) As Form
         Dim found As Form = Nothing
-        WaitUntil(Function()
-                      found = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = typeName)
-                      Return found IsNot Nothing
-                  End Function, typeName, timeoutMs)
+        Try
+            WaitUntil(Function()
+                          found = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = typeName)
+                          Return found IsNot Nothing
+                      End Function, typeName, timeoutMs)
+        Catch ex As Exception
+            Throw New Exception(ex.Message & " OPEN: " & String.Join(" | ", Run(Function() Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name & ":" & f.Visible & ":" & f.Text & ":" & If(f.GetType().Name = "MessageBoxForm", CStr(GetValue(f, "msgbox_text")), "")).ToArray())))
+        End Try
         Return found
     End Function
 
