@@ -19,8 +19,6 @@ Partial Class Dialog_edit_dev
         '
         'Dialog_edit_dev
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.ClientSize = New System.Drawing.Size(435, 291)
         Me.Name = "Dialog_edit_dev"
         Me.Text = "Edit"
         Me.ResumeLayout(False)

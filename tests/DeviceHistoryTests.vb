@@ -414,7 +414,7 @@ Public Class DeviceHistoryTests
     ''' <summary>Closes a history dialog as its window's close box does, and waits until it is gone.</summary>
     Private Shared Sub CloseDialog(dialog As Form)
         App.Run(Sub() dialog.Close())
-        App.WaitUntil(Function() Not dialog.Visible, dialog.Name & " closed")
+        CurveTests.Gone(dialog)
     End Sub
 
     Private Shared Sub ClickIn(dialog As Form, button As String)
