@@ -135,11 +135,13 @@ Public Class App
     ''' <summary>Waits for a message box, returns its text and closes it with the given answer.</summary>
     Public Shared Function Answer(Optional result As DialogResult = DialogResult.OK) As String
         Dim box = WaitForm("MessageBoxForm")
-        Return Run(Function()
-                       Dim text = CStr(GetValue(box, "msgbox_text"))
-                       box.DialogResult = result
-                       Return text
-                   End Function)
+        Dim text = Run(Function()
+                           box.DialogResult = result
+                           Return CStr(GetValue(box, "msgbox_text"))
+                       End Function)
+        ' Under Mono the box is still shown until its ShowDialog returns: the next step waits for that.
+        WaitUntil(Function() Not box.Visible AndAlso Not box.Modal, "the message box to close")
+        Return text
     End Function
 
     ''' <summary>Closes a dialog with OK through its OK button (its own checks run).</summary>
