@@ -178,10 +178,11 @@ Public Class SerialTests
                        Assert.Equal("Set success！", App.Answer())
                        App.Run(Sub() CType(App.GetValue(dialog, "Cancel_Button"), Button).PerformClick())
                        Assert.Equal("28.0", App.IniValue("freeze_temp"))
+                       Dim n = program.Sim.Lines().Length
                        App.Click("Button_reset_param")
                        App.Answer()
                        ' Cooling mode, 28.0 / 4.0, then (heating left as saved) fan 6, interval 12, alarms 45 and -3.
-                       Dim frame = program.Sim.WaitLog(Function(l) l.StartsWith("rx ~21016149101E0001180028"), "the factory values")
+                       Dim frame = program.Sim.WaitLog(Function(l) l.StartsWith("rx ~21016149101E0001180028"), "the factory values", from:=n)
                        Assert.Equal("060C2D830000", frame.Substring(frame.Length - 16, 12))
                    End Sub)
         program.Sim.Send(DefaultParams)
