@@ -233,22 +233,17 @@ Public Class DeviceHistoryTests
     Public Sub HistoryOfAnEmptyRangeHasNothingToDeleteOrExport()
         SwitchUser()
         Try
-            Dim dialog = OpenHistory("ToolStripMenuItem_history_data", "HistoryDataSourceDialog", "HistoryDataDialog", "Dev1", Today.AddYears(-1))
-            ClickIn(dialog, "Button_del_selected")
-            Assert.Equal("Please select data!", App.Answer())
-            ClickIn(dialog, "Button_del_all")
-            Assert.Equal("no data!", App.Answer())
-            ClickIn(dialog, "Button_save")
-            Assert.Equal("no data!", App.Answer())
-            CloseDialog(dialog)
-            dialog = OpenHistory("ToolStripMenuItem_history_alarm", "HistoryAlarmSourceDialog", "HistoryAlarmDialog", Nothing, Today.AddYears(-1))
-            ClickIn(dialog, "Button_del_selected")
-            Assert.Equal("Please select data!", App.Answer())
-            ClickIn(dialog, "Button_del_all")
-            Assert.Equal("no data!", App.Answer())
-            ClickIn(dialog, "Button_save")
-            Assert.Equal("no data!", App.Answer())
-            CloseDialog(dialog)
+            For Each history In {({"ToolStripMenuItem_history_data", "HistoryDataSourceDialog", "HistoryDataDialog", "Dev1"}),
+                                 ({"ToolStripMenuItem_history_alarm", "HistoryAlarmSourceDialog", "HistoryAlarmDialog", Nothing})}
+                Dim dialog = OpenHistory(history(0), history(1), history(2), history(3), Today.AddYears(-1))
+                ClickIn(dialog, "Button_del_selected")
+                Assert.Equal("Please select data!", App.Answer())
+                ClickIn(dialog, "Button_del_all")
+                Assert.Equal("no data!", App.Answer())
+                ClickIn(dialog, "Button_save")
+                Assert.Equal("no data!", App.Answer())
+                CloseDialog(dialog)
+            Next
         Finally
             SwitchUser()
         End Try
