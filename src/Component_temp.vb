@@ -13,19 +13,21 @@ Public Class Component_temp
         Me.TableLayoutPanel_temp.Height = height
     End Sub
     ''' <summary>
-    ''' Needs at least two controls in the panel, because RemoveAt(1) throws otherwise. The new
-    ''' label goes in column 1, so 25 shows as "25℃".
+    ''' Needs at least two controls in the panel, because Controls(1) throws otherwise. The old
+    ''' value label is disposed and the new one goes in column 1, so 25 shows as "25℃".
     ''' </summary>
     Public Sub setTemperature(ByVal value As Integer)
-        Me.TableLayoutPanel_temp.Controls.RemoveAt(1)
+        Me.TableLayoutPanel_temp.Controls(1).Dispose()
         Dim live_temp As New Label
         live_temp.Text = value.ToString & "℃"
         Me.TableLayoutPanel_temp.Controls.Add(live_temp, 1, 0)
     End Sub
     ''' <summary>
-    ''' Builds the title and the empty value label that setTemperature later replaces.
+    ''' Builds the title and the empty value label that setTemperature later replaces, on the first
+    ''' paint only.
     ''' </summary>
     Private Sub TableLayoutPanel_temp_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TableLayoutPanel_temp.Paint
+        If Me.TableLayoutPanel_temp.Controls.Count > 0 Then Exit Sub
         Dim temp_title As New Label
         temp_title.Text = "温度："
         temp_title.TextAlign = ContentAlignment.MiddleCenter

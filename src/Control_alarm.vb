@@ -48,12 +48,13 @@ Public Class Control_alarm
     End Sub
     ''' <summary>
     ''' The picture is rebuilt only when the state changes, so repeated calls with the same value do
-    ''' nothing. RemoveAt(1) relies on the picture being the second control.
+    ''' nothing. Controls(1) relies on the picture being the second control; the old picture is
+    ''' disposed.
     ''' </summary>
     Public Sub setAlarm(ByVal alarm As Boolean)
         If alarm <> isAlarming Then
             isAlarming = alarm
-            Me.Controls.RemoveAt(1)
+            Me.Controls(1).Dispose()
             Dim alarmpic As New PictureBox
             alarmpic.SizeMode = PictureBoxSizeMode.StretchImage
            

@@ -165,7 +165,7 @@ Public Class Dialog_history_curve
 
         ComboBox_name.Items.Clear()
         dbCmdStr = "SELECT * FROM [devices]"
-        ' Any database error is swallowed and leaves the list empty, so OK will then ask for a
+        ' Any database error is told and leaves the list empty, so OK will then ask for a
         ' device.
         Try
             devAdapter = New OleDbDataAdapter(dbCmdStr, DBConnection)
@@ -187,7 +187,7 @@ Public Class Dialog_history_curve
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "error")
         End Try
     End Sub
 

@@ -77,14 +77,16 @@ Public Class Dialog_scan_time
                 Return
             End If
         End If
-        ' Compares time of day only; the two dates play no part in these two checks.
-        If fromHour > toHour Then
-            MessageBox.Show("from hour larger than to hour!", "error")
-            Return
-        End If
-        If fromHour = toHour And fromMinute > toMinute Then
-            MessageBox.Show("from minute larger than to minute!", "error")
-            Return
+        ' Compares time of day only, so these two checks apply when both dates are the same day.
+        If DateTimePicker_from.Value.Date = DateTimePicker_to.Value.Date Then
+            If fromHour > toHour Then
+                MessageBox.Show("from hour larger than to hour!", "error")
+                Return
+            End If
+            If fromHour = toHour And fromMinute > toMinute Then
+                MessageBox.Show("from minute larger than to minute!", "error")
+                Return
+            End If
         End If
         ' Fields are joined as typed, so hour "7" and minute "5" give a time part of "7:5:00".
         fromTime = DateTimePicker_from.Value.Date.ToString("yyyy/MM/dd") + " " + fromHourStr + ":" + fromMinuteStr + ":00"

@@ -41,9 +41,9 @@ Public Class FactorySettingDialog
         Dim str_temp_simulate As String = TextBox_fake_temp.Text.Trim()
         Dim simulate_temp As Single
 
-        ' Only the cooling radio takes this branch. Heating, bidirectional and PID all go through
-        ' the heating checks in the Else branch.
-        If RadioButton_freeze.Checked = True Then '制冷模式下
+        ' Every mode but heating takes the cooling checks, and every mode but cooling the heating
+        ' checks below, so bidirectional and PID take both.
+        If Not RadioButton_heat.Checked Then '制冷模式下
             If str_freeze_temp = "" Then
                 MessageBox.Show("Please enter the cooling temperature!", "Hint")
                 Exit Sub
@@ -79,7 +79,8 @@ Public Class FactorySettingDialog
                 Exit Sub
             End If
             MainForm.WriteINI("Settings", "freeze_sensitivity", cooling_sensitivity.ToString("f1"), path)
-        Else '制热模式下
+        End If
+        If Not RadioButton_freeze.Checked Then '制热模式下
             If str_heat_temp = "" Then
                 MessageBox.Show("Please enter the heating temperature!", "Hint")
                 Exit Sub
@@ -417,7 +418,8 @@ Public Class FactorySettingDialog
             ' relayout the boxes before the save.
             RadioButton_heatandcool.Checked = True    '默认双向控制
             ' Saves through the same validation as a manual click. The defaults pass:
-            ' bidirectional takes the heating checks (5 + 10 = 15 < 30), fan time 5 and interval
+            ' bidirectional takes the cooling checks (30 - 5 = 25 > 10) and the heating checks
+            ' (5 + 10 = 15 < 30), fan time 5 and interval
             ' 24 are in range, alarms 0 and 40 are in range, and the simulation temperature 30
             ' lies within -40 to 60.
             OK_Button.PerformClick()

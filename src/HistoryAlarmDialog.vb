@@ -15,18 +15,18 @@ Public Class HistoryAlarmDialog
     Private cmd As OleDbCommand
 
     ''' <summary>
-    ''' This must run before the form is shown, because the Load handler formats Columns(0) and
-    ''' needs the bound columns to exist.
+    ''' This must run before the form is shown, because the Load handler formats Columns(0) of the
+    ''' bound columns; a failed query leaves none.
     ''' </summary>
     Public Sub setDataSource(ByVal alldev As Boolean, ByVal name As String, ByVal fromTime As DateTime, ByVal toTime As DateTime)
         Label_devName.Text = name
         isAllDev = alldev
         If alldev = True Then ''set datasource            
             ' The bounds are exclusive, and the dates go inside # delimiters as Access date
-            ' literals in yyyy/MM/dd order.
-            sql = "SELECT * FROM [alarm] where [Date_time] >#" + fromTime.ToString("yyyy/MM/dd HH:mm:ss") + "# AND [Date_time] <#" + toTime.ToString("yyyy/MM/dd HH:mm:ss") + "# order by [Date_time]"
+            ' literals in yyyy/MM/dd order, with "/" and ":" whatever the culture.
+            sql = "SELECT * FROM [alarm] where [Date_time] >#" + fromTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) + "# AND [Date_time] <#" + toTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) + "# order by [Date_time]"
         Else
-            sql = "SELECT * FROM [alarm] where [Date_time] >#" + fromTime.ToString("yyyy/MM/dd HH:mm:ss") + "# AND [Date_time] <#" + toTime.ToString("yyyy/MM/dd HH:mm:ss") + "# AND [Device] = ? order by [Date_time]"
+            sql = "SELECT * FROM [alarm] where [Date_time] >#" + fromTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) + "# AND [Date_time] <#" + toTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) + "# AND [Device] = ? order by [Date_time]"
         End If
         Try
             adapter = New OleDbDataAdapter(sql, DBConnection)
@@ -43,15 +43,20 @@ Public Class HistoryAlarmDialog
             ' closed connection by itself.
             myreader = cmd.ExecuteReader
             myreader.Read()
+            myreader.Close()
         Catch ex As Exception
-
+            ' A failed query leaves the grid empty, with no columns, and is told.
+            DataGridView_history.DataSource = Nothing
+            MessageBox.Show(ex.Message, "error")
         End Try
     End Sub
 
     Private Sub HistoryAlarmDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         DataGridView_history.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        DataGridView_history.Columns(0).DefaultCellStyle.Format = "yyyy-MM-dd HH:mm:ss"
-        DataGridView_history.Columns(0).Width = 150
+        If DataGridView_history.Columns.Count > 0 Then
+            DataGridView_history.Columns(0).DefaultCellStyle.Format = "yyyy-MM-dd HH:mm:ss"
+            DataGridView_history.Columns(0).Width = 150
+        End If
         DataGridView_history.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
     End Sub
 
@@ -67,11 +72,14 @@ Public Class HistoryAlarmDialog
                     Try
                         ' Cells(0) is taken as Date_time and Cells(1) as Device, so the column
                         ' order of the alarm table has to stay that way.
-                        temp = "delete * from [alarm] where [Device] = ? AND [Date_time] =#" + DataGridView_history.SelectedRows(i).Cells(0).Value.ToString + "#"
+                        temp = "delete * from [alarm] where [Device] = ? AND [Date_time] = ?"
                         errSql = New OleDbCommand(temp, DBConnection)
                         errSql.Parameters.AddWithValue("@Device", DataGridView_history.SelectedRows(i).Cells(1).Value.ToString)
+                        errSql.Parameters.AddWithValue("@Date_time", DataGridView_history.SelectedRows(i).Cells(0).Value)
                         errSql.ExecuteNonQuery()
                     Catch ex As Exception
+                        MessageBox.Show("delete fail!")
+                        Exit For
                     End Try
                 Next
                 ' Refilling reruns the original query with the same device parameter, so the grid
@@ -98,11 +106,14 @@ Public Class HistoryAlarmDialog
                     Dim temp As String
                     Dim errSql As OleDbCommand
                     Try
-                        temp = "delete * from [alarm] where [Device] = ? AND [Date_time] =#" + DataGridView_history.SelectedRows(i).Cells(0).Value.ToString + "#"
+                        temp = "delete * from [alarm] where [Device] = ? AND [Date_time] = ?"
                         errSql = New OleDbCommand(temp, DBConnection)
                         errSql.Parameters.AddWithValue("@Device", DataGridView_history.SelectedRows(i).Cells(1).Value.ToString)
+                        errSql.Parameters.AddWithValue("@Date_time", DataGridView_history.SelectedRows(i).Cells(0).Value)
                         errSql.ExecuteNonQuery()
                     Catch ex As Exception
+                        MessageBox.Show("delete fail!")
+                        Exit For
                     End Try
                 Next
                 dt.Clear()
@@ -127,9 +138,10 @@ Public Class HistoryAlarmDialog
         Dim i As Integer
         Dim j As Integer
         Dim oMissing As Object = System.Reflection.Missing.Value
+        Dim oExcel As Microsoft.Office.Interop.Excel.Application = Nothing
 
         Try
-            Dim oExcel As New Microsoft.Office.Interop.Excel.Application
+            oExcel = New Microsoft.Office.Interop.Excel.Application
             Dim oBooks As Microsoft.Office.Interop.Excel.Workbooks
             Dim oBook As Microsoft.Office.Interop.Excel.Workbook
             Dim oSheets As Microsoft.Office.Interop.Excel.Sheets
@@ -167,6 +179,9 @@ Public Class HistoryAlarmDialog
             releaseObject(oSheet)
             MessageBox.Show("export excel!")
         Catch ex As Exception
+            ' Excel is ended on the error path too.
+            If oExcel IsNot Nothing Then oExcel.Quit()
+            releaseObject(oExcel)
             MessageBox.Show("export fail!")
         End Try
         Button_save.Text = "Export Excel"

@@ -16,8 +16,8 @@ Public Class HistoryDataDialog
         Label_devName.Text = name
 
         ' Both range ends are exclusive. Times are written as Access date literals, e.g.
-        ' #2020/01/05 08:30:00#, and rows come back oldest first.
-        Dim SQL As String = "SELECT * FROM [" & name & "] where [Date_time] >#" & fromTime.ToString("yyyy/MM/dd HH:mm:ss") & "# AND [Date_time] <#" & toTime.ToString("yyyy/MM/dd HH:mm:ss") & "# order by [Date_time]"
+        ' #2020/01/05 08:30:00#, with "/" and ":" whatever the culture, and rows come back oldest first.
+        Dim SQL As String = "SELECT * FROM [" & name & "] where [Date_time] >#" & fromTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & toTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# order by [Date_time]"
 
         Try
             adapter = New OleDbDataAdapter(SQL, DBConnection)
@@ -29,14 +29,17 @@ Public Class HistoryDataDialog
             Dim SQLCmd As OleDbCommand = New OleDbCommand(SQL, DBConnection)
             Dim SQLDataReader As OleDbDataReader = SQLCmd.ExecuteReader()
             SQLDataReader.Read()
+            SQLDataReader.Close()
 
         Catch ex As Exception
-           
+            ' A failed query leaves the grid empty, with no columns, and is told.
+            Me.DataGridView_history.DataSource = Nothing
+            MessageBox.Show(ex.Message, "error")
         End Try
 
         ' OleDb binds "?" markers by position, not by name, so the "@Device" name below is only a
         ' label. Adding another "?" means adding its parameter in the same order.
-        Dim SQL_alarm As String = "SELECT * FROM [alarm] where [Date_time] >#" & fromTime.ToString("yyyy/MM/dd HH:mm:ss") & "# AND [Date_time] <#" & toTime.ToString("yyyy/MM/dd HH:mm:ss") & "# AND [Device] = ? order by [Date_time]"
+        Dim SQL_alarm As String = "SELECT * FROM [alarm] where [Date_time] >#" & fromTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & toTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Device] = ? order by [Date_time]"
 
         Try
             adapter_alarm = New OleDbDataAdapter(SQL_alarm, DBConnection)
@@ -50,8 +53,11 @@ Public Class HistoryDataDialog
             SQLCmd_alarm.Parameters.AddWithValue("@Device", name)
             Dim SQLDataReader_alarm As OleDbDataReader = SQLCmd_alarm.ExecuteReader()
             SQLDataReader_alarm.Read()
+            SQLDataReader_alarm.Close()
 
         Catch ex As Exception
+            Me.DataGridView_history_alarm.DataSource = Nothing
+            MessageBox.Show(ex.Message, "error")
         End Try
 
 
@@ -62,13 +68,17 @@ Public Class HistoryDataDialog
 
         DataGridView_history.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         DataGridView_history.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        ' Column 0 is taken to be the timestamp in both grids. The grids need their columns here,
-        ' so setDataSource must run before Load.
-        DataGridView_history.Columns.Item(0).DefaultCellStyle.Format = "yyyy-MM-dd HH:mm:ss"
-        DataGridView_history.Columns.Item(0).Width = 150
+        ' Column 0 is taken to be the timestamp in both grids. The grids get their columns from
+        ' setDataSource, which must run before Load; a grid whose query failed has none.
+        If DataGridView_history.Columns.Count > 0 Then
+            DataGridView_history.Columns.Item(0).DefaultCellStyle.Format = "yyyy-MM-dd HH:mm:ss"
+            DataGridView_history.Columns.Item(0).Width = 150
+        End If
 
-        DataGridView_history_alarm.Columns.Item(0).DefaultCellStyle.Format = "yyyy-MM-dd HH:mm:ss"
-        DataGridView_history_alarm.Columns.Item(0).Width = 150
+        If DataGridView_history_alarm.Columns.Count > 0 Then
+            DataGridView_history_alarm.Columns.Item(0).DefaultCellStyle.Format = "yyyy-MM-dd HH:mm:ss"
+            DataGridView_history_alarm.Columns.Item(0).Width = 150
+        End If
 
         DataGridView_history_alarm.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         DataGridView_history_alarm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -87,14 +97,17 @@ Public Class HistoryDataDialog
         If count > 0 Then
             For i = 0 To count - 1
                 Try
-                    ' An alarm row is matched by its device (cell 1) and timestamp (cell 0). Every
-                    ' stored alarm with that same pair is removed, not just the one shown.
-                    Dim SQL As String = "delete * from [alarm] where [Device] =? AND [Date_time] =#" & Me.DataGridView_history_alarm.SelectedRows(i).Cells(0).Value.ToString & "#"
+                    ' An alarm row is matched by its device (cell 1) and timestamp (cell 0), both
+                    ' passed as parameters. Every stored alarm with that same pair is removed, not
+                    ' just the one shown.
+                    Dim SQL As String = "delete * from [alarm] where [Device] =? AND [Date_time] =?"
                     Dim SQLCmd As OleDbCommand = New OleDbCommand(SQL, DBConnection)
                     SQLCmd.Parameters.AddWithValue("@Device", Me.DataGridView_history_alarm.SelectedRows(i).Cells(1).Value.ToString)
+                    SQLCmd.Parameters.AddWithValue("@Date_time", Me.DataGridView_history_alarm.SelectedRows(i).Cells(0).Value)
                     SQLCmd.ExecuteNonQuery()
                 Catch ex As Exception
-
+                    MessageBox.Show("delete fail!")
+                    Exit For
                 End Try
             Next
             ' Clear before Fill, so the refill replaces the rows instead of appending to them.
@@ -109,11 +122,13 @@ Public Class HistoryDataDialog
                 Try
                     ' Measurement rows are matched by timestamp alone. All rows sharing that
                     ' Date_time are deleted together.
-                    Dim SQL As String = "delete * from [" & Label_devName.Text & "] where [Date_time] =#" & Me.DataGridView_history.SelectedRows(i).Cells(0).Value.ToString & "#"
+                    Dim SQL As String = "delete * from [" & Label_devName.Text & "] where [Date_time] =?"
                     Dim SQLCmd As OleDbCommand = New OleDbCommand(SQL, DBConnection)
+                    SQLCmd.Parameters.AddWithValue("@Date_time", Me.DataGridView_history.SelectedRows(i).Cells(0).Value)
                     SQLCmd.ExecuteNonQuery()
                 Catch ex As Exception
-
+                    MessageBox.Show("delete fail!")
+                    Exit For
                 End Try
             Next
             dt.Clear()
@@ -139,11 +154,13 @@ Public Class HistoryDataDialog
         If count > 1 Then
             For i = 1 To count - 1
                 Try
-                    Dim SQL As String = "delete * from [" & Label_devName.Text & "] where [Date_time] =#" & Me.DataGridView_history.SelectedRows(i).Cells(0).Value.ToString & "#"
+                    Dim SQL As String = "delete * from [" & Label_devName.Text & "] where [Date_time] =?"
                     Dim SQLCmd As OleDbCommand = New OleDbCommand(SQL, DBConnection)
+                    SQLCmd.Parameters.AddWithValue("@Date_time", Me.DataGridView_history.SelectedRows(i).Cells(0).Value)
                     SQLCmd.ExecuteNonQuery()
                 Catch ex As Exception
-
+                    MessageBox.Show("delete fail!")
+                    Exit For
                 End Try
             Next
             dt.Clear()
@@ -154,11 +171,14 @@ Public Class HistoryDataDialog
         If count > 1 Then
             For i = 1 To count - 1
                 Try
-                    Dim SQL As String = "delete * from [alarm] where [Device] =? AND [Date_time] =#" & Me.DataGridView_history_alarm.SelectedRows(i).Cells(0).Value.ToString & "#"
+                    Dim SQL As String = "delete * from [alarm] where [Device] =? AND [Date_time] =?"
                     Dim SQLCmd As OleDbCommand = New OleDbCommand(SQL, DBConnection)
                     SQLCmd.Parameters.AddWithValue("@Device", Me.DataGridView_history_alarm.SelectedRows(i).Cells(1).Value.ToString)
+                    SQLCmd.Parameters.AddWithValue("@Date_time", Me.DataGridView_history_alarm.SelectedRows(i).Cells(0).Value)
                     SQLCmd.ExecuteNonQuery()
                 Catch ex As Exception
+                    MessageBox.Show("delete fail!")
+                    Exit For
                 End Try
             Next
             dt_alarm.Clear()
@@ -187,8 +207,8 @@ Public Class HistoryDataDialog
         Dim j As Integer
 
         Dim oMissing As Object = System.Reflection.Missing.Value
+        Dim xDoc As Excel.Application = Nothing
         Try
-            Dim xDoc As Excel.Application
 
             Dim xBook As Excel.Workbook
             Dim xSheet As Excel.Worksheet
@@ -219,13 +239,15 @@ Public Class HistoryDataDialog
             Next
 
             ' The chosen name gives two files: "log.xls" becomes "log_data.xls" and
-            ' "log_alarm.xls". Replace changes every ".xls" in the full path.
-            xSheet.SaveAs(SaveFileDialog_export.FileName.Replace(".xls", "_data.xls"))
+            ' "log_alarm.xls" ("log.XLS" likewise). Replace changes every ".xls" in the full path.
+            xSheet.SaveAs(Replace(SaveFileDialog_export.FileName, ".xls", "_data.xls", Compare:=CompareMethod.Text))
             xBook.Close()
 
             ' The alarm workbook is written only when the alarm grid has data. The measurement
             ' workbook above is always written once the export gets this far.
             If DataGridView_history_alarm.RowCount >= 2 Then
+                releaseObject(xBook)
+                releaseObject(xSheet)
                 xBook = xDoc.Workbooks.Add(True)
                 xSheet = xBook.Sheets("sheet1")
 
@@ -244,7 +266,7 @@ Public Class HistoryDataDialog
                     Next
                 Next
 
-                xSheet.SaveAs(SaveFileDialog_export.FileName.Replace(".xls", "_alarm.xls"))
+                xSheet.SaveAs(Replace(SaveFileDialog_export.FileName, ".xls", "_alarm.xls", Compare:=CompareMethod.Text))
                 xBook.Close()
             End If
 
@@ -256,6 +278,9 @@ Public Class HistoryDataDialog
             releaseObject(xSheet)
             MessageBox.Show("export excel!")
         Catch ex As Exception
+            ' Excel is ended on the error path too.
+            If xDoc IsNot Nothing Then xDoc.Quit()
+            releaseObject(xDoc)
             MessageBox.Show("export fail!")
         End Try
         Button_save.Text = "Export Excel"

@@ -106,7 +106,7 @@ Public Class HistoryDataSourceDialog
         Me.ComboBox_name.Items.Clear()
         '读取数据库 ,添加devices group
         Dim selectStr As String = "SELECT * FROM [devices]"
-        ' If the query fails, the error is swallowed and the list stays empty, so OK stops at the
+        ' If the query fails, the error is told and the list stays empty, so OK stops at the
         ' device check.
         Try
             Dim DBDataAdapter As New OleDbDataAdapter(selectStr, Me.DBConnection)
@@ -127,7 +127,7 @@ Public Class HistoryDataSourceDialog
                 Exit Sub
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "error")
         End Try
     End Sub
 

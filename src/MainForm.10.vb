@@ -386,8 +386,7 @@ Partial Public Class MainForm
             comm.Close()
             If devCount > 0 Then
                 ' Alarm rows, setAlarmEvent and is_dev_alarm are only touched when a database
-                ' connection exists. The lamp turns red whenever at least one device is
-                ' configured.
+                ' connection exists. The lamp turns red whether or not a device is configured.
                 If DBConnected Then
                     Dim date_time As DateTime = DateTime.Now
                     Dim insert_command As New StringBuilder
@@ -415,10 +414,9 @@ Partial Public Class MainForm
 
                     Next
                 End If
-
-                PictureBox_alarm_com.Image = redLamp
-                Label_alarm_com.Text = "Disconnected"
             End If
+            PictureBox_alarm_com.Image = redLamp
+            Label_alarm_com.Text = "Disconnected"
         End If
 
         ' Runs after both branches, so it only acts on a port that has just opened. Every device

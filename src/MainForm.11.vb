@@ -14,7 +14,7 @@ Partial Public Class MainForm
             Dim tableName As String = If(devName, "").Replace("]", "")
             ' Both bounds are exclusive, and the rows are sorted by time so the points are added
             ' in order.
-            Dim querySelect As String = "SELECT * FROM [" + tableName + "] where [Date_time] >#" + Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss") + "# AND [Date_time] <#" + Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss") + "# order by [Date_time]"
+            Dim querySelect As String = "SELECT * FROM [" + tableName + "] where [Date_time] >#" + Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) + "# AND [Date_time] <#" + Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) + "# order by [Date_time]"
             Try
                 Dim recordDc As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(querySelect, DBConnection)
                 Dim recordDt As DataTable = New DataTable("users")

@@ -215,8 +215,8 @@ Partial Public Class MainForm
             Return
         End If
 
-        ' The buffer is reserved before the input is checked, so every rejection below must set
-        ' status back to 0.
+        ' The buffer is reserved and the button disabled before the input is checked, so every
+        ' rejection below must set status back to 0 and enable the button again.
         If tSendCtl.status = 0 Then
             tSendCtl.status = 1
             setButtonEnable(Button_set_fake_temp, False)
@@ -248,6 +248,7 @@ Partial Public Class MainForm
             If temp = "" Then
                 MessageBox.Show("Please enter the simulation temperature!", "Hint")
                 tSendCtl.status = 0
+                setButtonEnable(Button_set_fake_temp, True)
                 Return
             End If
 
@@ -255,6 +256,7 @@ Partial Public Class MainForm
             If Not Single.TryParse(temp, num) Then
                 MessageBox.Show("Please correct the simulation temperature!", "warning")
                 tSendCtl.status = 0
+                setButtonEnable(Button_set_fake_temp, True)
                 Return
             End If
 
@@ -262,6 +264,7 @@ Partial Public Class MainForm
             If time_value > 60 Or time_value < -40 Then
                 MessageBox.Show("the simulation temperature scope is -40C to 60C!", "warning")
                 tSendCtl.status = 0
+                setButtonEnable(Button_set_fake_temp, True)
                 Return
             End If
 

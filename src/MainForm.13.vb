@@ -136,7 +136,7 @@ Partial Public Class MainForm
                                 AddHistoryDev(dtDevices.Rows(devSequeseNo)(0)) 'add corresponding control for the history curve setting 
 
                                 'select the history data from the record for this device
-                                sqlCmd = "SELECT * FROM [" & Replace(CStr(dtDevices.Rows(devSequeseNo)(0)), "]", "]]") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss") & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss") & "#" & " order by [Date_time]" 'Read Data from access devices table
+                                sqlCmd = "SELECT * FROM [" & Replace(CStr(dtDevices.Rows(devSequeseNo)(0)), "]", "]]") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]" 'Read Data from access devices table
 
 
                                 ' The table name has ] escaped as ]] and the dates sit in #...#
@@ -206,14 +206,14 @@ Partial Public Class MainForm
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd HH:mm" 'display MM/DD HH:MM on X axis
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Hours  'Set the X axis unit as "hours"
                                 Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Days * 24 + historySpan.Hours) \ 8 'calculate the interval based on the timespan between start time and end time , display 8 points on X axis
-                            ElseIf (historySpan.Hours * ControlItemWidth + historySpan.Minutes >= 8) Then 'if day and hour interval is less than 8, then convert it into minutes to compare it with 8
+                            ElseIf (historySpan.Hours * 60 + historySpan.Minutes >= 8) Then 'if day and hour interval is less than 8, then convert it into minutes to compare it with 8
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm" 'display HH:MM on X axis
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Minutes 'Set the X axis unit as "minutes"
-                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Hours * ControlItemWidth + historySpan.Minutes) \ 8 'calculate the interval based on the timespan between start time and end time , display 8 points on X axis
-                            ElseIf (historySpan.Minutes * ControlItemWidth + historySpan.Seconds >= 8) Then 'if day, hour and minute interval is less than 8, then convert it into seconds to compare it with 8
+                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Hours * 60 + historySpan.Minutes) \ 8 'calculate the interval based on the timespan between start time and end time , display 8 points on X axis
+                            ElseIf (historySpan.Minutes * 60 + historySpan.Seconds >= 8) Then 'if day, hour and minute interval is less than 8, then convert it into seconds to compare it with 8
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss" 'display HH:MM:SS on X axis
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds 'Set the X axis unit as "seconds"
-                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Minutes * ControlItemWidth + historySpan.Seconds) \ 8 'calculate the interval based on the timespan between start time and end time , display 8 points on X axis
+                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Minutes * 60 + historySpan.Seconds) \ 8 'calculate the interval based on the timespan between start time and end time , display 8 points on X axis
                             Else
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss" 'display HH:MM:SS on X axis
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds 'Set the X axis unit as "seconds"
@@ -250,7 +250,7 @@ Partial Public Class MainForm
                 Else                'display only the curve of one device 
 
                     'For curve of only one device
-                    Dim sqlCmd As String = "SELECT * FROM [" & Replace(devName, "]", "]]") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss") & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss") & "#" & " order by [Date_time]" 'Read Data from access devices table
+                    Dim sqlCmd As String = "SELECT * FROM [" & Replace(devName, "]", "]]") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]" 'Read Data from access devices table
                     ' Same query shape as the all-devices path: ]] escaping, #...# dates,
                     ' exclusive bounds and sorting by Date_time.
                     Try
@@ -318,14 +318,14 @@ Partial Public Class MainForm
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd HH:mm" 'display MM/DD HH:MM on X axis
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Hours  'Set the X axis unit as "hours"
                                 Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Days * 24 + historySpan.Hours) \ 8 'calculate the interval based on the timespan between start time and end time , display 8 points on X axis
-                            ElseIf (historySpan.Hours * ControlItemWidth + historySpan.Minutes <> 0) Then 'if day and hour interval is less than 8, then convert it into minutes, if the minute interval is not zero
+                            ElseIf (historySpan.Hours * 60 + historySpan.Minutes >= 8) Then 'if day and hour interval is less than 8, then convert it into minutes to compare it with 8
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm" 'display HH:MM on X axis
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Minutes 'Set the X axis unit as "minutes"
-                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Hours * ControlItemWidth + historySpan.Minutes) \ 8 'calculate the interval based on the timespan between start time and end time , display 8 points on X axis
-                            ElseIf (historySpan.Minutes * ControlItemWidth + historySpan.Seconds >= 8) Then 'if day, hour and minute interval is less than 8, then convert it into seconds to compare it with 8
+                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Hours * 60 + historySpan.Minutes) \ 8 'calculate the interval based on the timespan between start time and end time , display 8 points on X axis
+                            ElseIf (historySpan.Minutes * 60 + historySpan.Seconds >= 8) Then 'if day, hour and minute interval is less than 8, then convert it into seconds to compare it with 8
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss" 'display HH:MM:SS on X axis
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds 'Set the X axis unit as "seconds"
-                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Minutes * ControlItemWidth + historySpan.Seconds) \ 8 'calculate the interval based on the timespan between start time and end time , display 8 points on X axis
+                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Minutes * 60 + historySpan.Seconds) \ 8 'calculate the interval based on the timespan between start time and end time , display 8 points on X axis
                             Else
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss" 'display HH:MM:SS on X axis
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds 'Set the X axis unit as "seconds"

@@ -200,7 +200,7 @@ Partial Public Class MainForm
                         ' The bounds are strict, so readings stamped exactly at the start or end
                         ' time are left out. The # delimiters and the yyyy/MM/dd HH:mm:ss text
                         ' form the date literals for the OLE DB query.
-                        cmdstr = "SELECT * FROM [" & dt.Rows(i)(0) & "] where [Date_time] >#" & curve_start_time.ToString("yyyy/MM/dd HH:mm:ss") & "# AND [Date_time] <#" & curve_end_time.ToString("yyyy/MM/dd HH:mm:ss") & "#" & " order by [Date_time]"
+                        cmdstr = "SELECT * FROM [" & dt.Rows(i)(0) & "] where [Date_time] >#" & curve_start_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & curve_end_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]"
                         ' Series i gets the history of the i-th row of devices, so
                         ' history_temp_series_list must hold at least as many series, in the same
                         ' order. The points are cleared before the query, so a device whose query
@@ -252,14 +252,14 @@ Partial Public Class MainForm
                             Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd HH:mm"
                             Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Hours
                             Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Days * 24 + display.Hours) \ 8
-                        ElseIf display.Hours * ControlItemWidth + display.Minutes >= 8 Then
+                        ElseIf display.Hours * 60 + display.Minutes >= 8 Then
                             Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
                             Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Minutes
-                            Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Hours * ControlItemWidth + display.Minutes) \ 8
-                        ElseIf display.Minutes * ControlItemWidth + display.Seconds >= 8 Then
+                            Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Hours * 60 + display.Minutes) \ 8
+                        ElseIf display.Minutes * 60 + display.Seconds >= 8 Then
                             Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
                             Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
-                            Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Minutes * ControlItemWidth + display.Seconds) \ 8
+                            Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Minutes * 60 + display.Seconds) \ 8
                         Else
                             Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
                             Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
@@ -293,7 +293,7 @@ Partial Public Class MainForm
                 MessageBox.Show(devName & " has no history data!")
             End Try
         Else
-            cmdstr = "SELECT * FROM [" + devName + "] where [Date_time] >#" & curve_start_time.ToString("yyyy/MM/dd HH:mm:ss") & "# AND [Date_time] <#" & curve_end_time.ToString("yyyy/MM/dd HH:mm:ss") & "#" & " order by [Date_time]"
+            cmdstr = "SELECT * FROM [" + devName + "] where [Date_time] >#" & curve_start_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & curve_end_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]"
             Try
                 da = New OleDb.OleDbDataAdapter(cmdstr, DBConnection)
                 Dim user_dt As New DataTable("users")
@@ -340,14 +340,14 @@ Partial Public Class MainForm
                         Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd HH:mm"
                         Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Hours
                         Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Days * 24 + display.Hours) \ 8
-                    ElseIf display.Hours * ControlItemWidth + display.Minutes >= 8 Then
+                    ElseIf display.Hours * 60 + display.Minutes >= 8 Then
                         Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
                         Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Minutes
-                        Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Hours * ControlItemWidth + display.Minutes) \ 8
-                    ElseIf display.Minutes * ControlItemWidth + display.Seconds >= 8 Then
+                        Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Hours * 60 + display.Minutes) \ 8
+                    ElseIf display.Minutes * 60 + display.Seconds >= 8 Then
                         Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
                         Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
-                        Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Minutes * ControlItemWidth + display.Seconds) \ 8
+                        Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Minutes * 60 + display.Seconds) \ 8
                     Else
                         Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
                         Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds

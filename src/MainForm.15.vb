@@ -17,11 +17,11 @@ Partial Public Class MainForm
         <System.Runtime.InteropServices.FieldOffset(1)> _
         Public u8_1 As Byte 'high byte
     End Structure
-    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Explicit)> _
+    ' The Union_ structures keep their Byte() beside the structure, not over it: the runtime refuses
+    ' to load a type whose reference field overlaps value fields.
+    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> _
     Public Structure Union_PKG_Quest
-        <System.Runtime.InteropServices.FieldOffset(0)> _
         Public quest As PKG_Quest
-        <System.Runtime.InteropServices.FieldOffset(0)> _
         Public data As Byte()
     End Structure
     ''' <summary>
@@ -39,11 +39,9 @@ Partial Public Class MainForm
         <System.Runtime.InteropServices.FieldOffset(3)> _
         Public command As Byte
     End Structure
-    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Explicit)> _
+    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> _
     Public Structure Union_QuestHeader
-        <System.Runtime.InteropServices.FieldOffset(0)> _
         Public header As QuestHeader
-        <System.Runtime.InteropServices.FieldOffset(0)> _
         Public data As Byte()
     End Structure
     ''' <summary>
@@ -118,11 +116,9 @@ Partial Public Class MainForm
         '响应帧头 result两个值 即写成功，写失败
         Public result As Byte '写成功：0x55(0101 0101) 写失败：0xAA(1010 1010)
     End Structure
-    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Explicit)> _
+    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> _
     Public Structure Union_ResponseHeader
-        <System.Runtime.InteropServices.FieldOffset(0)> _
         Public header As ResponseHeader
-        <System.Runtime.InteropServices.FieldOffset(0)> _
         Public data As Byte()
     End Structure
     Public Structure PKG_Response
@@ -134,11 +130,9 @@ Partial Public Class MainForm
         <VBFixedArray(2047)> _
         Public data() As Byte
     End Structure
-    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Explicit)> _
+    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> _
     Public Structure Union_PKG_Response
-        <System.Runtime.InteropServices.FieldOffset(0)> _
         Public quest As PKG_Response
-        <System.Runtime.InteropServices.FieldOffset(0)> _
         Public data As Byte()
     End Structure
     
@@ -159,13 +153,13 @@ Partial Public Class MainForm
 
 #Region "quest package"
 
-    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Explicit)> Structure Union_COM_COM_SEND_CONTROL
-        <System.Runtime.InteropServices.FieldOffset(0)> Public control As COM_SEND_CONTROL
-        <System.Runtime.InteropServices.FieldOffset(0)> Public data As Byte()
+    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> Structure Union_COM_COM_SEND_CONTROL
+        Public control As COM_SEND_CONTROL
+        Public data As Byte()
     End Structure
-    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Explicit)> Structure Union_COM_RCV_CONTROL
-        <System.Runtime.InteropServices.FieldOffset(0)> Public control As COM_RCV_CONTROL
-        <System.Runtime.InteropServices.FieldOffset(0)> Public data As Byte()
+    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> Structure Union_COM_RCV_CONTROL
+        Public control As COM_RCV_CONTROL
+        Public data As Byte()
     End Structure
 
 #End Region

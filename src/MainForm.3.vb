@@ -8,8 +8,9 @@ Partial Public Class MainForm
 
 
     Protected Overrides Sub WndProc(ByRef m As Message)
-        ' Any message whose WParam is 2 is dropped before the base form sees it.
-        If m.WParam.ToInt32 = 2 Then
+        ' A press or double-click on the caption (WM_NCLBUTTONDOWN &HA1, WM_NCLBUTTONDBLCLK &HA3 with
+        ' WParam HTCAPTION = 2) is dropped, so the maximized window is neither moved nor restored.
+        If (m.Msg = &HA1 Or m.Msg = &HA3) AndAlso m.WParam.ToInt32 = 2 Then
             Exit Sub
         End If
         MyBase.WndProc(m)

@@ -212,10 +212,11 @@ Partial Public Class MainForm
                         insertCommand.Parameters(2).Value = real_env_temp
                         insertCommand.Parameters(3).Value = intfan_speed.value
                         insertCommand.Parameters(4).Value = extfan_speed.value
-                        ' A failed insert is dropped silently, and the poll continues.
+                        ' A failed insert is told on the status bar, and the poll continues.
                         Try
                             insertCommand.ExecuteNonQuery()
                         Catch ex As Exception
+                            setStatusTrip("save data fail!")
                         End Try
                     End If
                 End If

@@ -54,8 +54,10 @@ Partial Public Class MainForm
             ' param_sym.
             param_data.value = value * 10
             param_data.value = param_data.value << 8 Or param_data.value >> 8
+            ' After the swap the original high byte sits in the low eight bits, so &H80 sets the
+            ' sign flag on the first byte sent, as the other drill frames do.
             If param_sym Then
-                param_data.value = param_data.value Or &H8000
+                param_data.value = param_data.value Or &H80
             End If
 
             ' The first data byte is always 1, sent as the two characters "0" and "1".

@@ -376,6 +376,12 @@ Partial Public Class MainForm
         Next
 
 
+        ' The device's five cells are disposed, which also takes them out of TableLayoutPanel_dev.
+        control_dev_list(index).Dispose()
+        control_temp_list(index).Dispose()
+        control_color_list(index).Dispose()
+        control_check_list(index).Dispose()
+        control_alarm_list(index).Dispose()
         ' Every per-device list is indexed by device position. Each one must lose the entry at
         ' index here, just as AddDev adds one to each, or the lists fall out of step.
         dev_addr_list.RemoveAt(index)
@@ -505,6 +511,7 @@ Partial Public Class MainForm
         Dim g_color As Integer = Int(255 * Rnd()) 'generate G Byte
         Dim b_color As Integer = Int(255 * Rnd()) 'generate B Byte
         Dim isColorRepeat As Boolean
+        Dim redraws As Integer = 0
         historyDevCount += 1
         ' The column count is raised before controls are added at column historyDevCount - 1.
         TableLayoutPanel_history.ColumnCount = historyDevCount
@@ -513,8 +520,9 @@ Partial Public Class MainForm
         If historyDevCount > 1 Then
             isColorRepeat = True
             ' A new colour is drawn until it is at least 101 away from every existing history
-            ' colour, and the check starts again from the first colour after each redraw.
-            While isColorRepeat
+            ' colour, and the check starts again from the first colour after each redraw. With
+            ' many devices no such colour may be left, so the 1000th draw is kept as it is.
+            While isColorRepeat AndAlso redraws < 1000
                 isColorRepeat = False
                 For i = 0 To historyDevCount - 2
                     If compareRGB(r_color, g_color, b_color, history_dev_color_r_list(i), history_dev_color_g_list(i), history_dev_color_b_list(i)) = True Then
@@ -522,6 +530,7 @@ Partial Public Class MainForm
                         g_color = Int(255 * Rnd()) 'generate G Byte
                         b_color = Int(255 * Rnd()) 'generate B Byte
                         isColorRepeat = True
+                        redraws += 1
                         Exit For
                     End If
                 Next

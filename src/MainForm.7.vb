@@ -37,7 +37,7 @@ Partial Public Class MainForm
                     oledbcmd_rename.ExecuteNonQuery()
                     oledbcmd_delete.ExecuteNonQuery()
                 Catch ex As Exception
-
+                    MessageBox.Show("the history of " + devLabelStr + " is not moved to " + devName + "!", "warning")
                 End Try
 
             End If

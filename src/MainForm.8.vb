@@ -105,7 +105,7 @@ Partial Public Class MainForm
                                 ' bracketed table name early. The dates are Access #...# literals
                                 ' with strict > and <, so readings exactly at either end are
                                 ' excluded.
-                                commandText = "SELECT * FROM [" & Replace(CStr(dataTableAllDev.Rows(devIndex)(0)), "]", "") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss") & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss") & "#" & " order by [Date_time]"
+                                commandText = "SELECT * FROM [" & Replace(CStr(dataTableAllDev.Rows(devIndex)(0)), "]", "") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]"
                                 ' This Try covers only one device, so a missing or unreadable
                                 ' table skips that device and the loop carries on with the rest.
                                 Try
@@ -167,14 +167,14 @@ Partial Public Class MainForm
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd HH:mm"
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Hours
                                 Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Days * 24 + historySpan.Hours) \ 8
-                            ElseIf historySpan.Hours * ControlItemWidth + historySpan.Minutes >= 8 Then
+                            ElseIf historySpan.Hours * 60 + historySpan.Minutes >= 8 Then
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Minutes
-                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Hours * ControlItemWidth + historySpan.Minutes) \ 8
-                            ElseIf historySpan.Minutes * ControlItemWidth + historySpan.Seconds >= 8 Then
+                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Hours * 60 + historySpan.Minutes) \ 8
+                            ElseIf historySpan.Minutes * 60 + historySpan.Seconds >= 8 Then
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
-                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Minutes * ControlItemWidth + historySpan.Seconds) \ 8
+                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Minutes * 60 + historySpan.Seconds) \ 8
                             Else
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
@@ -207,7 +207,7 @@ Partial Public Class MainForm
                 Else
                     ' This is the same table-name and date filtering as in the all-devices loop,
                     ' applied to the one chosen device.
-                    Dim commandText As String = "SELECT * FROM [" & Replace(devName, "]", "") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss") & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss") & "#" & " order by [Date_time]"
+                    Dim commandText As String = "SELECT * FROM [" & Replace(devName, "]", "") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]"
                     Try
                         Dim dataAdapter = New OleDbDataAdapter(commandText, DBConnection)
                         Dim dataTableHistory As DataTable = New DataTable("users")
@@ -265,14 +265,14 @@ Partial Public Class MainForm
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd HH:mm"
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Hours
                                 Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Days * 24 + historySpan.Hours) \ 8
-                            ElseIf historySpan.Hours * ControlItemWidth + historySpan.Minutes <> 0 Then
+                            ElseIf historySpan.Hours * 60 + historySpan.Minutes >= 8 Then
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Minutes
-                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Hours * ControlItemWidth + historySpan.Minutes) \ 8
-                            ElseIf historySpan.Minutes * ControlItemWidth + historySpan.Seconds >= 8 Then
+                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Hours * 60 + historySpan.Minutes) \ 8
+                            ElseIf historySpan.Minutes * 60 + historySpan.Seconds >= 8 Then
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
-                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Minutes * ControlItemWidth + historySpan.Seconds) \ 8
+                                Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Minutes * 60 + historySpan.Seconds) \ 8
                             Else
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds

@@ -242,10 +242,9 @@ Partial Public Class MainForm
                         is_dev_alarm(i) = True
                     Next
                 End If
-
-                Me.PictureBox_alarm_com.Image = Me.redLamp
-                Me.Label_alarm_com.Text = "Disconnected"
             End If
+            Me.PictureBox_alarm_com.Image = Me.redLamp
+            Me.Label_alarm_com.Text = "Disconnected"
 
         Else
             comm.PortName = portName

@@ -142,10 +142,9 @@ Partial Public Class MainForm
     Private currentScanAddr As Byte
     ''' <summary>
     ''' In a custom format, "/" is replaced by the current culture's date separator, so the text can
-    ''' differ between machines. "hh" gives the hour as 01 to 12, and the pattern has no AM/PM part,
-    ''' so 01:05 and 13:05 print the same.
+    ''' differ between machines. "HH" gives the hour as 00 to 23.
     ''' </summary>
-    Private Const timeFormat As String = ("yyyy/MM/dd hh:mm")
+    Private Const timeFormat As String = ("yyyy/MM/dd HH:mm")
     Private Const ControlItemWidth As Integer = 60
     '保存延时的操作列表
     '保存所有设备的报警信息

@@ -22,16 +22,17 @@ Public Class ScanSpeedDialog
             MessageBox.Show("请输入正确的时间间隔格式！", "warning")
             Return
         End If
-        interval = Integer.Parse(interval_temp)
-        ' The accepted range is 1 to 365 whatever unit is selected.
-        If interval > 365 Then
+        ' The accepted range is 1 to 365 whatever unit is selected; only an accepted number is
+        ' kept in interval.
+        If temp_interval > 365 Then
             MessageBox.Show("时间间隔过大！", "warning")
             Return
         End If
-        If interval <= 0 Then
+        If temp_interval <= 0 Then
             MessageBox.Show("时间间隔不能小于0！", "warning")
             Return
         End If
+        interval = Integer.Parse(interval_temp)
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub

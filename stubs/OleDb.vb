@@ -3,8 +3,9 @@
 ' (COM) whose Create makes an empty database file. Only the members the program calls are here.
 ' The work is handed on to Mono.Data.Sqlite: the file named by the connection string's Data Source
 ' holds an SQLite database, and the Jet SQL the program sends is translated to SQLite's:
-' [names] stay as they are, "?" parameters bind by position, #...# date literals (written in the
-' current culture's format) and DateTime parameters become 'yyyy-MM-dd HH:mm:ss' text, which is
+' [names] stay as they are, "?" parameters bind by position, #...# date literals (read as Jet reads
+' them, whatever the machine's culture: month first as m/d/yyyy, or year first as yyyy/m/d or
+' yyyy-m-d, with an optional time) and DateTime parameters become 'yyyy-MM-dd HH:mm:ss' text, which is
 ' how datetime columns are stored (whole seconds, sortable) and read back as DateTime,
 ' "delete * from" loses its "*", and "select * into [new] from [old]" makes [new] with the column
 ' types of [old] and copies the rows. Failing SQL raises the SQLite error.
@@ -123,7 +124,7 @@ Namespace Global.System.Data.OleDb
         Private Function ToSqlite() As SqliteCommand
             Dim sql As String = Regex.Replace(commandText, "^\s*delete\s+\*\s+from\b", "DELETE FROM", RegexOptions.IgnoreCase)
             ' A #...# outside brackets is a date literal; a bracketed name is left as it is.
-            sql = Regex.Replace(sql, "\[[^\]]*\]|#([^#]*)#", Function(m As Match) If(m.Groups(1).Success, "'" & DateText(DateTime.Parse(m.Groups(1).Value, CultureInfo.CurrentCulture)) & "'", m.Value))
+            sql = Regex.Replace(sql, "\[[^\]]*\]|#([^#]*)#", Function(m As Match) If(m.Groups(1).Success, "'" & DateText(DateTime.ParseExact(m.Groups(1).Value.Trim(), JetDateFormats, CultureInfo.InvariantCulture, DateTimeStyles.None)) & "'", m.Value))
             Dim command As New SqliteCommand(sql, connection.Sqlite)
             For Each parameter As OleDbParameter In Parameters
                 Dim value As Object = parameter.Value
@@ -132,6 +133,8 @@ Namespace Global.System.Data.OleDb
             Next
             Return command
         End Function
+
+        Private Shared ReadOnly JetDateFormats() As String = {"M/d/yyyy", "M/d/yyyy H:m:s", "M/d/yyyy h:m:s tt", "yyyy/M/d", "yyyy/M/d H:m:s", "yyyy-M-d", "yyyy-M-d H:m:s"}
 
         Private Shared Function DateText(ByVal value As DateTime) As String
             Return value.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture)
@@ -150,6 +153,9 @@ Namespace Global.System.Data.OleDb
             row += 1
             Return row < table.Rows.Count
         End Function
+
+        Public Sub Close()
+        End Sub
     End Class
 
     Public Class OleDbDataAdapter

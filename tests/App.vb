@@ -105,6 +105,12 @@ Public Class App
         Main.BeginInvoke(a)
     End Sub
 
+    ''' <summary>True once the program's UI thread has run a posted call within the time; false when it hangs.</summary>
+    Public Shared Function Answers(timeoutMs As Integer) As Boolean
+        Return Main.BeginInvoke(New Action(Sub()
+                                           End Sub)).AsyncWaitHandle.WaitOne(timeoutMs)
+    End Function
+
     ''' <summary>Clicks a control or menu item of MainForm without waiting for it.</summary>
     Public Shared Sub Click(name As String)
         Post(Sub() CallByName(GetValue(Main, name), "PerformClick", CallType.Method))
@@ -151,6 +157,21 @@ Public Class App
 
     Public Shared Sub SetText(target As Object, name As String, value As String)
         Run(Sub() CType(GetValue(target, name), Control).Text = value)
+    End Sub
+
+    ''' <summary>
+    ''' Runs steps in a day-first culture that writes dates with dots (de-CH: 15.12.2026, and
+    ''' 2026.12.15 for yyyy/MM/dd), as on such a machine: the test thread's culture goes with each
+    ''' click and call it hands to the program's UI thread.
+    ''' </summary>
+    Public Shared Sub InDayFirstCulture(steps As Action)
+        Dim culture = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-CH")
+        Try
+            steps()
+        Finally
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     Public Shared Function IniValue(key As String) As String

@@ -14,6 +14,8 @@ Public Class CurveTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' A program that a failed test left hung is left so, and that failure is reported.
+        If Not App.Answers(60000) Then Return
         App.Click("ToolStripButton_switch")
         App.WaitUntil(Function() CurrentTab() = 0, "the scene tab")
     End Sub
@@ -121,6 +123,10 @@ Public Class CurveTests
 
     <Fact>
     Public Sub HistoryCurveShowsOneOrAllDevicesFromTheDatabaseThenTheLiveCurveAgain()
+        App.InDayFirstCulture(AddressOf HistoryCurveSteps)
+    End Sub
+
+    Private Sub HistoryCurveSteps()
         App.WaitUntil(Function() TableRows("Dev1") > 0 AndAlso TableRows("Dev2") > 0, "readings of both devices in the database")
         Dim from = DateTime.Now.AddMinutes(-30), [to] = DateTime.Now.AddMinutes(2)
         ' One device, from the toolbar's Curve.
@@ -162,12 +168,43 @@ Public Class CurveTests
         Assert.Equal({50.0, 14.0, TruncMinute(from2).ToOADate()}, App.Run(Function() New Double() {Axis("AxisY").Maximum, Axis("AxisY").Interval, Axis("AxisX").Minimum}))
         Assert.Equal(-5.5, Ys("Dev2").Last(), 2)
 
+        ' The History button back to the live curve, and again to the history of one device.
+        App.Click("Button_history_nor")
+        App.WaitUntil(Function() Not App.M("IsDisplayHistoryCurve"), "the live curve")
+        d = Open("Button_history_nor", "Dialog_history_curve")
+        FillHistory(d, "Dev2", False, from, [to], "-10", "40")
+        Press(d)
+        Gone(d)
+        Assert.Equal({"Dev2"}, SeriesNames())
+        Assert.Equal(-5.5, Ys("Dev2").Last(), 2)
+
         ' The toolbar's Curve goes back to the live curve.
         App.Click("ToolStripButton_history_curve")
         App.WaitUntil(Function() Not App.M("IsDisplayHistoryCurve"), "the live curve")
         Assert.Equal({"Dev1", "Dev2"}, SeriesNames())
         Assert.Equal({0.0, 50.0}, App.Run(Function() New Double() {Axis("AxisY").Minimum, Axis("AxisY").Maximum}))
         Assert.Equal(8.0, App.Run(Function() Span(Axis("AxisX")).TotalMinutes), 3)
+    End Sub
+
+    <Fact>
+    Public Sub HistoryCurveOfMoreDevicesThanDistinctColoursShowsThemAll()
+        For i = 1 To 90
+            DeviceHistoryTests.Query("INSERT INTO [devices]([Device]) VALUES(?)", "Many" & i)
+        Next
+        ' The History button's click returns once the chosen history is drawn.
+        Dim drawn = App.Main.BeginInvoke(New Action(Sub() CType(App.GetValue(App.Main, "Button_history_nor"), Button).PerformClick()))
+        Dim d = App.WaitForm("Dialog_history_curve")
+        FillHistory(d, "Dev1", True, DateTime.Now.AddMinutes(-30), DateTime.Now.AddMinutes(2), "-10", "40")
+        Press(d)
+        ' 92 colours cannot all be 101 apart: the program must still get through them.
+        Assert.True(drawn.AsyncWaitHandle.WaitOne(60000), "the program hangs choosing colours")
+        Try
+            Assert.Contains("Many90", SeriesNames())
+            App.Click("Button_history_nor")
+            App.WaitUntil(Function() Not App.M("IsDisplayHistoryCurve"), "the live curve")
+        Finally
+            DeviceHistoryTests.Query("DELETE FROM [devices] WHERE [Device] LIKE ?", "Many%")
+        End Try
     End Sub
 
     <Fact>

@@ -153,6 +153,10 @@ Public Class DeviceHistoryTests
 
     <Fact>
     Public Sub HistoryDataShowsDeletesAndExportsOneDevice()
+        App.InDayFirstCulture(AddressOf HistoryDataSteps)
+    End Sub
+
+    Private Sub HistoryDataSteps()
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "hist" & Guid.NewGuid().ToString("N"))).FullName
         program.Sim.Send("alarm 2 01 00 00")
         SwitchUser()
@@ -167,12 +171,12 @@ Public Class DeviceHistoryTests
             Assert.All(alarms.Rows.Cast(Of Data.DataRow)(), Sub(r) Assert.Equal("Dev2", r("Device")))
             Assert.Contains("lack voltage alarm", alarms.Rows.Cast(Of Data.DataRow)().Select(Function(r) CStr(r("Alarm"))))
 
-            Assert.Equal("export excel!", Export(dialog, Path.Combine(folder, "log.xls")))
-            Dim data = File.ReadAllLines(Path.Combine(folder, "log_data.xls"))
+            Assert.Equal("export excel!", Export(dialog, Path.Combine(folder, "log.XLS")))
+            Dim data = File.ReadAllLines(Path.Combine(folder, "log_data.XLS"))
             Assert.Equal("Date_time" & vbTab & "Int_Temperature" & vbTab & "Ext_Temperature" & vbTab & "Int_Fan_Speed" & vbTab & "Ext_Fan_Speed", data(0).TrimStart(ChrW(&HFEFF)))
             Assert.Equal(readings.Rows.Count + 1, data.Length)
             Assert.Contains(vbTab & "-5.5" & vbTab & "-3" & vbTab & "1500" & vbTab & "1200", data(1))
-            Dim alarmLines = File.ReadAllLines(Path.Combine(folder, "log_alarm.xls"))
+            Dim alarmLines = File.ReadAllLines(Path.Combine(folder, "log_alarm.XLS"))
             Assert.Equal(alarms.Rows.Count + 1, alarmLines.Length)
             Assert.EndsWith(vbTab & "Dev2" & vbTab & "lack voltage alarm", alarmLines(1))
 
@@ -193,6 +197,10 @@ Public Class DeviceHistoryTests
 
     <Fact>
     Public Sub HistoryAlarmShowsAllOrOneDeviceDeletesAndExports()
+        App.InDayFirstCulture(AddressOf HistoryAlarmSteps)
+    End Sub
+
+    Private Sub HistoryAlarmSteps()
         Dim file = Path.Combine(Path.GetTempPath(), "alarm" & Guid.NewGuid().ToString("N") & ".xls")
         program.Sim.Send("alarm 2 01 00 00")
         SwitchUser()
@@ -226,6 +234,24 @@ Public Class DeviceHistoryTests
             program.Sim.Send("alarm 2 00 00 00")
             Remove("Dev3")
             IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HistoryOfADeviceWithoutReadingsTableIsToldAndShowsNone()
+        Query("INSERT INTO [devices]([Device]) VALUES(?)", "Ghost")
+        Try
+            App.Click("ToolStripMenuItem_history_data")
+            Dim source = App.WaitForm("HistoryDataSourceDialog")
+            SetRange(source, Today, Today.AddDays(1))
+            App.Run(Sub() CType(App.GetValue(source, "ComboBox_name"), ComboBox).SelectedItem = "Ghost")
+            ClickIn(source, "OK_Button")
+            Assert.Contains("Ghost", App.Answer())
+            Dim dialog = App.WaitForm("HistoryDataDialog")
+            Assert.Equal(0, App.Run(Function() CType(App.GetValue(dialog, "DataGridView_history"), DataGridView).Rows.Count))
+            CloseDialog(dialog)
+        Finally
+            Query("DELETE FROM [devices] WHERE [Device] = ?", "Ghost")
         End Try
     End Sub
 
@@ -429,7 +455,7 @@ Public Class DeviceHistoryTests
     End Function
 
     ''' <summary>Rows of database.mdb through the program's own connection; "?" values in order.</summary>
-    Private Shared Function Query(sql As String, ParamArray values() As Object) As Data.DataTable
+    Friend Shared Function Query(sql As String, ParamArray values() As Object) As Data.DataTable
         Return App.Run(Function()
                            Dim adapterType = GetType(SolroLor.MainForm).Assembly.GetType("System.Data.OleDb.OleDbDataAdapter")
                            Dim adapter As Object = Activator.CreateInstance(adapterType, sql, App.GetValue(App.Main, "DBConnection"))

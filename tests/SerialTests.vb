@@ -197,6 +197,11 @@ Public Class SerialTests
                        program.Sim.WaitLog(Function(l) l.StartsWith("rx ~21016181A00600807D"), "the drill start", from:=n)
                        App.WaitUntil(Function() TextOf("TextBox_site_temperature") = "-12.5", "the drill temperature in the readings")
                        App.WaitUntil(Function() CType(App.M("Button_set_fake_temp"), Button).Enabled, "Set of the fake temperature")
+                       ' A refused temperature leaves Set usable.
+                       App.SetText(App.Main, "TextBox_fake_temp", "70")
+                       App.Click("Button_set_fake_temp")
+                       Assert.Equal("the simulation temperature scope is -40C to 60C!", App.Answer())
+                       Assert.True(App.Run(Function() CType(App.M("Button_set_fake_temp"), Button).Enabled))
                        App.SetText(App.Main, "TextBox_fake_temp", "23.4")
                        App.Click("Button_set_fake_temp")
                        program.Sim.WaitLog(Function(l) l.StartsWith("rx ~21016181A0060000EA"), "the fake temperature")
@@ -216,7 +221,8 @@ Public Class SerialTests
                                    CType(App.M("dev_simulate_rest_min"), List(Of Byte))(0) = 0
                                    CType(App.M("dev_simulate_rest_second"), List(Of Byte))(0) = 0
                                End Sub)
-                       program.Sim.WaitLog(Function(l) l.StartsWith("rx ~21016181A00601"), "the automatic stop", from:=n)
+                       ' Stop, with -12.5 signed as the start was: 01 80 7D.
+                       program.Sim.WaitLog(Function(l) l.StartsWith("rx ~21016181A00601807D"), "the automatic stop", from:=n)
                        App.WaitUntil(Function() Not CBool(Item("is_dev_simulating", 0)), "the drill to end")
                    End Sub)
     End Sub
