@@ -171,12 +171,12 @@ Public Class DeviceHistoryTests
             Assert.All(alarms.Rows.Cast(Of Data.DataRow)(), Sub(r) Assert.Equal("Dev2", r("Device")))
             Assert.Contains("lack voltage alarm", alarms.Rows.Cast(Of Data.DataRow)().Select(Function(r) CStr(r("Alarm"))))
 
-            Assert.Equal("export excel!", Export(dialog, Path.Combine(folder, "log.XLS")))
-            Dim data = File.ReadAllLines(Path.Combine(folder, "log_data.XLS"))
+            Assert.Equal("export excel!", Export(dialog, Path.Combine(folder, "log.xls")))
+            Dim data = File.ReadAllLines(Path.Combine(folder, "log_data.xls"))
             Assert.Equal("Date_time" & vbTab & "Int_Temperature" & vbTab & "Ext_Temperature" & vbTab & "Int_Fan_Speed" & vbTab & "Ext_Fan_Speed", data(0).TrimStart(ChrW(&HFEFF)))
             Assert.Equal(readings.Rows.Count + 1, data.Length)
             Assert.Contains(vbTab & "-5.5" & vbTab & "-3" & vbTab & "1500" & vbTab & "1200", data(1))
-            Dim alarmLines = File.ReadAllLines(Path.Combine(folder, "log_alarm.XLS"))
+            Dim alarmLines = File.ReadAllLines(Path.Combine(folder, "log_alarm.xls"))
             Assert.Equal(alarms.Rows.Count + 1, alarmLines.Length)
             Assert.EndsWith(vbTab & "Dev2" & vbTab & "lack voltage alarm", alarmLines(1))
 
