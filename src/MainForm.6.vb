@@ -376,12 +376,8 @@ Partial Public Class MainForm
         Next
 
 
-        ' The device's five cells are disposed, which also takes them out of TableLayoutPanel_dev.
-        control_dev_list(index).Dispose()
-        control_temp_list(index).Dispose()
-        control_color_list(index).Dispose()
-        control_check_list(index).Dispose()
-        control_alarm_list(index).Dispose()
+        ' The device's five cells, disposed once the table below has let go of them.
+        Dim cells() As Control = {control_dev_list(index), control_temp_list(index), control_color_list(index), control_check_list(index), control_alarm_list(index)}
         ' Every per-device list is indexed by device position. Each one must lose the entry at
         ' index here, just as AddDev adds one to each, or the lists fall out of step.
         dev_addr_list.RemoveAt(index)
@@ -432,6 +428,9 @@ Partial Public Class MainForm
         TableLayoutPanel_dev.Controls.Remove(TableLayoutPanel_dev.GetControlFromPosition(devCount, 4))
         ' ColumnCount is reduced only after the last column has been emptied.
         TableLayoutPanel_dev.ColumnCount = devCount
+        For Each cell As Control In cells
+            cell.Dispose()
+        Next
 
         ' With no devices left, the readings, alarm lamps and alarm flags go back to their idle
         ' state so nothing stale stays on screen.

@@ -32,7 +32,7 @@ Public Class ScanSpeedDialog
             MessageBox.Show("时间间隔不能小于0！", "warning")
             Return
         End If
-        interval = Integer.Parse(interval_temp)
+        interval = temp_interval
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub

@@ -154,7 +154,12 @@ Namespace Global.System.Data.OleDb
             Return row < table.Rows.Count
         End Function
 
+        ''' <summary>
+        ''' No statement stays open behind the reader (its rows were read at once); Close ends the
+        ''' reading, so a later Read finds no row.
+        ''' </summary>
         Public Sub Close()
+            row = table.Rows.Count
         End Sub
     End Class
 
