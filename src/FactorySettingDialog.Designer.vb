@@ -41,7 +41,7 @@ Partial Class FactorySettingDialog
         Me.TextBox_heat_sensitivity = New System.Windows.Forms.TextBox()
         Me.TextBox_heat_temperature = New System.Windows.Forms.TextBox()
         Me.TextBox_freeze_sensitivity = New System.Windows.Forms.TextBox()
-        Me.TextBox_freeze_temperatrue = New System.Windows.Forms.TextBox()
+        Me.TextBox_freeze_temperature = New System.Windows.Forms.TextBox()
         Me.RadioButton_freeze = New System.Windows.Forms.RadioButton()
         Me.RadioButton_pid = New System.Windows.Forms.RadioButton()
         Me.RadioButton_heatandcool = New System.Windows.Forms.RadioButton()
@@ -53,8 +53,8 @@ Partial Class FactorySettingDialog
         Me.Label9 = New System.Windows.Forms.Label()
         Me.Label_heat_temp = New System.Windows.Forms.Label()
         Me.Label_cool_temp = New System.Windows.Forms.Label()
-        Me.Label_heat_sensity = New System.Windows.Forms.Label()
-        Me.Label_cool_sensity = New System.Windows.Forms.Label()
+        Me.Label_heat_sensitivity = New System.Windows.Forms.Label()
+        Me.Label_cool_sensitivity = New System.Windows.Forms.Label()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.GroupBox3.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
@@ -221,11 +221,11 @@ Partial Class FactorySettingDialog
         Me.GroupBox1.Controls.Add(Me.Label_heat_temp)
         Me.GroupBox1.Controls.Add(Me.TextBox_heat_sensitivity)
         Me.GroupBox1.Controls.Add(Me.Label_cool_temp)
-        Me.GroupBox1.Controls.Add(Me.Label_heat_sensity)
+        Me.GroupBox1.Controls.Add(Me.Label_heat_sensitivity)
         Me.GroupBox1.Controls.Add(Me.TextBox_heat_temperature)
-        Me.GroupBox1.Controls.Add(Me.Label_cool_sensity)
+        Me.GroupBox1.Controls.Add(Me.Label_cool_sensitivity)
         Me.GroupBox1.Controls.Add(Me.TextBox_freeze_sensitivity)
-        Me.GroupBox1.Controls.Add(Me.TextBox_freeze_temperatrue)
+        Me.GroupBox1.Controls.Add(Me.TextBox_freeze_temperature)
         Me.GroupBox1.Controls.Add(Me.RadioButton_freeze)
         Me.GroupBox1.Controls.Add(Me.RadioButton_pid)
         Me.GroupBox1.Controls.Add(Me.RadioButton_heatandcool)
@@ -261,13 +261,13 @@ Partial Class FactorySettingDialog
         Me.TextBox_freeze_sensitivity.Size = New System.Drawing.Size(49, 23)
         Me.TextBox_freeze_sensitivity.TabIndex = 5
         '
-        'TextBox_freeze_temperatrue
+        'TextBox_freeze_temperature
         '
-        Me.TextBox_freeze_temperatrue.Font = New System.Drawing.Font("宋体", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.TextBox_freeze_temperatrue.Location = New System.Drawing.Point(111, 34)
-        Me.TextBox_freeze_temperatrue.Name = "TextBox_freeze_temperatrue"
-        Me.TextBox_freeze_temperatrue.Size = New System.Drawing.Size(49, 23)
-        Me.TextBox_freeze_temperatrue.TabIndex = 4
+        Me.TextBox_freeze_temperature.Font = New System.Drawing.Font("宋体", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TextBox_freeze_temperature.Location = New System.Drawing.Point(111, 34)
+        Me.TextBox_freeze_temperature.Name = "TextBox_freeze_temperature"
+        Me.TextBox_freeze_temperature.Size = New System.Drawing.Size(49, 23)
+        Me.TextBox_freeze_temperature.TabIndex = 4
         '
         'RadioButton_freeze
         '
@@ -386,25 +386,25 @@ Partial Class FactorySettingDialog
         Me.Label_cool_temp.TabIndex = 56
         Me.Label_cool_temp.Text = "Temperature(C):"
         '
-        'Label_heat_sensity
+        'Label_heat_sensitivity
         '
-        Me.Label_heat_sensity.AutoSize = True
-        Me.Label_heat_sensity.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.Label_heat_sensity.Location = New System.Drawing.Point(173, 73)
-        Me.Label_heat_sensity.Name = "Label_heat_sensity"
-        Me.Label_heat_sensity.Size = New System.Drawing.Size(101, 12)
-        Me.Label_heat_sensity.TabIndex = 53
-        Me.Label_heat_sensity.Text = "Sensitivity(Sh):"
+        Me.Label_heat_sensitivity.AutoSize = True
+        Me.Label_heat_sensitivity.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label_heat_sensitivity.Location = New System.Drawing.Point(173, 73)
+        Me.Label_heat_sensitivity.Name = "Label_heat_sensitivity"
+        Me.Label_heat_sensitivity.Size = New System.Drawing.Size(101, 12)
+        Me.Label_heat_sensitivity.TabIndex = 53
+        Me.Label_heat_sensitivity.Text = "Sensitivity(Sh):"
         '
-        'Label_cool_sensity
+        'Label_cool_sensitivity
         '
-        Me.Label_cool_sensity.AutoSize = True
-        Me.Label_cool_sensity.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.Label_cool_sensity.Location = New System.Drawing.Point(9, 72)
-        Me.Label_cool_sensity.Name = "Label_cool_sensity"
-        Me.Label_cool_sensity.Size = New System.Drawing.Size(101, 12)
-        Me.Label_cool_sensity.TabIndex = 54
-        Me.Label_cool_sensity.Text = "Sensitivity(Sc):"
+        Me.Label_cool_sensitivity.AutoSize = True
+        Me.Label_cool_sensitivity.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label_cool_sensitivity.Location = New System.Drawing.Point(9, 72)
+        Me.Label_cool_sensitivity.Name = "Label_cool_sensitivity"
+        Me.Label_cool_sensitivity.Size = New System.Drawing.Size(101, 12)
+        Me.Label_cool_sensitivity.TabIndex = 54
+        Me.Label_cool_sensitivity.Text = "Sensitivity(Sc):"
         '
         'FactorySettingDialog
         '
@@ -459,7 +459,7 @@ Partial Class FactorySettingDialog
     Friend WithEvents TextBox_heat_sensitivity As System.Windows.Forms.TextBox
     Friend WithEvents TextBox_heat_temperature As System.Windows.Forms.TextBox
     Friend WithEvents TextBox_freeze_sensitivity As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox_freeze_temperatrue As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_freeze_temperature As System.Windows.Forms.TextBox
     Friend WithEvents RadioButton_freeze As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton_heat As System.Windows.Forms.RadioButton
     Private WithEvents Label1 As System.Windows.Forms.Label
@@ -471,7 +471,7 @@ Partial Class FactorySettingDialog
     Friend WithEvents RadioButton_heatandcool As System.Windows.Forms.RadioButton
     Friend WithEvents Label_heat_temp As System.Windows.Forms.Label
     Friend WithEvents Label_cool_temp As System.Windows.Forms.Label
-    Friend WithEvents Label_heat_sensity As System.Windows.Forms.Label
-    Friend WithEvents Label_cool_sensity As System.Windows.Forms.Label
+    Friend WithEvents Label_heat_sensitivity As System.Windows.Forms.Label
+    Friend WithEvents Label_cool_sensitivity As System.Windows.Forms.Label
 
 End Class

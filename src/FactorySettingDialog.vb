@@ -12,7 +12,7 @@ Public Class FactorySettingDialog
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         '获取制冷工作模式下的停止控制温度
-        Dim str_freeze_temp As String = TextBox_freeze_temperatrue.Text.Trim()
+        Dim str_freeze_temp As String = TextBox_freeze_temperature.Text.Trim()
         Dim cooling_TEMP As Single
         '获取制加热工作模式下的停止控制温度
         Dim str_heat_temp As String = TextBox_heat_temperature.Text.Trim()
@@ -236,50 +236,50 @@ Public Class FactorySettingDialog
     ''' </summary>
     Private Sub RadioButton_freeze_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton_freeze.CheckedChanged
         If RadioButton_freeze.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = False
             TextBox_heat_sensitivity.Enabled = False
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_heat.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = False
+            TextBox_freeze_temperature.Enabled = False
             TextBox_freeze_sensitivity.Enabled = False
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_heatandcool.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_pid.Checked = True Then
             ' In PID mode only the first setpoint box stays visible, and its label loses the "(C)"
             ' suffix.
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Visible = False
             TextBox_heat_temperature.Visible = False
             TextBox_heat_sensitivity.Visible = False
-            Label_cool_sensity.Visible = False
-            Label_heat_sensity.Visible = False
+            Label_cool_sensitivity.Visible = False
+            Label_heat_sensitivity.Visible = False
             Label_heat_temp.Visible = False
             Label_cool_temp.Text = "Temperature:"
         End If
@@ -304,7 +304,7 @@ Public Class FactorySettingDialog
 
         ' These handlers are attached before the boxes are filled, so filling them also marks the
         ' button "Set*".
-        AddHandler TextBox_freeze_temperatrue.TextChanged, AddressOf param_text_changed
+        AddHandler TextBox_freeze_temperature.TextChanged, AddressOf param_text_changed
         AddHandler TextBox_freeze_sensitivity.TextChanged, AddressOf param_text_changed
         AddHandler TextBox_heat_temperature.TextChanged, AddressOf param_text_changed
         AddHandler TextBox_heat_sensitivity.TextChanged, AddressOf param_text_changed
@@ -341,9 +341,9 @@ Public Class FactorySettingDialog
         str_simulate_temp = MainForm.GetINI("Settings", "simulate_temp", "", path)
         '将各个设置显示在相应的控件上
         If str_freeze_temp = "" Then
-            TextBox_freeze_temperatrue.Text = "30"
+            TextBox_freeze_temperature.Text = "30"
         Else
-            TextBox_freeze_temperatrue.Text = str_freeze_temp
+            TextBox_freeze_temperature.Text = str_freeze_temp
         End If
         If str_freeze_sensitivity = "" Then
             TextBox_freeze_sensitivity.Text = "5"
@@ -405,7 +405,7 @@ Public Class FactorySettingDialog
         ' Resets every box and the mode, then saves at once, so the stored values and the mode are
         ' both overwritten.
         If MsgBox("Are you sure to recover the current parameters  to default values?", MsgBoxStyle.OkCancel, "Hint") = MsgBoxResult.Ok Then
-            TextBox_freeze_temperatrue.Text = "30"
+            TextBox_freeze_temperature.Text = "30"
             TextBox_freeze_sensitivity.Text = "5"
             TextBox_heat_temperature.Text = "5"
             TextBox_heat_sensitivity.Text = "10"
@@ -432,48 +432,48 @@ Public Class FactorySettingDialog
     ''' </summary>
     Private Sub RadioButton_heatandcool_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton_heatandcool.CheckedChanged
         If RadioButton_freeze.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = False
             TextBox_heat_sensitivity.Enabled = False
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_heat.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = False
+            TextBox_freeze_temperature.Enabled = False
             TextBox_freeze_sensitivity.Enabled = False
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_heatandcool.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_pid.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Visible = False
             TextBox_heat_temperature.Visible = False
             TextBox_heat_sensitivity.Visible = False
-            Label_cool_sensity.Visible = False
-            Label_heat_sensity.Visible = False
+            Label_cool_sensitivity.Visible = False
+            Label_heat_sensitivity.Visible = False
             Label_heat_temp.Visible = False
             Label_cool_temp.Text = "Temperature:"
         End If
@@ -485,48 +485,48 @@ Public Class FactorySettingDialog
     ''' </summary>
     Private Sub RadioButton_heat_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton_heat.CheckedChanged
         If RadioButton_freeze.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = False
             TextBox_heat_sensitivity.Enabled = False
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_heat.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = False
+            TextBox_freeze_temperature.Enabled = False
             TextBox_freeze_sensitivity.Enabled = False
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_heatandcool.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_pid.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Visible = False
             TextBox_heat_temperature.Visible = False
             TextBox_heat_sensitivity.Visible = False
-            Label_cool_sensity.Visible = False
-            Label_heat_sensity.Visible = False
+            Label_cool_sensitivity.Visible = False
+            Label_heat_sensitivity.Visible = False
             Label_heat_temp.Visible = False
             Label_cool_temp.Text = "Temperature:"
         End If
@@ -538,48 +538,48 @@ Public Class FactorySettingDialog
     ''' </summary>
     Private Sub RadioButton_pid_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton_pid.CheckedChanged
         If RadioButton_freeze.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = False
             TextBox_heat_sensitivity.Enabled = False
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_heat.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = False
+            TextBox_freeze_temperature.Enabled = False
             TextBox_freeze_sensitivity.Enabled = False
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_heatandcool.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_pid.Checked = True Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Visible = False
             TextBox_heat_temperature.Visible = False
             TextBox_heat_sensitivity.Visible = False
-            Label_cool_sensity.Visible = False
-            Label_heat_sensity.Visible = False
+            Label_cool_sensitivity.Visible = False
+            Label_heat_sensitivity.Visible = False
             Label_heat_temp.Visible = False
             Label_cool_temp.Text = "Temperature:"
         End If

@@ -4,7 +4,7 @@ Partial Public Class MainForm
     Inherits Form
 
     Public Delegate Function GetRadioStatus(ByVal radio As RadioButton) As Boolean
-    Public Delegate Function GetComboxIndex(ByVal combo As ComboBox) As Integer
+    Public Delegate Function GetComboBoxIndex(ByVal combo As ComboBox) As Integer
 
     ''' <summary>
     ''' VBFixedArray gives the upper bound, so fixed-length file I/O sees 2063 bytes. The data array
@@ -232,16 +232,16 @@ Partial Public Class MainForm
                         Label_history_now.Text = "Return:"
                         Button_history_nor.Text = "Current"
                         Panel_curve_now.Visible = True
-                        Panel_cureve_history.Visible = True
+                        Panel_curve_history.Visible = True
                         displayXValue = TrackBar_scan_interval.Value
                         displayYValue = TrackBar_temp.Value
-                        displayHistoryFormDatetime = curve_start_time
+                        displayHistoryFromDatetime = curve_start_time
                         Button_refresh_curve.Text = "Refresh"
 
                         ' The range only picks the label unit and step, aiming at about eight
                         ' labels. Integer division truncates: 20 days gives a step of 2 days, 30
                         ' hours (1 day 6 h) gives 3 hours, and 8 to 15 days all give 1 day.
-                        Dim display As TimeSpan = curve_end_time - displayHistoryFormDatetime
+                        Dim display As TimeSpan = curve_end_time - displayHistoryFromDatetime
                         ' A range under 8 whole days falls through to the hour branch, and one
                         ' under 8 hours falls through further.
                         If display.Days >= 8 Then
@@ -267,7 +267,7 @@ Partial Public Class MainForm
                         End If
                         ' The X axis is pinned to the requested window, not to the first and last
                         ' stored reading. Gaps at either end therefore stay visible.
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = curve_end_time.ToOADate()
                         ' This gives about five Y gridlines: limits 0 and 40 give a step of 40 \ 5
                         ' = 8. Ranges of 5 degrees or less use a step of 1.
@@ -304,7 +304,7 @@ Partial Public Class MainForm
                     Label_history_now.Text = "Return:"
                     Button_history_nor.Text = "Current"
                     Panel_curve_now.Visible = True
-                    Panel_cureve_history.Visible = True
+                    Panel_curve_history.Visible = True
                     displayXValue = TrackBar_scan_interval.Value
                     displayYValue = TrackBar_temp.Value
 
@@ -327,8 +327,8 @@ Partial Public Class MainForm
                         track_series.Points.AddXY(user_dt.Rows(j)(0).ToOADate(), user_dt.Rows(j)(1))
                     Next
 
-                    displayHistoryFormDatetime = curve_start_time
-                    Dim display As TimeSpan = curve_end_time - displayHistoryFormDatetime
+                    displayHistoryFromDatetime = curve_start_time
+                    Dim display As TimeSpan = curve_end_time - displayHistoryFromDatetime
 
                     ' The same step rules as the all-devices path apply here. 20 days gives labels
                     ' every 2 days.
@@ -353,7 +353,7 @@ Partial Public Class MainForm
                         Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
                         Chart_temp.ChartAreas("Default").AxisX.Interval = 1
                     End If
-                    Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFormDatetime.ToOADate()
+                    Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFromDatetime.ToOADate()
                     Chart_temp.ChartAreas("Default").AxisX.Maximum = curve_end_time.ToOADate()
                     If t_l_h - t_l_l > 5 Then
                         Chart_temp.ChartAreas("Default").AxisY.Interval = (t_l_h - t_l_l) \ 5
@@ -439,7 +439,7 @@ Partial Public Class MainForm
             Dim factory_SimulateTemp As String = GetINI("Settings", "simulate_temp", "", inilocation)
 
             ' A missing freeze_temp gives 30, and a missing heat_temp gives 5.
-            TextBox_freeze_temperatrue.Text = If(factory_freezeTemperature = "", "30", factory_freezeTemperature)
+            TextBox_freeze_temperature.Text = If(factory_freezeTemperature = "", "30", factory_freezeTemperature)
             TextBox_freeze_sensitivity.Text = If(factory_freezeSensitivity = "", "5", factory_freezeSensitivity)
             TextBox_heat_temperature.Text = If(factory_heatTemperature = "", "5", factory_heatTemperature)
             TextBox_heat_sensitivity.Text = If(factory_heatSensitivity = "", "10", factory_heatSensitivity)
@@ -462,7 +462,7 @@ Partial Public Class MainForm
     Private Sub RadioButton_heatandcool_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_heatandcool.CheckedChanged
         ' In freeze mode the heat inputs stay visible but are disabled.
         If RadioButton_freeze.Checked Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = False
             TextBox_heat_sensitivity.Enabled = False
@@ -470,15 +470,15 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
 
         ElseIf RadioButton_heat.Checked Then
 
-            TextBox_freeze_temperatrue.Enabled = False
+            TextBox_freeze_temperature.Enabled = False
             TextBox_freeze_sensitivity.Enabled = False
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
@@ -486,14 +486,14 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
 
         ElseIf RadioButton_heatandcool.Checked Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
@@ -501,21 +501,21 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
 
         ElseIf RadioButton_pid.Checked Then
 
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
 
             TextBox_freeze_sensitivity.Visible = False
             TextBox_heat_temperature.Visible = False
             TextBox_heat_sensitivity.Visible = False
-            Label_cool_sensity.Visible = False
-            Label_heat_sensity.Visible = False
+            Label_cool_sensitivity.Visible = False
+            Label_heat_sensitivity.Visible = False
             Label_heat_temp.Visible = False
 
             ' The label drops the "(C)" in PID mode.
@@ -532,7 +532,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub RadioButton_pid_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_pid.CheckedChanged
         If RadioButton_freeze.Checked Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = False
             TextBox_heat_sensitivity.Enabled = False
@@ -540,15 +540,15 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
 
         ElseIf RadioButton_heat.Checked Then
 
-            TextBox_freeze_temperatrue.Enabled = False
+            TextBox_freeze_temperature.Enabled = False
             TextBox_freeze_sensitivity.Enabled = False
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
@@ -556,14 +556,14 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
 
         ElseIf RadioButton_heatandcool.Checked Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
@@ -571,21 +571,21 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
 
         ElseIf RadioButton_pid.Checked Then
 
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
 
             TextBox_freeze_sensitivity.Visible = False
             TextBox_heat_temperature.Visible = False
             TextBox_heat_sensitivity.Visible = False
-            Label_cool_sensity.Visible = False
-            Label_heat_sensity.Visible = False
+            Label_cool_sensitivity.Visible = False
+            Label_heat_sensitivity.Visible = False
             Label_heat_temp.Visible = False
 
             Label_cool_temp.Text = "Temperature:"
@@ -599,7 +599,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub RadioButton_heat_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_heat.CheckedChanged
         If RadioButton_freeze.Checked Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = False
             TextBox_heat_sensitivity.Enabled = False
@@ -607,15 +607,15 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
 
         ElseIf RadioButton_heat.Checked Then
 
-            TextBox_freeze_temperatrue.Enabled = False
+            TextBox_freeze_temperature.Enabled = False
             TextBox_freeze_sensitivity.Enabled = False
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
@@ -623,14 +623,14 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
 
         ElseIf RadioButton_heatandcool.Checked Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
@@ -638,21 +638,21 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
 
         ElseIf RadioButton_pid.Checked Then
 
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
 
             TextBox_freeze_sensitivity.Visible = False
             TextBox_heat_temperature.Visible = False
             TextBox_heat_sensitivity.Visible = False
-            Label_cool_sensity.Visible = False
-            Label_heat_sensity.Visible = False
+            Label_cool_sensitivity.Visible = False
+            Label_heat_sensitivity.Visible = False
             Label_heat_temp.Visible = False
 
             Label_cool_temp.Text = "Temperature:"

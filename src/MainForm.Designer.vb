@@ -154,19 +154,19 @@ Partial Class MainForm
         Me.TextBox_heat_sensitivity = New System.Windows.Forms.TextBox()
         Me.TextBox_heat_temperature = New System.Windows.Forms.TextBox()
         Me.TextBox_freeze_sensitivity = New System.Windows.Forms.TextBox()
-        Me.TextBox_freeze_temperatrue = New System.Windows.Forms.TextBox()
+        Me.TextBox_freeze_temperature = New System.Windows.Forms.TextBox()
         Me.RadioButton_freeze = New System.Windows.Forms.RadioButton()
         Me.RadioButton_pid = New System.Windows.Forms.RadioButton()
         Me.RadioButton_heatandcool = New System.Windows.Forms.RadioButton()
         Me.RadioButton_heat = New System.Windows.Forms.RadioButton()
         Me.Label_heat_temp = New System.Windows.Forms.Label()
         Me.Label_cool_temp = New System.Windows.Forms.Label()
-        Me.Label_heat_sensity = New System.Windows.Forms.Label()
-        Me.Label_cool_sensity = New System.Windows.Forms.Label()
+        Me.Label_heat_sensitivity = New System.Windows.Forms.Label()
+        Me.Label_cool_sensitivity = New System.Windows.Forms.Label()
         Me.TabPage2 = New System.Windows.Forms.TabPage()
         Me.Panel13 = New System.Windows.Forms.Panel()
         Me.Panel_curve_now = New System.Windows.Forms.Panel()
-        Me.Panel_cureve_history = New System.Windows.Forms.Panel()
+        Me.Panel_curve_history = New System.Windows.Forms.Panel()
         Me.TextBox_curve_low_limit = New System.Windows.Forms.TextBox()
         Me.Button_refresh_curve = New System.Windows.Forms.Button()
         Me.TextBox_curve_high_limit = New System.Windows.Forms.TextBox()
@@ -309,7 +309,7 @@ Partial Class MainForm
         Me.TabPage2.SuspendLayout()
         Me.Panel13.SuspendLayout()
         Me.Panel_curve_now.SuspendLayout()
-        Me.Panel_cureve_history.SuspendLayout()
+        Me.Panel_curve_history.SuspendLayout()
         CType(Me.TrackBar_scan_interval, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.TrackBar_temp, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Panel4.SuspendLayout()
@@ -1755,15 +1755,15 @@ Partial Class MainForm
         Me.GroupBox1.Controls.Add(Me.TextBox_heat_sensitivity)
         Me.GroupBox1.Controls.Add(Me.TextBox_heat_temperature)
         Me.GroupBox1.Controls.Add(Me.TextBox_freeze_sensitivity)
-        Me.GroupBox1.Controls.Add(Me.TextBox_freeze_temperatrue)
+        Me.GroupBox1.Controls.Add(Me.TextBox_freeze_temperature)
         Me.GroupBox1.Controls.Add(Me.RadioButton_freeze)
         Me.GroupBox1.Controls.Add(Me.RadioButton_pid)
         Me.GroupBox1.Controls.Add(Me.RadioButton_heatandcool)
         Me.GroupBox1.Controls.Add(Me.RadioButton_heat)
         Me.GroupBox1.Controls.Add(Me.Label_heat_temp)
         Me.GroupBox1.Controls.Add(Me.Label_cool_temp)
-        Me.GroupBox1.Controls.Add(Me.Label_heat_sensity)
-        Me.GroupBox1.Controls.Add(Me.Label_cool_sensity)
+        Me.GroupBox1.Controls.Add(Me.Label_heat_sensitivity)
+        Me.GroupBox1.Controls.Add(Me.Label_cool_sensitivity)
         Me.GroupBox1.Location = New System.Drawing.Point(65, 11)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(313, 96)
@@ -1797,13 +1797,13 @@ Partial Class MainForm
         Me.TextBox_freeze_sensitivity.Size = New System.Drawing.Size(39, 23)
         Me.TextBox_freeze_sensitivity.TabIndex = 5
         '
-        'TextBox_freeze_temperatrue
+        'TextBox_freeze_temperature
         '
-        Me.TextBox_freeze_temperatrue.Font = New System.Drawing.Font("宋体", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.TextBox_freeze_temperatrue.Location = New System.Drawing.Point(111, 34)
-        Me.TextBox_freeze_temperatrue.Name = "TextBox_freeze_temperatrue"
-        Me.TextBox_freeze_temperatrue.Size = New System.Drawing.Size(39, 23)
-        Me.TextBox_freeze_temperatrue.TabIndex = 4
+        Me.TextBox_freeze_temperature.Font = New System.Drawing.Font("宋体", 10.5!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.TextBox_freeze_temperature.Location = New System.Drawing.Point(111, 34)
+        Me.TextBox_freeze_temperature.Name = "TextBox_freeze_temperature"
+        Me.TextBox_freeze_temperature.Size = New System.Drawing.Size(39, 23)
+        Me.TextBox_freeze_temperature.TabIndex = 4
         '
         'RadioButton_freeze
         '
@@ -1874,25 +1874,25 @@ Partial Class MainForm
         Me.Label_cool_temp.TabIndex = 0
         Me.Label_cool_temp.Text = "Temperature(C):"
         '
-        'Label_heat_sensity
+        'Label_heat_sensitivity
         '
-        Me.Label_heat_sensity.AutoSize = True
-        Me.Label_heat_sensity.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.Label_heat_sensity.Location = New System.Drawing.Point(161, 73)
-        Me.Label_heat_sensity.Name = "Label_heat_sensity"
-        Me.Label_heat_sensity.Size = New System.Drawing.Size(101, 12)
-        Me.Label_heat_sensity.TabIndex = 0
-        Me.Label_heat_sensity.Text = "Sensitivity(Sh):"
+        Me.Label_heat_sensitivity.AutoSize = True
+        Me.Label_heat_sensitivity.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label_heat_sensitivity.Location = New System.Drawing.Point(161, 73)
+        Me.Label_heat_sensitivity.Name = "Label_heat_sensitivity"
+        Me.Label_heat_sensitivity.Size = New System.Drawing.Size(101, 12)
+        Me.Label_heat_sensitivity.TabIndex = 0
+        Me.Label_heat_sensitivity.Text = "Sensitivity(Sh):"
         '
-        'Label_cool_sensity
+        'Label_cool_sensitivity
         '
-        Me.Label_cool_sensity.AutoSize = True
-        Me.Label_cool_sensity.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
-        Me.Label_cool_sensity.Location = New System.Drawing.Point(7, 72)
-        Me.Label_cool_sensity.Name = "Label_cool_sensity"
-        Me.Label_cool_sensity.Size = New System.Drawing.Size(101, 12)
-        Me.Label_cool_sensity.TabIndex = 0
-        Me.Label_cool_sensity.Text = "Sensitivity(Sc):"
+        Me.Label_cool_sensitivity.AutoSize = True
+        Me.Label_cool_sensitivity.Font = New System.Drawing.Font("宋体", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(134, Byte))
+        Me.Label_cool_sensitivity.Location = New System.Drawing.Point(7, 72)
+        Me.Label_cool_sensitivity.Name = "Label_cool_sensitivity"
+        Me.Label_cool_sensitivity.Size = New System.Drawing.Size(101, 12)
+        Me.Label_cool_sensitivity.TabIndex = 0
+        Me.Label_cool_sensitivity.Text = "Sensitivity(Sc):"
         '
         'TabPage2
         '
@@ -1921,7 +1921,7 @@ Partial Class MainForm
         '
         'Panel_curve_now
         '
-        Me.Panel_curve_now.Controls.Add(Me.Panel_cureve_history)
+        Me.Panel_curve_now.Controls.Add(Me.Panel_curve_history)
         Me.Panel_curve_now.Controls.Add(Me.TrackBar_scan_interval)
         Me.Panel_curve_now.Controls.Add(Me.Label_scan_interval)
         Me.Panel_curve_now.Controls.Add(Me.Label52)
@@ -1936,30 +1936,30 @@ Partial Class MainForm
         Me.Panel_curve_now.Size = New System.Drawing.Size(92, 199)
         Me.Panel_curve_now.TabIndex = 3
         '
-        'Panel_cureve_history
+        'Panel_curve_history
         '
-        Me.Panel_cureve_history.Controls.Add(Me.TextBox_curve_low_limit)
-        Me.Panel_cureve_history.Controls.Add(Me.Button_refresh_curve)
-        Me.Panel_cureve_history.Controls.Add(Me.TextBox_curve_high_limit)
-        Me.Panel_cureve_history.Controls.Add(Me.TextBox_minute_to)
-        Me.Panel_cureve_history.Controls.Add(Me.TextBox_minute_from)
-        Me.Panel_cureve_history.Controls.Add(Me.TextBox_hour_to)
-        Me.Panel_cureve_history.Controls.Add(Me.DateTimePicker_to)
-        Me.Panel_cureve_history.Controls.Add(Me.TextBox_hour_from)
-        Me.Panel_cureve_history.Controls.Add(Me.DateTimePicker_from)
-        Me.Panel_cureve_history.Controls.Add(Me.Label77)
-        Me.Panel_cureve_history.Controls.Add(Me.Label80)
-        Me.Panel_cureve_history.Controls.Add(Me.Label79)
-        Me.Panel_cureve_history.Controls.Add(Me.Label81)
-        Me.Panel_cureve_history.Controls.Add(Me.Label78)
-        Me.Panel_cureve_history.Controls.Add(Me.Label85)
-        Me.Panel_cureve_history.Controls.Add(Me.Label86)
-        Me.Panel_cureve_history.Controls.Add(Me.Label84)
-        Me.Panel_cureve_history.Location = New System.Drawing.Point(0, 0)
-        Me.Panel_cureve_history.Name = "Panel_cureve_history"
-        Me.Panel_cureve_history.Size = New System.Drawing.Size(92, 199)
-        Me.Panel_cureve_history.TabIndex = 3
-        Me.Panel_cureve_history.Visible = False
+        Me.Panel_curve_history.Controls.Add(Me.TextBox_curve_low_limit)
+        Me.Panel_curve_history.Controls.Add(Me.Button_refresh_curve)
+        Me.Panel_curve_history.Controls.Add(Me.TextBox_curve_high_limit)
+        Me.Panel_curve_history.Controls.Add(Me.TextBox_minute_to)
+        Me.Panel_curve_history.Controls.Add(Me.TextBox_minute_from)
+        Me.Panel_curve_history.Controls.Add(Me.TextBox_hour_to)
+        Me.Panel_curve_history.Controls.Add(Me.DateTimePicker_to)
+        Me.Panel_curve_history.Controls.Add(Me.TextBox_hour_from)
+        Me.Panel_curve_history.Controls.Add(Me.DateTimePicker_from)
+        Me.Panel_curve_history.Controls.Add(Me.Label77)
+        Me.Panel_curve_history.Controls.Add(Me.Label80)
+        Me.Panel_curve_history.Controls.Add(Me.Label79)
+        Me.Panel_curve_history.Controls.Add(Me.Label81)
+        Me.Panel_curve_history.Controls.Add(Me.Label78)
+        Me.Panel_curve_history.Controls.Add(Me.Label85)
+        Me.Panel_curve_history.Controls.Add(Me.Label86)
+        Me.Panel_curve_history.Controls.Add(Me.Label84)
+        Me.Panel_curve_history.Location = New System.Drawing.Point(0, 0)
+        Me.Panel_curve_history.Name = "Panel_curve_history"
+        Me.Panel_curve_history.Size = New System.Drawing.Size(92, 199)
+        Me.Panel_curve_history.TabIndex = 3
+        Me.Panel_curve_history.Visible = False
         '
         'TextBox_curve_low_limit
         '
@@ -3057,8 +3057,8 @@ Partial Class MainForm
         Me.Panel13.PerformLayout()
         Me.Panel_curve_now.ResumeLayout(False)
         Me.Panel_curve_now.PerformLayout()
-        Me.Panel_cureve_history.ResumeLayout(False)
-        Me.Panel_cureve_history.PerformLayout()
+        Me.Panel_curve_history.ResumeLayout(False)
+        Me.Panel_curve_history.PerformLayout()
         CType(Me.TrackBar_scan_interval, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TrackBar_temp, System.ComponentModel.ISupportInitialize).EndInit()
         Me.Panel4.ResumeLayout(False)

@@ -340,7 +340,7 @@ Partial Public Class MainForm
             tSendCtl.time_out_flag = 1
             tSendCtl.param = &H81
 
-            setStatusTrip("setting the simulation temperature...")
+            setStatusStrip("setting the simulation temperature...")
             comm.Write(tSendCtl.data, 0, tSendCtl.count)
             SetFakeTemp = True
         Else

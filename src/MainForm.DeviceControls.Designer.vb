@@ -37,12 +37,12 @@ Partial Class MainForm
     Friend WithEvents TextBox_fan_work_time As System.Windows.Forms.TextBox
     Friend WithEvents TextBox_high_temp_limit As System.Windows.Forms.TextBox
     Friend WithEvents TextBox_freeze_sensitivity As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox_freeze_temperatrue As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_freeze_temperature As System.Windows.Forms.TextBox
     Friend WithEvents Label20 As System.Windows.Forms.Label
     Friend WithEvents Label22 As System.Windows.Forms.Label
     Friend WithEvents Label21 As System.Windows.Forms.Label
     Friend WithEvents Label19 As System.Windows.Forms.Label
-    Friend WithEvents Label_cool_sensity As System.Windows.Forms.Label
+    Friend WithEvents Label_cool_sensitivity As System.Windows.Forms.Label
     Friend WithEvents Label_cool_temp As System.Windows.Forms.Label
     Friend WithEvents Label24 As System.Windows.Forms.Label
     Friend WithEvents Label23 As System.Windows.Forms.Label

@@ -165,93 +165,93 @@ Partial Public Class MainForm
                     ' at a time until the current time is back inside it. For example, a window
                     ' starting at 0 s with a 5 s interval and the time now at 52 s moves its start
                     ' to 5, 10 and then 15, so the window ends at 55 s.
-                    While now_datetime > displayFormDatetime.AddSeconds(8 * currentInterval)
-                        displayFormDatetime = displayFormDatetime.AddSeconds(currentInterval)
-                        fillto_datetime = displayFormDatetime.AddSeconds(8 * currentInterval)
+                    While now_datetime > displayFromDatetime.AddSeconds(8 * currentInterval)
+                        displayFromDatetime = displayFromDatetime.AddSeconds(currentInterval)
+                        fillto_datetime = displayFromDatetime.AddSeconds(8 * currentInterval)
                         displayToDatetime = fillto_datetime
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End While
 
-                    If now_datetime > displayFormDatetime.AddSeconds(8 * currentInterval) Then
-                        displayFormDatetime = displayFormDatetime.AddSeconds(currentInterval)
-                        fillto_datetime = displayFormDatetime.AddSeconds(8 * currentInterval)
+                    If now_datetime > displayFromDatetime.AddSeconds(8 * currentInterval) Then
+                        displayFromDatetime = displayFromDatetime.AddSeconds(currentInterval)
+                        fillto_datetime = displayFromDatetime.AddSeconds(8 * currentInterval)
                         displayToDatetime = fillto_datetime
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End If
 
 
                 ElseIf currentIntervalType = DateTimeIntervalType.Minutes Then
 
-                    While now_datetime > displayFormDatetime.AddMinutes(8 * currentInterval)
-                        displayFormDatetime = displayFormDatetime.AddMinutes(currentInterval)
-                        fillto_datetime = displayFormDatetime.AddMinutes(8 * currentInterval)
+                    While now_datetime > displayFromDatetime.AddMinutes(8 * currentInterval)
+                        displayFromDatetime = displayFromDatetime.AddMinutes(currentInterval)
+                        fillto_datetime = displayFromDatetime.AddMinutes(8 * currentInterval)
                         displayToDatetime = fillto_datetime
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End While
 
-                    If now_datetime > displayFormDatetime.AddMinutes(8 * currentInterval) Then
-                        displayFormDatetime = displayFormDatetime.AddMinutes(currentInterval)
-                        fillto_datetime = displayFormDatetime.AddMinutes(8 * currentInterval)
+                    If now_datetime > displayFromDatetime.AddMinutes(8 * currentInterval) Then
+                        displayFromDatetime = displayFromDatetime.AddMinutes(currentInterval)
+                        fillto_datetime = displayFromDatetime.AddMinutes(8 * currentInterval)
                         displayToDatetime = fillto_datetime
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End If
 
                 ElseIf currentIntervalType = DateTimeIntervalType.Hours Then
 
-                    While now_datetime > displayFormDatetime.AddHours(8 * currentInterval)
-                        displayFormDatetime = displayFormDatetime.AddHours(currentInterval)
-                        fillto_datetime = displayFormDatetime.AddHours(8 * currentInterval)
+                    While now_datetime > displayFromDatetime.AddHours(8 * currentInterval)
+                        displayFromDatetime = displayFromDatetime.AddHours(currentInterval)
+                        fillto_datetime = displayFromDatetime.AddHours(8 * currentInterval)
                         displayToDatetime = fillto_datetime
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End While
 
-                    If now_datetime > displayFormDatetime.AddHours(8 * currentInterval) Then
-                        displayFormDatetime = displayFormDatetime.AddHours(currentInterval)
-                        fillto_datetime = displayFormDatetime.AddHours(8 * currentInterval)
+                    If now_datetime > displayFromDatetime.AddHours(8 * currentInterval) Then
+                        displayFromDatetime = displayFromDatetime.AddHours(currentInterval)
+                        fillto_datetime = displayFromDatetime.AddHours(8 * currentInterval)
                         displayToDatetime = fillto_datetime
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End If
 
 
                 ElseIf currentIntervalType = DateTimeIntervalType.Days Then
 
-                    While now_datetime > displayFormDatetime.AddDays(8 * currentInterval)
-                        displayFormDatetime = displayFormDatetime.AddDays(currentInterval)
-                        fillto_datetime = displayFormDatetime.AddDays(8 * currentInterval)
+                    While now_datetime > displayFromDatetime.AddDays(8 * currentInterval)
+                        displayFromDatetime = displayFromDatetime.AddDays(currentInterval)
+                        fillto_datetime = displayFromDatetime.AddDays(8 * currentInterval)
                         displayToDatetime = fillto_datetime
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End While
 
-                    If now_datetime > displayFormDatetime.AddDays(8 * currentInterval) Then
-                        displayFormDatetime = displayFormDatetime.AddDays(currentInterval)
-                        fillto_datetime = displayFormDatetime.AddDays(8 * currentInterval)
+                    If now_datetime > displayFromDatetime.AddDays(8 * currentInterval) Then
+                        displayFromDatetime = displayFromDatetime.AddDays(currentInterval)
+                        fillto_datetime = displayFromDatetime.AddDays(8 * currentInterval)
                         displayToDatetime = fillto_datetime
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End If
 
                 Else
 
-                    While now_datetime > displayFormDatetime.AddSeconds(8 * currentInterval)
-                        displayFormDatetime = displayFormDatetime.AddSeconds(currentInterval)
-                        fillto_datetime = displayFormDatetime.AddSeconds(8 * currentInterval)
+                    While now_datetime > displayFromDatetime.AddSeconds(8 * currentInterval)
+                        displayFromDatetime = displayFromDatetime.AddSeconds(currentInterval)
+                        fillto_datetime = displayFromDatetime.AddSeconds(8 * currentInterval)
                         displayToDatetime = fillto_datetime
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End While
 
-                    If now_datetime > displayFormDatetime.AddSeconds(8 * currentInterval) Then
-                        displayFormDatetime = displayFormDatetime.AddSeconds(currentInterval)
-                        fillto_datetime = displayFormDatetime.AddSeconds(8 * currentInterval)
+                    If now_datetime > displayFromDatetime.AddSeconds(8 * currentInterval) Then
+                        displayFromDatetime = displayFromDatetime.AddSeconds(currentInterval)
+                        fillto_datetime = displayFromDatetime.AddSeconds(8 * currentInterval)
                         displayToDatetime = fillto_datetime
-                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End If
 
@@ -445,7 +445,7 @@ Partial Public Class MainForm
             TextBox_external_fan_speed.Text = ""
             TextBox_hardware_version.Text = ""
             TextBox_software_version.Text = ""
-            TextBox_freeze_temperatrue.Text = ""
+            TextBox_freeze_temperature.Text = ""
             TextBox_freeze_sensitivity.Text = ""
             TextBox_heat_temperature.Text = ""
             TextBox_heat_sensitivity.Text = ""
@@ -481,9 +481,9 @@ Partial Public Class MainForm
             alarm_intfan_stop = False
             alarm_extfan_speed = False
             alarm_extfan_stop = False
-            alarm_qinfan_stop = False
-            alarm_controler_open = False
-            alarm_controler_short = False
+            alarm_hydrogen_fan_stop = False
+            alarm_controller_open = False
+            alarm_controller_short = False
             alarm_intsensor_open = False
             alarm_intsensor_short = False
             alarm_extsensor_open = False

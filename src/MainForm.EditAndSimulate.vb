@@ -291,16 +291,16 @@ Partial Public Class MainForm
 
 
     ''' <summary>
-    ''' True when another device already uses addr. exception is the index to skip, so an edited
+    ''' True when another device already uses addr. excludeIndex is the index to skip, so an edited
     ''' device does not clash with itself; adding passes an index no device has.
     ''' </summary>
-    Public Function checkDevAddr(ByVal addr As Byte, ByVal exception As Integer) As Boolean
+    Public Function checkDevAddr(ByVal addr As Byte, ByVal excludeIndex As Integer) As Boolean
         If devCount = 0 Then
             Return False
         End If
         Dim i As Integer
         For i = 0 To devCount - 1
-            If dev_addr_list.Item(i) = addr And Not (i = exception) Then
+            If dev_addr_list.Item(i) = addr And Not (i = excludeIndex) Then
                 Return True
             End If
         Next
@@ -311,13 +311,13 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Same rule as checkDevAddr, with names compared exactly.
     ''' </summary>
-    Public Function checkDevName(ByVal name As String, ByVal exception As Integer) As Boolean
+    Public Function checkDevName(ByVal name As String, ByVal excludeIndex As Integer) As Boolean
         If devCount = 0 Then
             Return False
         End If
         Dim i As Integer
         For i = 0 To devCount - 1
-            If control_dev_list.Item(i).Text = name And Not (i = exception) Then
+            If control_dev_list.Item(i).Text = name And Not (i = excludeIndex) Then
                 Return True
             End If
         Next

@@ -19,7 +19,7 @@ Partial Public Class MainForm
             TableLayoutPanel_dev.Visible = True
             TableLayoutPanel_history.Visible = False
             Panel_curve_now.Visible = True
-            Panel_cureve_history.Visible = False
+            Panel_curve_history.Visible = False
             ' These restore the trackbar positions saved when history mode was entered, so the
             ' live view comes back with the same scale the user left.
             TrackBar_scan_interval.Value = displayXValue
@@ -30,22 +30,22 @@ Partial Public Class MainForm
             TrackBar_temp_Scroll(Nothing, Nothing)
             If currentIntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds Then
                 ' The live X window always spans 8 intervals. For example, an interval of 5 in
-                ' Minutes gives a 40-minute window starting at displayFormDatetime.
-                displayToDatetime = displayFormDatetime.AddSeconds(8 * currentInterval)
+                ' Minutes gives a 40-minute window starting at displayFromDatetime.
+                displayToDatetime = displayFromDatetime.AddSeconds(8 * currentInterval)
             ElseIf currentIntervalType = DataVisualization.Charting.DateTimeIntervalType.Minutes Then
-                displayToDatetime = displayFormDatetime.AddMinutes(8 * currentInterval)
+                displayToDatetime = displayFromDatetime.AddMinutes(8 * currentInterval)
             ElseIf currentIntervalType = DataVisualization.Charting.DateTimeIntervalType.Hours Then
-                displayToDatetime = displayFormDatetime.AddHours(8 * currentInterval)
+                displayToDatetime = displayFromDatetime.AddHours(8 * currentInterval)
             ElseIf currentIntervalType = DataVisualization.Charting.DateTimeIntervalType.Days Then
-                displayToDatetime = displayFormDatetime.AddDays(8 * currentInterval)
+                displayToDatetime = displayFromDatetime.AddDays(8 * currentInterval)
             Else
                 ' Any interval type other than seconds, minutes, hours or days is treated as
                 ' minutes.
-                displayToDatetime = displayFormDatetime.AddMinutes(8 * currentInterval)
+                displayToDatetime = displayFromDatetime.AddMinutes(8 * currentInterval)
             End If
             Chart_temp.ChartAreas("Default").AxisX.IntervalType = currentIntervalType
             Chart_temp.ChartAreas("Default").AxisX.Interval = currentInterval
-            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
             Chart_temp.ChartAreas("Default").AxisX.Maximum = displayToDatetime.ToOADate()
 
             Chart_temp.ChartAreas("Default").AxisY.Interval = displayTempInterval
@@ -112,11 +112,11 @@ Partial Public Class MainForm
                                     dataAdapter = New OleDbDataAdapter(commandText, DBConnection)
                                     Dim dataTableHistory As DataTable = New DataTable("users")
                                     dataAdapter.Fill(dataTableHistory)
-                                    Dim totalHistroyRowCount As Integer = dataTableHistory.Rows.Count
-                                    If totalHistroyRowCount > 0 Then
+                                    Dim totalHistoryRowCount As Integer = dataTableHistory.Rows.Count
+                                    If totalHistoryRowCount > 0 Then
                                         hasData = True
                                         Dim historyIndex As Integer
-                                        For historyIndex = 0 To totalHistroyRowCount - 1 Step 1
+                                        For historyIndex = 0 To totalHistoryRowCount - 1 Step 1
                                             ' historyDevCount - 1 addresses the series created by
                                             ' the AddHistoryDev call just above, so that call must
                                             ' stay before this query. Column 0 is the timestamp
@@ -135,26 +135,26 @@ Partial Public Class MainForm
                             Button_history_nor.Text = "Current"
                             ToolStripButton_history_curve.Text = "Return Current"
                             Panel_curve_now.Visible = True
-                            Panel_cureve_history.Visible = True
+                            Panel_curve_history.Visible = True
                             ' The live trackbar positions are saved here so the return path can
                             ' restore them.
                             displayXValue = TrackBar_scan_interval.Value
                             displayYValue = TrackBar_temp.Value
-                            displayHistoryFormDatetime = Dialog_history_curve.fromDateTime
-                            Dim toVhistoryFormDatetime As DateTime = Dialog_history_curve.toDateTime
+                            displayHistoryFromDatetime = Dialog_history_curve.fromDateTime
+                            Dim historyToDatetime As DateTime = Dialog_history_curve.toDateTime
                             ' The pickers hold only the date part. Hours and minutes go into the
                             ' text boxes.
-                            DateTimePicker_from.Value = displayHistoryFormDatetime.Date
-                            DateTimePicker_to.Value = toVhistoryFormDatetime.Date
-                            TextBox_hour_from.Text = displayHistoryFormDatetime.Hour.ToString()
-                            TextBox_minute_from.Text = displayHistoryFormDatetime.Minute.ToString()
-                            TextBox_hour_to.Text = toVhistoryFormDatetime.Hour.ToString()
-                            TextBox_minute_to.Text = toVhistoryFormDatetime.Minute.ToString()
+                            DateTimePicker_from.Value = displayHistoryFromDatetime.Date
+                            DateTimePicker_to.Value = historyToDatetime.Date
+                            TextBox_hour_from.Text = displayHistoryFromDatetime.Hour.ToString()
+                            TextBox_minute_from.Text = displayHistoryFromDatetime.Minute.ToString()
+                            TextBox_hour_to.Text = historyToDatetime.Hour.ToString()
+                            TextBox_minute_to.Text = historyToDatetime.Minute.ToString()
 
                             TextBox_curve_high_limit.Text = Dialog_history_curve.highTempLimit.ToString()
                             TextBox_curve_low_limit.Text = Dialog_history_curve.lowTempLimit.ToString()
                             Button_refresh_curve.Text = "Refresh"
-                            Dim historySpan As TimeSpan = toVhistoryFormDatetime - displayHistoryFormDatetime
+                            Dim historySpan As TimeSpan = historyToDatetime - displayHistoryFromDatetime
                             ' Tick spacing aims at about 8 labels across the range. Each threshold
                             ' is at least 8 units, so the integer division never gives 0. For
                             ' example, a 20-day span gives 2-day ticks, and a 30-hour span gives
@@ -180,8 +180,8 @@ Partial Public Class MainForm
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
                                 Chart_temp.ChartAreas("Default").AxisX.Interval = 1
                             End If
-                            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFormDatetime.ToOADate()
-                            Chart_temp.ChartAreas("Default").AxisX.Maximum = toVhistoryFormDatetime.ToOADate()
+                            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFromDatetime.ToOADate()
+                            Chart_temp.ChartAreas("Default").AxisX.Maximum = historyToDatetime.ToOADate()
                             ' The Y axis gets about 5 steps using integer division. For example,
                             ' limits 0 to 40 give a step of 8. Ranges of 5 or less use a step of
                             ' 1.
@@ -222,7 +222,7 @@ Partial Public Class MainForm
                             Label_history_now.Text = "Return:"
                             Button_history_nor.Text = "Current"
                             Panel_curve_now.Visible = True
-                            Panel_cureve_history.Visible = True
+                            Panel_curve_history.Visible = True
                             displayXValue = TrackBar_scan_interval.Value
                             displayYValue = TrackBar_temp.Value
 
@@ -244,19 +244,19 @@ Partial Public Class MainForm
                                 series1.Points.AddXY(dataTableHistory.Rows(index)(0).ToOADate(), dataTableHistory.Rows(index)(1))
                             Next
 
-                            displayHistoryFormDatetime = Dialog_history_curve.fromDateTime
-                            Dim toVhistoryFormDatetime As DateTime = Dialog_history_curve.toDateTime
-                            DateTimePicker_from.Value = displayHistoryFormDatetime.Date
-                            DateTimePicker_to.Value = toVhistoryFormDatetime.Date
-                            TextBox_hour_from.Text = displayHistoryFormDatetime.Hour.ToString()
-                            TextBox_minute_from.Text = displayHistoryFormDatetime.Minute.ToString()
-                            TextBox_hour_to.Text = toVhistoryFormDatetime.Hour.ToString()
-                            TextBox_minute_to.Text = toVhistoryFormDatetime.Minute.ToString()
+                            displayHistoryFromDatetime = Dialog_history_curve.fromDateTime
+                            Dim historyToDatetime As DateTime = Dialog_history_curve.toDateTime
+                            DateTimePicker_from.Value = displayHistoryFromDatetime.Date
+                            DateTimePicker_to.Value = historyToDatetime.Date
+                            TextBox_hour_from.Text = displayHistoryFromDatetime.Hour.ToString()
+                            TextBox_minute_from.Text = displayHistoryFromDatetime.Minute.ToString()
+                            TextBox_hour_to.Text = historyToDatetime.Hour.ToString()
+                            TextBox_minute_to.Text = historyToDatetime.Minute.ToString()
 
                             TextBox_curve_high_limit.Text = Dialog_history_curve.highTempLimit.ToString()
                             TextBox_curve_low_limit.Text = Dialog_history_curve.lowTempLimit.ToString()
                             Button_refresh_curve.Text = "Refresh"
-                            Dim historySpan As TimeSpan = toVhistoryFormDatetime - displayHistoryFormDatetime
+                            Dim historySpan As TimeSpan = historyToDatetime - displayHistoryFromDatetime
                             If historySpan.Days >= 8 Then
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd"
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Days
@@ -278,8 +278,8 @@ Partial Public Class MainForm
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
                                 Chart_temp.ChartAreas("Default").AxisX.Interval = 1
                             End If
-                            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFormDatetime.ToOADate()
-                            Chart_temp.ChartAreas("Default").AxisX.Maximum = toVhistoryFormDatetime.ToOADate()
+                            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFromDatetime.ToOADate()
+                            Chart_temp.ChartAreas("Default").AxisX.Maximum = historyToDatetime.ToOADate()
                             If Dialog_history_curve.highTempLimit - Dialog_history_curve.lowTempLimit > 5 Then
                                 Chart_temp.ChartAreas("Default").AxisY.Interval = (Dialog_history_curve.highTempLimit - Dialog_history_curve.lowTempLimit) \ 5
                             Else
@@ -304,12 +304,12 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub ToolStripButton_scan_time_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_scan_time.Click
         If Dialog_scan_time.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            scanFormDatetime = Dialog_scan_time.fromDateTime
+            scanFromDatetime = Dialog_scan_time.fromDateTime
             scanToDatetime = Dialog_scan_time.toDateTime
             Dim iniPath As String = Application.StartupPath & "\Settings.ini"
-            WriteINI("Settings", "scanFromTime", scanFormDatetime.ToString("yyyy-MM-dd HH:mm:ss"), iniPath)
+            WriteINI("Settings", "scanFromTime", scanFromDatetime.ToString("yyyy-MM-dd HH:mm:ss"), iniPath)
             WriteINI("Settings", "scanToTime", scanToDatetime.ToString("yyyy-MM-dd HH:mm:ss"), iniPath)
-            setStatusTrip("Set success！")
+            setStatusStrip("Set success！")
         End If
     End Sub
 
@@ -336,7 +336,7 @@ Partial Public Class MainForm
                 scanInterval = num
             End If
             WriteINI("Settings", "scanInterval", scanInterval, iniPath)
-            setStatusTrip("set success!")
+            setStatusStrip("set success!")
         End If
     End Sub
 
@@ -345,7 +345,7 @@ Partial Public Class MainForm
         SaveFileDialog_chart.Filter = "JPEG文件|*.jpg"
         If Windows.Forms.DialogResult.OK = SaveFileDialog_chart.ShowDialog() Then
             Chart_temp.SaveImage(SaveFileDialog_chart.FileName, Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg)
-            setStatusTrip("save success!")
+            setStatusStrip("save success!")
         End If
     End Sub
 
@@ -437,18 +437,18 @@ Partial Public Class MainForm
         Else
             scanInterval = 2
         End If
-        Dim scanFormDateString As String = GetINI("Settings", "scanFromTime", "", iniPath)
+        Dim scanFromDateString As String = GetINI("Settings", "scanFromTime", "", iniPath)
         Dim scanEndDateString As String = GetINI("Settings", "scanToTime", "", iniPath)
         ' The default True reaches GetINI as the text "True", so a missing key makes ScanAllTime
         ' true.
         ScanAllTime = CBool(GetINI("Settings", "ScanAllTime", True, iniPath))
         ' Both times must be present and both must parse. Otherwise neither is assigned, so the
         ' saved pair never gets split.
-        If scanFormDateString <> "" And scanEndDateString <> "" Then
+        If scanFromDateString <> "" And scanEndDateString <> "" Then
             Try
-                Dim tempScanFormDatetime As DateTime = DateTime.Parse(scanFormDateString)
+                Dim tempScanFromDatetime As DateTime = DateTime.Parse(scanFromDateString)
                 Dim tempScanEndDatetime As DateTime = DateTime.Parse(scanEndDateString)
-                scanFormDatetime = tempScanFormDatetime
+                scanFromDatetime = tempScanFromDatetime
                 scanToDatetime = tempScanEndDatetime
             Catch ex As Exception
             End Try

@@ -36,7 +36,7 @@ Partial Class MainForm
     Friend WithEvents Label_history_now As System.Windows.Forms.Label
     Friend WithEvents Label73 As System.Windows.Forms.Label
     Friend WithEvents Panel_curve_now As System.Windows.Forms.Panel
-    Friend WithEvents Panel_cureve_history As System.Windows.Forms.Panel
+    Friend WithEvents Panel_curve_history As System.Windows.Forms.Panel
     Friend WithEvents Label77 As System.Windows.Forms.Label
     Friend WithEvents Label80 As System.Windows.Forms.Label
     Friend WithEvents Label81 As System.Windows.Forms.Label

@@ -28,7 +28,7 @@ Partial Public Class MainForm
             TableLayoutPanel_history.Visible = False
 
             Panel_curve_now.Visible = True          'display realtime curve 
-            Panel_cureve_history.Visible = False    'do not display history curve
+            Panel_curve_history.Visible = False    'do not display history curve
 
             ' This branch runs only after a history view was entered, which saved both values, so
             ' the live scale comes back as it was. Each value must lie within its track bar's
@@ -44,17 +44,17 @@ Partial Public Class MainForm
             'recover to real time interface 
             If (currentIntervalType = DateTimeIntervalType.Seconds) Then
                 ' The live X axis spans 8 intervals of the current unit. Example: Minutes with
-                ' interval 5 ends 40 minutes after displayFormDatetime.
-                displayToDatetime = displayFormDatetime.AddSeconds(8 * currentInterval) 'refresh the last scan time based on seconds
+                ' interval 5 ends 40 minutes after displayFromDatetime.
+                displayToDatetime = displayFromDatetime.AddSeconds(8 * currentInterval) 'refresh the last scan time based on seconds
             ElseIf (currentIntervalType = DateTimeIntervalType.Minutes) Then
-                displayToDatetime = displayFormDatetime.AddMinutes(8 * currentInterval) 'refresh the last scan time based on minutes
+                displayToDatetime = displayFromDatetime.AddMinutes(8 * currentInterval) 'refresh the last scan time based on minutes
             ElseIf (currentIntervalType = DateTimeIntervalType.Hours) Then
-                displayToDatetime = displayFormDatetime.AddHours(8 * currentInterval) 'refresh the last scan time based on hours
+                displayToDatetime = displayFromDatetime.AddHours(8 * currentInterval) 'refresh the last scan time based on hours
             ElseIf (currentIntervalType = DateTimeIntervalType.Days) Then
-                displayToDatetime = displayFormDatetime.AddDays(8 * currentInterval) 'refresh the last scan time based on days
+                displayToDatetime = displayFromDatetime.AddDays(8 * currentInterval) 'refresh the last scan time based on days
             Else
                 ' Any unit other than seconds, minutes, hours or days is treated as minutes.
-                displayToDatetime = displayFormDatetime.AddMinutes(8 * currentInterval) 'refresh the last scan time based on minutes
+                displayToDatetime = displayFromDatetime.AddMinutes(8 * currentInterval) 'refresh the last scan time based on minutes
             End If
 
             ' The history view writes its axis settings straight to the chart and never assigns
@@ -64,7 +64,7 @@ Partial Public Class MainForm
 
             ' Chart date axes take OLE Automation dates (days as doubles), matching the X values
             ' of the series points.
-            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate() 'set start time of X axis
+            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate() 'set start time of X axis
             Chart_temp.ChartAreas("Default").AxisX.Maximum = displayToDatetime.ToOADate()          'set End time of X axis
 
             Chart_temp.ChartAreas("Default").AxisY.Interval = displayTempInterval 'set temperature interval between each line
@@ -129,14 +129,14 @@ Partial Public Class MainForm
 
                             'history browsing is enabled
                             Dim hasData As Boolean = False      'default no data in the record
-                            For devSequeseNo = 0 To devCount - 1        'read each devices
+                            For devSequenceNo = 0 To devCount - 1        'read each devices
                                 ' Must run before the points loop below. Points go into
                                 ' history_temp_series_list(historyDevCount - 1), so this call must
                                 ' leave this device's series as that entry.
-                                AddHistoryDev(dtDevices.Rows(devSequeseNo)(0)) 'add corresponding control for the history curve setting 
+                                AddHistoryDev(dtDevices.Rows(devSequenceNo)(0)) 'add corresponding control for the history curve setting 
 
                                 'select the history data from the record for this device
-                                sqlCmd = "SELECT * FROM [" & Replace(CStr(dtDevices.Rows(devSequeseNo)(0)), "]", "]]") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]" 'Read Data from access devices table
+                                sqlCmd = "SELECT * FROM [" & Replace(CStr(dtDevices.Rows(devSequenceNo)(0)), "]", "]]") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]" 'Read Data from access devices table
 
 
                                 ' The table name has ] escaped as ]] and the dates sit in #...#
@@ -172,20 +172,20 @@ Partial Public Class MainForm
                             ToolStripButton_history_curve.Text = "Return Current"
 
                             Panel_curve_now.Visible = True          'Set current curve panel visibel
-                            Panel_cureve_history.Visible = True     'Set history curve panel visible
+                            Panel_curve_history.Visible = True     'Set history curve panel visible
                             ' Saved so that returning to the live view can restore the track bars.
                             displayXValue = TrackBar_scan_interval.Value 'save current X interval
                             displayYValue = TrackBar_temp.Value          'save current Y value
                             ' Only the start time is kept in a field; the end time is held in a
                             ' local variable.
-                            displayHistoryFormDatetime = Dialog_history_curve.fromDateTime           'save the start time of history curve
+                            displayHistoryFromDatetime = Dialog_history_curve.fromDateTime           'save the start time of history curve
                             Dim displayHistoryToDatetime As DateTime = Dialog_history_curve.toDateTime           'Save the end time of history curve 
                             ' The pickers hold only the date, and hour and minute go to the text
                             ' boxes, so the seconds of the range are not shown.
-                            DateTimePicker_from.Value = displayHistoryFormDatetime.Date             'Set start time controls with date
+                            DateTimePicker_from.Value = displayHistoryFromDatetime.Date             'Set start time controls with date
                             DateTimePicker_to.Value = displayHistoryToDatetime.Date               'set end time control with date
-                            TextBox_hour_from.Text = displayHistoryFormDatetime.Hour.ToString()     'Set start time controls with hour
-                            TextBox_minute_from.Text = displayHistoryFormDatetime.Minute.ToString()   'Set start time controls with minute
+                            TextBox_hour_from.Text = displayHistoryFromDatetime.Hour.ToString()     'Set start time controls with hour
+                            TextBox_minute_from.Text = displayHistoryFromDatetime.Minute.ToString()   'Set start time controls with minute
 
                             TextBox_hour_to.Text = displayHistoryToDatetime.Hour.ToString()         'Set end time controls with hour
                             TextBox_minute_to.Text = displayHistoryToDatetime.Minute.ToString()      'Set end time controls with minute
@@ -194,7 +194,7 @@ Partial Public Class MainForm
                             TextBox_curve_low_limit.Text = Dialog_history_curve.lowTempLimit.ToString()   'Set temperature lower limit in temperature controls
                             Button_refresh_curve.Text = "Refresh"                                 'Set current buttion name as "Refresh"
                             'set the interval based on the timespan between start time and end time , display 8 points on X axis
-                            Dim historySpan As TimeSpan = displayHistoryToDatetime - displayHistoryFormDatetime
+                            Dim historySpan As TimeSpan = displayHistoryToDatetime - displayHistoryFromDatetime
                             ' The X axis is cut into about 8 labelled steps, using the largest
                             ' unit that still gives at least 8 of them. \ is integer division, so
                             ' 20 days gives 2-day steps and the remainder is dropped.
@@ -220,7 +220,7 @@ Partial Public Class MainForm
                                 Chart_temp.ChartAreas("Default").AxisX.Interval = 1
                             End If
 
-                            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFormDatetime.ToOADate() 'set start time of X axis
+                            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFromDatetime.ToOADate() 'set start time of X axis
                             Chart_temp.ChartAreas("Default").AxisX.Maximum = displayHistoryToDatetime.ToOADate()          'set End time of X axis
 
                             ' Steps of (high - low) \ 5 give six gridlines when the range divides
@@ -271,7 +271,7 @@ Partial Public Class MainForm
                             ' Unlike the all-devices path, this path leaves Panel_dev,
                             ' Panel_history and the history_* lists as they were.
                             Panel_curve_now.Visible = True          'Set current curve panel visible
-                            Panel_cureve_history.Visible = True     'Set history curve panel visible
+                            Panel_curve_history.Visible = True     'Set history curve panel visible
                             displayXValue = TrackBar_scan_interval.Value 'save current X interval
                             displayYValue = TrackBar_temp.Value          'save current Y value
 
@@ -294,12 +294,12 @@ Partial Public Class MainForm
                                 tempChartSeries.Points.AddXY(dtHistoryTemperature.Rows(tempCount)(0).ToOADate(), dtHistoryTemperature.Rows(tempCount)(1))
                             Next
 
-                            displayHistoryFormDatetime = Dialog_history_curve.fromDateTime           'save the start time of history curve
+                            displayHistoryFromDatetime = Dialog_history_curve.fromDateTime           'save the start time of history curve
                             Dim displayHistoryToDatetime As DateTime = Dialog_history_curve.toDateTime           'Save the end time of history curve 
-                            DateTimePicker_from.Value = displayHistoryFormDatetime.Date             'Set start time controls with date
+                            DateTimePicker_from.Value = displayHistoryFromDatetime.Date             'Set start time controls with date
                             DateTimePicker_to.Value = displayHistoryToDatetime.Date               'set end time control with date
-                            TextBox_hour_from.Text = displayHistoryFormDatetime.Hour.ToString()     'Set start time controls with hour
-                            TextBox_minute_from.Text = displayHistoryFormDatetime.Minute.ToString()   'Set start time controls with minute
+                            TextBox_hour_from.Text = displayHistoryFromDatetime.Hour.ToString()     'Set start time controls with hour
+                            TextBox_minute_from.Text = displayHistoryFromDatetime.Minute.ToString()   'Set start time controls with minute
 
                             TextBox_hour_to.Text = displayHistoryToDatetime.Hour.ToString()         'Set end time controls with hour
                             TextBox_minute_to.Text = displayHistoryToDatetime.Minute.ToString()      'Set end time controls with minute
@@ -309,7 +309,7 @@ Partial Public Class MainForm
                             Button_refresh_curve.Text = "Refresh"                                 'Set current buttion name as "Refresh"
 
                             'set the interval based on the timespan between start time and end time , display 8 points on X axis
-                            Dim historySpan As TimeSpan = displayHistoryToDatetime - displayHistoryFormDatetime
+                            Dim historySpan As TimeSpan = displayHistoryToDatetime - displayHistoryFromDatetime
                             If (historySpan.Days >= 8) Then    'if the day interval is biger than 8
                                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd" 'display MM/DD on X axis
                                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Days    'Set the X axis unit as "days"
@@ -332,7 +332,7 @@ Partial Public Class MainForm
                                 Chart_temp.ChartAreas("Default").AxisX.Interval = 1
                             End If
 
-                            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFormDatetime.ToOADate() 'set start time of X axis
+                            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFromDatetime.ToOADate() 'set start time of X axis
                             Chart_temp.ChartAreas("Default").AxisX.Maximum = displayHistoryToDatetime.ToOADate()          'set End time of X axis
 
                             If (Dialog_history_curve.highTempLimit - Dialog_history_curve.lowTempLimit > 5) Then    'if the temp interval is biger than 5

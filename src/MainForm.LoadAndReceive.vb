@@ -36,10 +36,10 @@ Partial Public Class MainForm
         Chart_temp.ChartAreas("Default").AxisX.IsMarginVisible = True
         Chart_temp.ChartAreas("Default").AxisX.IntervalAutoMode = IntervalAutoMode.FixedCount
 
-        ' The X axis spans 8 minutes from displayFormDatetime in OLE Automation date units, with a
+        ' The X axis spans 8 minutes from displayFromDatetime in OLE Automation date units, with a
         ' label every minute.
-        displayToDatetime = displayFormDatetime.AddMinutes(8)
-        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate
+        displayToDatetime = displayFromDatetime.AddMinutes(8)
+        Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate
         Chart_temp.ChartAreas("Default").AxisX.Maximum = displayToDatetime.ToOADate
 
         Chart_temp.ChartAreas("Default").AxisY.Interval = displayTempInterval
@@ -121,7 +121,7 @@ Partial Public Class MainForm
 
         AddHandler comm.DataReceived, AddressOf comm_DataReceived
         AddHandler TreeView_dev.DoubleClick, AddressOf treeview_DoubleClicked
-        AddHandler TextBox_freeze_temperatrue.TextChanged, AddressOf param_text_changed
+        AddHandler TextBox_freeze_temperature.TextChanged, AddressOf param_text_changed
         AddHandler TextBox_freeze_sensitivity.TextChanged, AddressOf param_text_changed
         AddHandler TextBox_heat_temperature.TextChanged, AddressOf param_text_changed
         AddHandler TextBox_heat_sensitivity.TextChanged, AddressOf param_text_changed
@@ -183,7 +183,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Public Function GetComboxIndex_invoke(ByVal combo As ComboBox) As Integer
+    Public Function GetComboBoxIndex_invoke(ByVal combo As ComboBox) As Integer
         Return combo.SelectedIndex()
     End Function
 
@@ -344,9 +344,9 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Public Sub setStatusTrip(ByVal value As String)
+    Public Sub setStatusStrip(ByVal value As String)
         If StatusStrip1.InvokeRequired Then
-            Dim d As New SetTripText(AddressOf setStatusTrip)
+            Dim d As New SetStatusStripText(AddressOf setStatusStrip)
             Me.Invoke(d, New Object() {value})
         Else
             ToolStripStatusLabel1.Text = value

@@ -66,7 +66,7 @@ Partial Public Class MainForm
 
             Exit Sub
         End If
-        setStatusTrip("reading the parameters...")
+        setStatusStrip("reading the parameters...")
         With tSendCtl
             ' status 0 means no request is in flight. Setting it to 1 here makes getParam and
             ' writeDevAddr defer through delayOperation, and makes getAlarm send nothing, until
@@ -241,7 +241,7 @@ Partial Public Class MainForm
 
 #Region "Button"
 
-    Private Sub Button_get_param_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_read.Click
+    Private Sub Button_read_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_read.Click
         getParam()
     End Sub
 
@@ -530,7 +530,7 @@ Partial Public Class MainForm
 
     Private Sub ToolStripMenuItem_scan_time_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_scan_time.Click
         If CurveDisplayDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            scanFormDatetime = CurveDisplayDialog.fromDateTime
+            scanFromDatetime = CurveDisplayDialog.fromDateTime
             scanToDatetime = CurveDisplayDialog.toDateTime
             Dim iniFile As String = Application.StartupPath + "\Settings.ini"
             ScanAllTime = CurveDisplayDialog.RadioButton_curve_display_now.Checked
@@ -544,7 +544,7 @@ Partial Public Class MainForm
 
                 WriteINI("Settings", "ScanAllTime", False, iniFile)
 
-                WriteINI("Settings", "scanFromTime", scanFormDatetime.ToString("yyyy-MM-dd HH:mm:ss"), iniFile)
+                WriteINI("Settings", "scanFromTime", scanFromDatetime.ToString("yyyy-MM-dd HH:mm:ss"), iniFile)
 
                 WriteINI("Settings", "scanToTime", scanToDatetime.ToString("yyyy-MM-dd HH:mm:ss"), iniFile)
             End If
@@ -556,7 +556,7 @@ Partial Public Class MainForm
             Chart_temp.ChartAreas("Default").AxisY.Minimum = displayFromTemp
             Chart_temp.ChartAreas("Default").AxisY.Maximum = displayToTemp
 
-            setStatusTrip("set success!")
+            setStatusStrip("set success!")
         End If
     End Sub
     Private Sub ToolStripMenuItem_scan_speed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_scan_speed.Click
@@ -570,28 +570,28 @@ Partial Public Class MainForm
                 currentIntervalType = DateTimeIntervalType.Days
                 WriteINI("Settings", "scan_speed_type", "day", iniFile)
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Days
-                ' The X axis spans eight intervals from displayFormDatetime, e.g. interval 5 in
+                ' The X axis spans eight intervals from displayFromDatetime, e.g. interval 5 in
                 ' minutes gives 40 minutes.
-                toDateTime = displayFormDatetime.AddDays(8 * intervalNum)
+                toDateTime = displayFromDatetime.AddDays(8 * intervalNum)
             ElseIf ScanSpeedDialog.RadioButton_scan_interval_hour.Checked Then
                 currentIntervalType = DateTimeIntervalType.Hours
                 WriteINI("Settings", "scan_speed_type", "hour", iniFile)
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Hours
-                toDateTime = displayFormDatetime.AddHours(8 * intervalNum)
+                toDateTime = displayFromDatetime.AddHours(8 * intervalNum)
             ElseIf ScanSpeedDialog.RadioButton_scan_interval_minute.Checked Then
                 currentIntervalType = DateTimeIntervalType.Minutes
                 WriteINI("Settings", "scan_speed_type", "minute", iniFile)
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Minutes
-                toDateTime = displayFormDatetime.AddMinutes(8 * intervalNum)
+                toDateTime = displayFromDatetime.AddMinutes(8 * intervalNum)
             Else
                 currentIntervalType = DateTimeIntervalType.Seconds
                 WriteINI("Settings", "scan_speed_type", "second", iniFile)
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds
-                toDateTime = displayFormDatetime.AddSeconds(8 * intervalNum)
+                toDateTime = displayFromDatetime.AddSeconds(8 * intervalNum)
             End If
             displayToDatetime = toDateTime
             ' Chart DateTime axes take OLE Automation date values, hence ToOADate.
-            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate
+            Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate
             Chart_temp.ChartAreas("Default").AxisX.Maximum = toDateTime.ToOADate
             Chart_temp.ChartAreas("Default").AxisX.Interval = intervalNum
         End If
@@ -601,7 +601,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub ToolStripButton_curve_display_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton_curve_display.Click
         If CurveDisplayDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            scanFormDatetime = CurveDisplayDialog.fromDateTime
+            scanFromDatetime = CurveDisplayDialog.fromDateTime
             scanToDatetime = CurveDisplayDialog.toDateTime
             Dim iniFile As String = Application.StartupPath + "\Settings.ini"
             ScanAllTime = CurveDisplayDialog.RadioButton_curve_display_now.Checked
@@ -613,7 +613,7 @@ Partial Public Class MainForm
 
                 WriteINI("Settings", "ScanAllTime", False, iniFile)
 
-                WriteINI("Settings", "scanFromTime", scanFormDatetime.ToString("yyyy-MM-dd HH:mm:ss"), iniFile)
+                WriteINI("Settings", "scanFromTime", scanFromDatetime.ToString("yyyy-MM-dd HH:mm:ss"), iniFile)
 
                 WriteINI("Settings", "scanToTime", scanToDatetime.ToString("yyyy-MM-dd HH:mm:ss"), iniFile)
             End If
@@ -623,7 +623,7 @@ Partial Public Class MainForm
             Chart_temp.ChartAreas("Default").AxisY.Minimum = displayFromTemp
             Chart_temp.ChartAreas("Default").AxisY.Maximum = displayToTemp
 
-            setStatusTrip("set success!")
+            setStatusStrip("set success!")
         End If
     End Sub
 
@@ -632,7 +632,7 @@ Partial Public Class MainForm
 #Region "Password"
     Private Sub ToolStripMenuItem_password_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_password.Click
         If ChangePasswordDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            setStatusTrip("password changed sucess!")
+            setStatusStrip("password changed sucess!")
         End If
     End Sub
 #End Region

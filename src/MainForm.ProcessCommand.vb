@@ -36,14 +36,14 @@ Partial Public Class MainForm
             c.u8_1 = (ascToByte(tRevCtl.data(tRevCtl.end_count - 5)) << 4) + ascToByte(tRevCtl.data(tRevCtl.end_count - 4))
             c.u8_0 = (ascToByte(tRevCtl.data(tRevCtl.end_count - 3)) << 4) + ascToByte(tRevCtl.data(tRevCtl.end_count - 2))
             If checksum <> c.value Then
-                setStatusTrip("checksum:" + checksum.ToString("X4") + " checksum_data:" + c.value.ToString("X4"))
+                setStatusStrip("checksum:" + checksum.ToString("X4") + " checksum_data:" + c.value.ToString("X4"))
                 ' A checksum mismatch drops the whole frame. Both values are shown in hex for
                 ' comparison.
                 com_read_init()
                 Exit Sub
             End If
         Catch ex As Exception 'end of frame error
-            setStatusTrip(ex.Message)
+            setStatusStrip(ex.Message)
             com_read_init()
             Exit Sub
         End Try
@@ -64,7 +64,7 @@ Partial Public Class MainForm
         ' The byte before end_count must equal OFFSET_DATA. Otherwise nothing in the frame is
         ' acted on.
         If tRevCtl.data(tRevCtl.end_count - 1) <> OFFSET_DATA Then
-            setStatusTrip("End Flag Error:" + tRevCtl.data(tRevCtl.count - 1).ToString("X2"))
+            setStatusStrip("End Flag Error:" + tRevCtl.data(tRevCtl.count - 1).ToString("X2"))
             com_read_init()
             Exit Sub
         End If
@@ -90,10 +90,10 @@ Partial Public Class MainForm
                 Else
                     If is_dev_open(selectedSceneIndex) Then
                         is_dev_open(selectedSceneIndex) = False
-                        setStatusTrip("Close Sucessful!")
+                        setStatusStrip("Close Sucessful!")
                     Else
                         is_dev_open(selectedSceneIndex) = True
-                        setStatusTrip("Open Sucessfun!")
+                        setStatusStrip("Open Sucessfun!")
                     End If
                     com_send_init()
                     If is_dev_simulating(selectedSceneIndex) Then
@@ -104,7 +104,7 @@ Partial Public Class MainForm
                 ' 36 is the only accepted frame length for this reply. Any other length is
                 ' reported and dropped before decoding.
                 If tRevCtl.end_count <> 36 Then 'data len error
-                    setStatusTrip("get data: data length error count=" + tRevCtl.count.ToString())
+                    setStatusStrip("get data: data length error count=" + tRevCtl.count.ToString())
                     com_read_init()
                     Exit Sub
                 End If
@@ -193,7 +193,7 @@ Partial Public Class MainForm
 
                     End Try
                     'insert into database
-                    If (ScanAllTime Or datet > scanFormDatetime And datet < scanToDatetime) AndAlso DBConnected Then
+                    If (ScanAllTime Or datet > scanFromDatetime And datet < scanToDatetime) AndAlso DBConnected Then
                         Dim builder As New System.Text.StringBuilder
                         ' The device name becomes a bracketed table name. Doubling "]" keeps a
                         ' name like "A]B" inside the brackets as [A]]B].
@@ -216,7 +216,7 @@ Partial Public Class MainForm
                         Try
                             insertCommand.ExecuteNonQuery()
                         Catch ex As Exception
-                            setStatusTrip("save data fail!")
+                            setStatusStrip("save data fail!")
                         End Try
                     End If
                 End If
@@ -233,13 +233,13 @@ Partial Public Class MainForm
             ElseIf tSendCtl.param = 73 Then 'set param
                 com_read_init()
                 setButtonText(Button_set_param, "Set")
-                setStatusTrip("params set sucessful!")
+                setStatusStrip("params set sucessful!")
                 setButtonEnable(Button_set_param, True)
                 com_send_init()
             ElseIf tSendCtl.param = 128 Then 'set address
                 com_read_init()
                 DevAddrChanged = True
-                setStatusTrip("write address sucessful!")
+                setStatusStrip("write address sucessful!")
                 com_send_init()
             ElseIf tSendCtl.param = 129 Then 'set device open or close
 
@@ -271,7 +271,7 @@ Partial Public Class MainForm
                     SetFakeTemp = False
                     setButtonText(Button_set_fake_temp, "Set")
                     setButtonEnable(Button_set_fake_temp, True)
-                    setStatusTrip("set simulation temperature sucessful!")
+                    setStatusStrip("set simulation temperature sucessful!")
                     com_send_init()
                 Else
 
@@ -280,10 +280,10 @@ Partial Public Class MainForm
                     setButtonText(Button_set_fake_temp, "Set")
                     If is_dev_simulating(selectedSceneIndex) Then
                         is_dev_simulating(selectedSceneIndex) = False
-                        setStatusTrip("Stop Simulation!")
+                        setStatusStrip("Stop Simulation!")
                     Else
                         is_dev_simulating(selectedSceneIndex) = True
-                        setStatusTrip("Start Simulation!")
+                        setStatusStrip("Start Simulation!")
                         ' A newly started simulation shows a countdown from 29:59.
                         setText(TextBox_simulate_rest_minute, 29)
                         setText(TextBox_simulate_rest_second, 59)
@@ -294,7 +294,7 @@ Partial Public Class MainForm
             ElseIf tSendCtl.param = 71 Then 'get param
                 ' Only 48-byte frames are accepted for parameters.
                 If tRevCtl.end_count <> 48 Then 'data len error
-                    setStatusTrip("get param:data length error count=" + tRevCtl.count.ToString())
+                    setStatusStrip("get param:data length error count=" + tRevCtl.count.ToString())
                     com_read_init()
                     Exit Sub
                 End If
@@ -311,9 +311,9 @@ Partial Public Class MainForm
 
                 Dim mode As Byte = params.mode
                 Dim freeze_temp As UInt16 = params.freeze_temp
-                Dim freeze_sensitity As UInt16 = params.freeze_sensity
+                Dim freeze_sensitivity As UInt16 = params.freeze_sensitivity
                 Dim heat_temp As UInt16 = params.heat_temp
-                Dim heat_sensitity As UInt16 = params.heat_sensity
+                Dim heat_sensitivity As UInt16 = params.heat_sensitivity
                 Dim fan_work_time As Byte = params.fan_work_time
                 Dim fan_work_interval As Byte = params.fan_work_interval
                 Dim high_temp_alarm As Byte = params.high_temp_alarm
@@ -382,12 +382,12 @@ Partial Public Class MainForm
                 freeze_temp = freeze_temp And &HFF7F
                 freeze_temp = (((freeze_temp >> 8) And &HFF) Or ((freeze_temp << 8) And &HFF00))
                 real_freeze_temp = (freeze_temp) / 10.0
-                setText(TextBox_freeze_temperatrue, If(freezet_high = True, "-", "") + real_freeze_temp.ToString("f1"))
+                setText(TextBox_freeze_temperature, If(freezet_high = True, "-", "") + real_freeze_temp.ToString("f1"))
                 ' Sensitivities carry no sign flag; only the bytes are swapped. They are in
                 ' tenths: &H0500 becomes 5 and shows as 0.5.
-                freeze_sensitity = (((freeze_sensitity >> 8) And &HFF) Or ((freeze_sensitity << 8) And &HFF00))
-                Dim real_freeze_sensitity As Single = (freeze_sensitity) / 10.0
-                setText(TextBox_freeze_sensitivity, real_freeze_sensitity.ToString("f1"))
+                freeze_sensitivity = (((freeze_sensitivity >> 8) And &HFF) Or ((freeze_sensitivity << 8) And &HFF00))
+                Dim real_freeze_sensitivity As Single = (freeze_sensitivity) / 10.0
+                setText(TextBox_freeze_sensitivity, real_freeze_sensitivity.ToString("f1"))
 
                 If (heat_temp And &H80) <> 0 Then
                     heatt_high = True
@@ -399,9 +399,9 @@ Partial Public Class MainForm
                 real_heat_temp = (heat_temp) / 10.0
                 setText(TextBox_heat_temperature, If(heatt_high = True, "-", "") + real_heat_temp.ToString("f1"))
 
-                heat_sensitity = (((heat_sensitity >> 8) And &HFF) Or ((heat_sensitity << 8) And &HFF00))
-                Dim real_heat_sensitity As Single = (heat_sensitity) / 10.0
-                setText(TextBox_heat_sensitivity, real_heat_sensitity.ToString("f1"))
+                heat_sensitivity = (((heat_sensitivity >> 8) And &HFF) Or ((heat_sensitivity << 8) And &HFF00))
+                Dim real_heat_sensitivity As Single = (heat_sensitivity) / 10.0
+                setText(TextBox_heat_sensitivity, real_heat_sensitivity.ToString("f1"))
                 setText(TextBox_fan_work_time, fan_work_time.ToString())
                 setText(TextBox_fan_work_interval, fan_work_interval.ToString())
 
@@ -431,14 +431,14 @@ Partial Public Class MainForm
 
                 com_read_init()
                 setButtonText(Button_set_param, "Set")
-                setStatusTrip("Read Params Sucessful!")
+                setStatusStrip("Read Params Sucessful!")
                 setButtonEnable(Button_read, True)
                 com_send_init()
             ElseIf tSendCtl.param = 68 Then
 
                 ' Only 24-byte frames are accepted for alarms.
                 If tRevCtl.end_count <> 24 Then 'data len error
-                    setStatusTrip("get alarm:data length error count=" + tRevCtl.count.ToString())
+                    setStatusStrip("get alarm:data length error count=" + tRevCtl.count.ToString())
                     com_read_init()
                     Exit Sub
                 End If
@@ -540,37 +540,37 @@ Partial Public Class MainForm
                         alarm_extfan_stop = False
                     End If
                     If (alarm_control1 And &H40) <> 0 Then
-                        If alarm_qinfan_stop = False Then
-                            alarm_qinfan_stop_changed = True
+                        If alarm_hydrogen_fan_stop = False Then
+                            alarm_hydrogen_fan_stop_changed = True
                         End If
-                        alarm_qinfan_stop = True
+                        alarm_hydrogen_fan_stop = True
                     Else
-                        If alarm_qinfan_stop = True Then
-                            alarm_qinfan_stop_changed = True
+                        If alarm_hydrogen_fan_stop = True Then
+                            alarm_hydrogen_fan_stop_changed = True
                         End If
-                        alarm_qinfan_stop = False
+                        alarm_hydrogen_fan_stop = False
                     End If
                     If (alarm_control2 And &H1) <> 0 Then
-                        If alarm_controler_open = False Then
-                            alarm_controler_open_changed = True
+                        If alarm_controller_open = False Then
+                            alarm_controller_open_changed = True
                         End If
-                        alarm_controler_open = True
+                        alarm_controller_open = True
                     Else
-                        If alarm_controler_open = True Then
-                            alarm_controler_open_changed = True
+                        If alarm_controller_open = True Then
+                            alarm_controller_open_changed = True
                         End If
-                        alarm_controler_open = False
+                        alarm_controller_open = False
                     End If
                     If (alarm_control2 And &H2) <> 0 Then
-                        If alarm_controler_short = False Then
-                            alarm_controler_short_changed = True
+                        If alarm_controller_short = False Then
+                            alarm_controller_short_changed = True
                         End If
-                        alarm_controler_short = True
+                        alarm_controller_short = True
                     Else
-                        If alarm_controler_short = True Then
-                            alarm_controler_short_changed = True
+                        If alarm_controller_short = True Then
+                            alarm_controller_short_changed = True
                         End If
-                        alarm_controler_short = False
+                        alarm_controller_short = False
                     End If
 
                     If (alarm_control2 And &H4) <> 0 Then
@@ -776,7 +776,7 @@ Partial Public Class MainForm
 
                 If currentScanAddr = dev_addr_list(currentScanIndex) Then
                     Dim alarm_time As DateTime = DateTime.Now
-                    If (ScanAllTime Or alarm_time > scanFormDatetime And alarm_time < scanToDatetime) AndAlso DBConnected Then
+                    If (ScanAllTime Or alarm_time > scanFromDatetime And alarm_time < scanToDatetime) AndAlso DBConnected Then
                         Dim builder As New System.Text.StringBuilder
                         builder.Append("INSERT INTO [alarm]([Date_time],[Device],[Alarm]) ")
                         builder.Append(" VALUES(?,?,?)")
@@ -961,21 +961,21 @@ Partial Public Class MainForm
             ' is retried here.
             Select Case result
                 Case 1
-                    setStatusTrip("Error:RESULT_FAIL_VER")
+                    setStatusStrip("Error:RESULT_FAIL_VER")
                 Case 2
-                    setStatusTrip("Error:RESULT_FAIL_CHKSUM")
+                    setStatusStrip("Error:RESULT_FAIL_CHKSUM")
                 Case 3
-                    setStatusTrip("Error:RESULT_FAIL_LCHKSUM")
+                    setStatusStrip("Error:RESULT_FAIL_LCHKSUM")
                 Case 4
-                    setStatusTrip("Error:RESULT_FAIL_COMMAND")
+                    setStatusStrip("Error:RESULT_FAIL_COMMAND")
                 Case 5
-                    setStatusTrip("Error:RESULT_FAIL_FORMAT")
+                    setStatusStrip("Error:RESULT_FAIL_FORMAT")
                 Case 6
-                    setStatusTrip("Error:RESULT_FAIL_DATA")
+                    setStatusStrip("Error:RESULT_FAIL_DATA")
                 Case 128
-                    setStatusTrip("Error:RESULT_FAIL_OTHER")
+                    setStatusStrip("Error:RESULT_FAIL_OTHER")
                 Case Else
-                    setStatusTrip("Error:" + result.ToString("X2"))
+                    setStatusStrip("Error:" + result.ToString("X2"))
             End Select
 
         End If

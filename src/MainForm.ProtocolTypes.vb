@@ -55,14 +55,14 @@ Partial Public Class MainForm
         <System.Runtime.InteropServices.FieldOffset(1)> _
         Public freeze_temp As UInt16 '[  0: 50]
         <System.Runtime.InteropServices.FieldOffset(3)> _
-        Public freeze_sensity As UInt16 '[  1: 10]
+        Public freeze_sensitivity As UInt16 '[  1: 10]
         ''' <summary>
         ''' The upper bound 500 needs two bytes, since a byte holds at most 255.
         ''' </summary>
         <System.Runtime.InteropServices.FieldOffset(5)> _
         Public heat_temp As UInt16 ' [250:500]
         <System.Runtime.InteropServices.FieldOffset(7)> _
-        Public heat_sensity As UInt16 ' [  1: 10]
+        Public heat_sensitivity As UInt16 ' [  1: 10]
         <System.Runtime.InteropServices.FieldOffset(9)> _
         Public fan_work_time As Byte ' [  5: 30]
         <System.Runtime.InteropServices.FieldOffset(10)> _
@@ -141,7 +141,7 @@ Partial Public Class MainForm
     Public Delegate Sub SetButton(ByVal button As Button, ByVal value As String)
     Public Delegate Sub SetPicAlarm(ByVal pic As PictureBox, ByVal enable As Boolean)
     Public Delegate Sub SetButtonEnabled(ByVal button As Button, ByVal enable As Boolean)
-    Public Delegate Sub SetTripText(ByVal value As String)
+    Public Delegate Sub SetStatusStripText(ByVal value As String)
     Public Delegate Sub SetAlarmText(ByVal index As Integer, ByVal devName As String, ByVal time As String, ByVal text As String)
     Public Delegate Sub SetTempValue(ByVal index As Integer, ByVal value As String)
     Public Delegate Sub SetChartTemp(ByVal time As Double, ByVal value As Single)
@@ -153,7 +153,7 @@ Partial Public Class MainForm
 
 #Region "quest package"
 
-    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> Structure Union_COM_COM_SEND_CONTROL
+    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> Structure Union_COM_SEND_CONTROL
         Public control As COM_SEND_CONTROL
         Public data As Byte()
     End Structure

@@ -12,7 +12,7 @@ Partial Public Class MainForm
         ' Cooling, heating and combined modes show all fields and enable only the set points they
         ' use.
         If RadioButton_freeze.Checked Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = False
             TextBox_heat_sensitivity.Enabled = False
@@ -20,13 +20,13 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_heat.Checked Then
-            TextBox_freeze_temperatrue.Enabled = False
+            TextBox_freeze_temperature.Enabled = False
             TextBox_freeze_sensitivity.Enabled = False
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
@@ -34,13 +34,13 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_heatandcool.Checked Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Enabled = True
             TextBox_heat_temperature.Enabled = True
             TextBox_heat_sensitivity.Enabled = True
@@ -48,18 +48,18 @@ Partial Public Class MainForm
             TextBox_freeze_sensitivity.Visible = True
             TextBox_heat_temperature.Visible = True
             TextBox_heat_sensitivity.Visible = True
-            Label_cool_sensity.Visible = True
-            Label_heat_sensity.Visible = True
+            Label_cool_sensitivity.Visible = True
+            Label_heat_sensitivity.Visible = True
             Label_heat_temp.Visible = True
 
             Label_cool_temp.Text = "Temperature(C):"
         ElseIf RadioButton_pid.Checked Then
-            TextBox_freeze_temperatrue.Enabled = True
+            TextBox_freeze_temperature.Enabled = True
             TextBox_freeze_sensitivity.Visible = False
             TextBox_heat_temperature.Visible = False
             TextBox_heat_sensitivity.Visible = False
-            Label_cool_sensity.Visible = False
-            Label_heat_sensity.Visible = False
+            Label_cool_sensitivity.Visible = False
+            Label_heat_sensitivity.Visible = False
             Label_heat_temp.Visible = False
 
             Label_cool_temp.Text = "Temperature:"
@@ -83,9 +83,9 @@ Partial Public Class MainForm
         ' In history mode the window starts from the history start time; otherwise it starts from
         ' the live start time.
         If Me.IsDisplayHistoryCurve Then
-            fromDateTime = Me.displayHistoryFormDatetime
+            fromDateTime = Me.displayHistoryFromDatetime
         Else
-            fromDateTime = Me.displayFormDatetime
+            fromDateTime = Me.displayFromDatetime
         End If
         Dim toDateTime As Date
         ' Each position picks a step, and the visible window is always eight steps wide. For
@@ -476,7 +476,7 @@ Partial Public Class MainForm
                 ' buttons are rolled back.
                 If Me.CloseAllDev Then
                     Me.is_dev_open(closeDevIndex) = False
-                    setStatusTrip("Device " + control_dev_list(closeDevIndex).Text + " close fail!")
+                    setStatusStrip("Device " + control_dev_list(closeDevIndex).Text + " close fail!")
                 ElseIf Me.CheckDevConnect Then
                     Me.CheckDevConnect = False
                     setAlarmEvent(checkDevIndex, control_dev_list(checkDevIndex).Text, Date.Now.ToString("yyyy/MM/dd HH:mm:ss"), "Communication error, please reconnect!")
@@ -501,10 +501,10 @@ Partial Public Class MainForm
                 com_send_init()
                 If Me.CloseAllDev Then
                     Me.is_dev_simulating(closeDevIndex) = False
-                    setStatusTrip("Device " + control_dev_list(closeDevIndex).Text + "stop simulation fail!")
+                    setStatusStrip("Device " + control_dev_list(closeDevIndex).Text + "stop simulation fail!")
                 ElseIf Me.AutoStopSimulation Then
                     Me.AutoStopSimulation = False
-                    setStatusTrip("Device " + control_dev_list(autostopSimulateIndex).Text + "stop simulation fail!")
+                    setStatusStrip("Device " + control_dev_list(autostopSimulateIndex).Text + "stop simulation fail!")
                 ElseIf Me.SetFakeTemp Then
                     Me.SetFakeTemp = False
                     setButtonEnable(Me.Button_set_fake_temp, True)
@@ -519,10 +519,10 @@ Partial Public Class MainForm
 
                 Else
                     If Me.is_dev_simulating(selectedSceneIndex) Then
-                        setStatusTrip("stop fail!")
+                        setStatusStrip("stop fail!")
                         MessageBox.Show("stop fail!")
                     Else
-                        setStatusTrip("simulate fail!")
+                        setStatusStrip("simulate fail!")
                         MessageBox.Show("simulate fail!")
                     End If
 
@@ -645,18 +645,18 @@ Partial Public Class MainForm
 
             ElseIf tSendCtl.param = 71 Then
                 com_send_init()
-                setStatusTrip("get parameters fail!")
+                setStatusStrip("get parameters fail!")
                 setButtonEnable(Me.Button_read, True)
                 MessageBox.Show("get parameters fail!")
             ElseIf tSendCtl.param = 73 Then
                 com_send_init()
 
-                setStatusTrip("set parameters fail!")
+                setStatusStrip("set parameters fail!")
                 setButtonEnable(Me.Button_set_param, True)
                 MessageBox.Show("set parameters fail!")
             ElseIf tSendCtl.param = 128 Then
                 com_send_init()
-                setStatusTrip("write address fail!")
+                setStatusStrip("write address fail!")
                 MessageBox.Show("write address fail!")
             Else
                 com_send_init()

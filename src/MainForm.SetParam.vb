@@ -246,14 +246,14 @@ Partial Public Class MainForm
             Dim fan_work_time As Byte
             Dim fan_work_interval As Byte
 
-            Dim freeze_temp As String = TextBox_freeze_temperatrue.Text.Trim()
+            Dim freeze_temp As String = TextBox_freeze_temperature.Text.Trim()
             Dim heat_temp As String = TextBox_heat_temperature.Text.Trim()
 
             Dim freeze_sens As String = TextBox_freeze_sensitivity.Text.Trim()
             Dim heat_sens As String = TextBox_heat_sensitivity.Text.Trim()
 
             Dim work_time As String = TextBox_fan_work_time.Text.Trim()
-            Dim work_intervl As String = TextBox_fan_work_interval.Text.Trim()
+            Dim work_interval As String = TextBox_fan_work_interval.Text.Trim()
 
             Dim high_alarm As String = TextBox_high_temp_limit.Text.Trim()
             Dim low_alarm As String = TextBox_low_temp_limit.Text.Trim()
@@ -348,7 +348,7 @@ Partial Public Class MainForm
                 Dim freeze_sens_value As U16
                 freeze_sens_value.value = freeze_sensitivity * 10
                 freeze_sens_value.value = freeze_sens_value.value << 8 Or freeze_sens_value.value >> 8
-                param_data.freeze_sensity = freeze_sens_value.value
+                param_data.freeze_sensitivity = freeze_sens_value.value
             End If
             '==============================deal with the heating temperature
             Dim heat_temp_sym As Boolean
@@ -420,7 +420,7 @@ Partial Public Class MainForm
                 Dim heat_sens_value As U16
                 heat_sens_value.value = heat_sensitivity * 10
                 heat_sens_value.value = heat_sens_value.value << 8 Or heat_sens_value.value >> 8
-                param_data.heat_sensity = heat_sens_value.value
+                param_data.heat_sensitivity = heat_sens_value.value
             End If
             ' In mode 2 the cooling band's lower edge must sit more than 2 degrees above the
             ' heating band's upper edge. For example, C=30, Sc=5, H=15, Sh=5 gives 25 - 20 = 5,
@@ -458,19 +458,19 @@ Partial Public Class MainForm
                 param_data.fan_work_time = fan_work_time
             End If
             '==============================deal with the exhaustinf fan rotation interval
-            If work_intervl = "" Then
+            If work_interval = "" Then
                 MessageBox.Show("Please enter the exhausting fan rotation interval?", "Hint")
                 tSendCtl.status = COM_SEND_STATUS.IDLE
                 Button_set_param.Enabled = True
                 Exit Sub
             Else
-                If Not Byte.TryParse(work_intervl, 0) Then
+                If Not Byte.TryParse(work_interval, 0) Then
                     MessageBox.Show("Please correct the exhausting fan rotation interval?", "warning")
                     tSendCtl.status = COM_SEND_STATUS.IDLE
                     Button_set_param.Enabled = True
                     Exit Sub
                 End If
-                fan_work_interval = Byte.Parse(work_intervl)
+                fan_work_interval = Byte.Parse(work_interval)
 
                 ' The interval is in hours, 1 to 24. It is sent as a single byte.
                 If fan_work_interval > 24 Or fan_work_interval < 1 Then
@@ -553,10 +553,10 @@ Partial Public Class MainForm
 
             ' The first 15 bytes of the marshalled parameter block become 30 hex characters, two
             ' per byte, written from OFFSET_DATA onward.
-            Dim dataAsciList As List(Of Byte) = byteArrayToAscList(buffer, 15)
+            Dim dataAsciiList As List(Of Byte) = byteArrayToAscList(buffer, 15)
             i = 0
             While i <= 29
-                tSendCtl.data(OFFSET_DATA + i) = dataAsciList(i)
+                tSendCtl.data(OFFSET_DATA + i) = dataAsciiList(i)
                 i += 1
             End While
 
@@ -619,7 +619,7 @@ Partial Public Class MainForm
             tSendCtl.param = &H49 ' Expect command
 
 
-            setStatusTrip("setting the parameters...")
+            setStatusStrip("setting the parameters...")
             comm.Write(tSendCtl.data, 0, tSendCtl.count)
 
 
@@ -630,7 +630,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub Tab_Control_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Tab_ALL.SelectedIndexChanged
+    Private Sub Tab_ALL_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Tab_ALL.SelectedIndexChanged
 
         ' The print and curve buttons are shown on every tab except the first.
         If Me.Tab_ALL.SelectedIndex = 0 Then

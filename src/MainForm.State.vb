@@ -11,15 +11,15 @@ Partial Public Class MainForm
     ''是否以管理员登陆
     Private LoginAsAdmin As Boolean = False
     ''显示的开始时间
-    Dim displayHistoryFormDatetime As DateTime = DateTime.Now
+    Dim displayHistoryFromDatetime As DateTime = DateTime.Now
     ''曲线开始时间
-    Dim displayFormDatetime As DateTime = DateTime.Now
+    Dim displayFromDatetime As DateTime = DateTime.Now
     Dim displayFromTemp As Integer = 0
     Dim displayTempInterval As Integer = 10
     ''扫描所有时间
     Dim ScanAllTime As Boolean = True
     ''手动扫描时间
-    Dim scanFormDatetime As DateTime = DateTime.Now
+    Dim scanFromDatetime As DateTime = DateTime.Now
     ''' <summary>
     ''' Both ends read DateTime.Now when the form is created, so the default manual window runs one
     ''' year forward from then. For example, a form created at 10:00 gets a window ending at 10:00
@@ -67,9 +67,9 @@ Partial Public Class MainForm
     Dim alarm_intfan_stop As Boolean = False
     Dim alarm_extfan_speed As Boolean = False
     Dim alarm_extfan_stop As Boolean = False
-    Dim alarm_qinfan_stop As Boolean = False
-    Dim alarm_controler_open As Boolean = False
-    Dim alarm_controler_short As Boolean = False
+    Dim alarm_hydrogen_fan_stop As Boolean = False
+    Dim alarm_controller_open As Boolean = False
+    Dim alarm_controller_short As Boolean = False
     Dim alarm_intsensor_open As Boolean = False
     Dim alarm_intsensor_short As Boolean = False
     Dim alarm_extsensor_open As Boolean = False
@@ -90,9 +90,9 @@ Partial Public Class MainForm
     Dim alarm_intfan_stop_changed As Boolean = False
     Dim alarm_extfan_speed_changed As Boolean = False
     Dim alarm_extfan_stop_changed As Boolean = False
-    Dim alarm_qinfan_stop_changed As Boolean = False
-    Dim alarm_controler_open_changed As Boolean = False
-    Dim alarm_controler_short_changed As Boolean = False
+    Dim alarm_hydrogen_fan_stop_changed As Boolean = False
+    Dim alarm_controller_open_changed As Boolean = False
+    Dim alarm_controller_short_changed As Boolean = False
     Dim alarm_intsensor_open_changed As Boolean = False
     Dim alarm_intsensor_short_changed As Boolean = False
     Dim alarm_extsensor_open_changed As Boolean = False
@@ -176,7 +176,7 @@ Partial Public Class MainForm
     Dim alarmDevCount As Integer = 0
 
     ''设置combo选中
-    Dim getComboSelectedIndex As GetComboxIndex = AddressOf GetComboxIndex_invoke
+    Dim getComboSelectedIndex As GetComboBoxIndex = AddressOf GetComboBoxIndex_invoke
 
     ''设置警告时间
     Dim setAlarm As SetPicAlarm = AddressOf setPicAlarm_invoke

@@ -41,24 +41,24 @@ Partial Public Class MainForm
                         historySeries.Points.AddXY(recordDt.Rows(i).Item(0).ToOADate(), recordDt.Rows(i).Item(1))
                     Next i
 
-                    displayFormDatetime = Dialog_history_curve.fromDateTime
+                    displayFromDatetime = Dialog_history_curve.fromDateTime
 
                     Dim toDt As DateTime
                     If (currentIntervalType = DateTimeIntervalType.Seconds) Then
                         ' The visible window spans 8 intervals. For example, Minutes with
                         ' currentInterval = 5 shows 40 minutes from the start time.
-                        toDt = displayFormDatetime.AddSeconds(8 * currentInterval)
+                        toDt = displayFromDatetime.AddSeconds(8 * currentInterval)
                     ElseIf (currentIntervalType = DateTimeIntervalType.Minutes) Then
-                        toDt = displayFormDatetime.AddMinutes(8 * currentInterval)
+                        toDt = displayFromDatetime.AddMinutes(8 * currentInterval)
                     ElseIf (currentIntervalType = DateTimeIntervalType.Hours) Then
-                        toDt = displayFormDatetime.AddHours(8 * currentInterval)
+                        toDt = displayFromDatetime.AddHours(8 * currentInterval)
                     ElseIf (currentIntervalType = DateTimeIntervalType.Days) Then
-                        toDt = displayFormDatetime.AddDays(8 * currentInterval)
+                        toDt = displayFromDatetime.AddDays(8 * currentInterval)
                     Else
-                        toDt = displayFormDatetime.AddMinutes(8 * currentInterval)
+                        toDt = displayFromDatetime.AddMinutes(8 * currentInterval)
                     End If
 
-                    Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFormDatetime.ToOADate()
+                    Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                     Chart_temp.ChartAreas("Default").AxisX.Maximum = toDt.ToOADate()
 
                 Else
@@ -217,7 +217,7 @@ Partial Public Class MainForm
         TextBox_external_fan_speed.Text = ""
         TextBox_hardware_version.Text = ""
         TextBox_software_version.Text = ""
-        TextBox_freeze_temperatrue.Text = ""
+        TextBox_freeze_temperature.Text = ""
         TextBox_freeze_sensitivity.Text = ""
         TextBox_heat_temperature.Text = ""
         TextBox_heat_sensitivity.Text = ""
@@ -255,9 +255,9 @@ Partial Public Class MainForm
         alarm_intfan_stop = False
         alarm_extfan_speed = False
         alarm_extfan_stop = False
-        alarm_qinfan_stop = False
-        alarm_controler_open = False
-        alarm_controler_short = False
+        alarm_hydrogen_fan_stop = False
+        alarm_controller_open = False
+        alarm_controller_short = False
         alarm_intsensor_open = False
         alarm_intsensor_short = False
         alarm_extsensor_open = False
@@ -485,31 +485,31 @@ Partial Public Class MainForm
                 alarm_extfan_stop_changed = False
             End If
 
-            If (alarm_qinfan_stop_changed = True) Then
-                If (alarm_qinfan_stop = True) Then
+            If (alarm_hydrogen_fan_stop_changed = True) Then
+                If (alarm_hydrogen_fan_stop = True) Then
                     PictureBox_alarm_hydrogen_fan_stop.Image = redLamp
                 Else
                     PictureBox_alarm_hydrogen_fan_stop.Image = greenLamp
                 End If
-                alarm_qinfan_stop_changed = False
+                alarm_hydrogen_fan_stop_changed = False
             End If
 
-            If (alarm_controler_open_changed = True) Then
-                If (alarm_controler_open = True) Then
+            If (alarm_controller_open_changed = True) Then
+                If (alarm_controller_open = True) Then
                     PictureBox_alarm_control_open.Image = redLamp
                 Else
                     PictureBox_alarm_control_open.Image = greenLamp
                 End If
-                alarm_controler_open_changed = False
+                alarm_controller_open_changed = False
             End If
 
-            If (alarm_controler_short_changed = True) Then
-                If (alarm_controler_short = True) Then
+            If (alarm_controller_short_changed = True) Then
+                If (alarm_controller_short = True) Then
                     PictureBox_alarm_control_short.Image = redLamp
                 Else
                     PictureBox_alarm_control_short.Image = greenLamp
                 End If
-                alarm_controler_short_changed = False
+                alarm_controller_short_changed = False
             End If
 
             If (alarm_intsensor_open_changed = True) Then

@@ -16,7 +16,7 @@ Partial Public Class MainForm
     Private components As System.ComponentModel.IContainer
     Friend WithEvents RadioButton_heatandcool As System.Windows.Forms.RadioButton
     Friend WithEvents Label_heat_temp As System.Windows.Forms.Label
-    Friend WithEvents Label_heat_sensity As System.Windows.Forms.Label
+    Friend WithEvents Label_heat_sensitivity As System.Windows.Forms.Label
 
     Private DBConnection As OleDbConnection
     '不同用户控制功能的权限
@@ -127,7 +127,7 @@ Partial Public Class MainForm
     ''' This has the same value as OFFSET_LENGTH (9), but the two are declared separately, so
     ''' changing one does not change the other.
     ''' </summary>
-    Private Const COM_RCVCTL_LENGHT_INDEX As Integer = 9
+    Private Const COM_RCVCTL_LENGTH_INDEX As Integer = 9
     Private randomGenerator As System.Random
     Private pointIndex As Integer
     Private currentCommand As Byte                                      ' 保存发送的命令 

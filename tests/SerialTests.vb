@@ -149,7 +149,7 @@ Public Class SerialTests
     Public Sub SetSendsTheParametersAndRefusesOneOutOfItsRange()
         AsEngineer(Sub()
                        ReadParams()
-                       App.SetText(App.Main, "TextBox_freeze_temperatrue", "28")
+                       App.SetText(App.Main, "TextBox_freeze_temperature", "28")
                        App.Click("Button_set_param")
                        program.Sim.WaitLog(Function(l) l.StartsWith("rx ~21016149101E000118003280320064051828850000"), "the parameters")
                        App.WaitUntil(Function() TextOf("ToolStripStatusLabel1") = "params set sucessful!", "the reply")
@@ -170,7 +170,7 @@ Public Class SerialTests
                        App.Click("ToolStripMenuItem_factory")
                        Dim dialog = App.WaitForm("FactorySettingDialog")
                        App.Run(Sub() CType(App.GetValue(dialog, "RadioButton_freeze"), RadioButton).Checked = True)
-                       For Each v In {"TextBox_freeze_temperatrue=28", "TextBox_freeze_sensitivity=4", "TextBox_fan_work_time=6", "TextBox_fan_work_interval=12",
+                       For Each v In {"TextBox_freeze_temperature=28", "TextBox_freeze_sensitivity=4", "TextBox_fan_work_time=6", "TextBox_fan_work_interval=12",
                                       "TextBox_high_temp_limit=45", "TextBox_low_temp_limit=-3", "TextBox_fake_temp=20"}
                            App.SetText(dialog, v.Split("="c)(0), v.Split("="c)(1))
                        Next
@@ -319,7 +319,7 @@ Public Class SerialTests
     End Function
 
     Private Shared Function ParamTexts() As String()
-        Return {"TextBox_freeze_temperatrue", "TextBox_freeze_sensitivity", "TextBox_heat_temperature", "TextBox_heat_sensitivity",
+        Return {"TextBox_freeze_temperature", "TextBox_freeze_sensitivity", "TextBox_heat_temperature", "TextBox_heat_sensitivity",
                 "TextBox_fan_work_time", "TextBox_fan_work_interval", "TextBox_high_temp_limit", "TextBox_low_temp_limit"}.Select(AddressOf TextOf).ToArray()
     End Function
 

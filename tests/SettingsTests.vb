@@ -118,12 +118,12 @@ Public Class SettingsTests
         UserHelpTests.Engineer()
         Dim d = CurveTests.Open("ToolStripMenuItem_factory", "FactorySettingDialog")
         App.Run(Sub() CType(App.GetValue(d, "RadioButton_freeze"), RadioButton).Checked = True)
-        App.SetText(d, "TextBox_freeze_temperatrue", "60")
+        App.SetText(d, "TextBox_freeze_temperature", "60")
         Assert.Equal("the cooling temperature scope is 15C to 55C", CurveTests.Refusal(d))
         ' Bidirectional takes the cooling checks, then the heating checks.
         App.Run(Sub() CType(App.GetValue(d, "RadioButton_heatandcool"), RadioButton).Checked = True)
         Assert.Equal("the cooling temperature scope is 15C to 55C", CurveTests.Refusal(d))
-        App.SetText(d, "TextBox_freeze_temperatrue", "29")
+        App.SetText(d, "TextBox_freeze_temperature", "29")
         For Each c In {({"16", "10", "5", "the heating temperature is -10C to 15C"}),
                        ({"15", "15", "5", "the heating temperature add the heating sensitivity must be less than 30C"}),
                        ({"5", "10", "31", "the exhausting fan rotation duration scope is 1 minite to 30 minites"})}
