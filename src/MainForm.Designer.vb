@@ -2013,7 +2013,7 @@ Partial Class MainForm
         Me.TextBox_hour_to.Location = New System.Drawing.Point(9, 100)
         Me.TextBox_hour_to.Name = "TextBox_hour_to"
         Me.TextBox_hour_to.Size = New System.Drawing.Size(28, 21)
-        Me.TextBox_hour_to.TabIndex = ControlItemWidth
+        Me.TextBox_hour_to.TabIndex = 60
         Me.TextBox_hour_to.Text = "00"
         '
         'DateTimePicker_to
@@ -2032,7 +2032,7 @@ Partial Class MainForm
         Me.TextBox_hour_from.Location = New System.Drawing.Point(9, 39)
         Me.TextBox_hour_from.Name = "TextBox_hour_from"
         Me.TextBox_hour_from.Size = New System.Drawing.Size(28, 21)
-        Me.TextBox_hour_from.TabIndex = ControlItemWidth
+        Me.TextBox_hour_from.TabIndex = 60
         Me.TextBox_hour_from.Text = "00"
         '
         'DateTimePicker_from
@@ -2612,7 +2612,7 @@ Partial Class MainForm
         Me.CheckBox_choose_allnot.AutoSize = True
         Me.CheckBox_choose_allnot.Location = New System.Drawing.Point(523, 89)
         Me.CheckBox_choose_allnot.Name = "CheckBox_choose_allnot"
-        Me.CheckBox_choose_allnot.Size = New System.Drawing.Size(ControlItemWidth, 16)
+        Me.CheckBox_choose_allnot.Size = New System.Drawing.Size(60, 16)
         Me.CheckBox_choose_allnot.TabIndex = 12
         Me.CheckBox_choose_allnot.Text = "全不选"
         Me.CheckBox_choose_allnot.UseVisualStyleBackColor = True
@@ -2778,7 +2778,7 @@ Partial Class MainForm
         Me.ToolStripButton_connect.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton_connect.Margin = New System.Windows.Forms.Padding(3, 1, 3, 2)
         Me.ToolStripButton_connect.Name = "ToolStripButton_connect"
-        Me.ToolStripButton_connect.Size = New System.Drawing.Size(ControlItemWidth, 50)
+        Me.ToolStripButton_connect.Size = New System.Drawing.Size(60, 50)
         Me.ToolStripButton_connect.Text = "Connect"
         Me.ToolStripButton_connect.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         Me.ToolStripButton_connect.ToolTipText = "Connect"
@@ -2805,7 +2805,7 @@ Partial Class MainForm
         Me.ToolStripButton_write_addr.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
         Me.ToolStripButton_write_addr.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ToolStripButton_write_addr.Name = "ToolStripButton_write_addr"
-        Me.ToolStripButton_write_addr.Size = New System.Drawing.Size(ControlItemWidth, 50)
+        Me.ToolStripButton_write_addr.Size = New System.Drawing.Size(60, 50)
         Me.ToolStripButton_write_addr.Text = "Address"
         Me.ToolStripButton_write_addr.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         '
