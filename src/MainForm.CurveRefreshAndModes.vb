@@ -16,7 +16,7 @@ Partial Public Class MainForm
         Dim time_out As UInt16
         Dim count As UInt16
         Dim end_count As UInt16 '备份到了buff的长度
-        <VBFixedArray(2062)> _
+        <VBFixedArray(PKG_ALL_SIZE - 1)> _
         Dim data() As Byte
     End Structure
     ''' <summary>
@@ -30,7 +30,7 @@ Partial Public Class MainForm
         Dim count As UInt16
         Dim param As Byte
         Dim retryCount As Integer
-        <VBFixedArray(2062)> _
+        <VBFixedArray(PKG_ALL_SIZE - 1)> _
         Dim data() As Byte
     End Structure
 
@@ -42,7 +42,7 @@ Partial Public Class MainForm
         Dim header As QuestHeader
         Dim checksum As UInt16
         Dim end_flag As Byte
-        <VBFixedArray(2047)> _
+        <VBFixedArray(PKG_DATA_MAXSIZE - 1)> _
         Dim data() As Byte
     End Structure
 
@@ -117,7 +117,7 @@ Partial Public Class MainForm
             End If
         End If
 
-        Dim t_l_h As Integer
+        Dim highTempLimit As Integer
 
         ' The limits must be whole numbers; a value such as 25.5 fails TryParse and is rejected.
         If curveHighLimit = "" Then
@@ -128,12 +128,12 @@ Partial Public Class MainForm
                 MessageBox.Show("Please correct the upper limit temperatrue!", "Hint")
                 Return
             Else
-                t_l_h = Integer.Parse(curveHighLimit)
+                highTempLimit = Integer.Parse(curveHighLimit)
             End If
 
         End If
 
-        Dim t_l_l As Integer
+        Dim lowTempLimit As Integer
         If curveLowLimit = "" Then
             MessageBox.Show("Please enter the lower limit temperatrue!", "Hint")
             Return
@@ -142,12 +142,12 @@ Partial Public Class MainForm
                 MessageBox.Show("Please correct the lower limit temperatrue!", "Hint")
                 Return
             Else
-                t_l_l = Integer.Parse(curveLowLimit)
+                lowTempLimit = Integer.Parse(curveLowLimit)
             End If
 
         End If
 
-        If t_l_l >= curveHighLimit Then
+        If lowTempLimit >= highTempLimit Then
             MessageBox.Show("the upper limit temperatrue must be higher than the lower limit temperature!", "Hint")
             Return
         End If
@@ -155,10 +155,8 @@ Partial Public Class MainForm
         ' The date comes from the picker with its time of day dropped, and the hour and minute
         ' come from the text boxes. The string is parsed back, so a minute typed as "5" still
         ' yields a valid time.
-        Dim start() As String = {DateTimePicker_from.Value.Date.ToString("yyyy/MM/dd"), " ", fromHour, ":", fromMinute, ":00"}
-        Dim dts As String = String.Concat(start)
-        Dim end_() As String = {DateTimePicker_to.Value.Date.ToString("yyyy/MM/dd"), " ", toHour, ":", toMinute, ":00"}
-        Dim dte As String = String.Concat(end_)
+        Dim dts As String = DateTimePicker_from.Value.Date.ToString("yyyy/MM/dd") & " " & fromHour & ":" & fromMinute & ":00"
+        Dim dte As String = DateTimePicker_to.Value.Date.ToString("yyyy/MM/dd") & " " & toHour & ":" & toMinute & ":00"
         Dim curve_start_time As Date
         Dim curve_end_time As Date
         Try
@@ -188,7 +186,7 @@ Partial Public Class MainForm
         If isDisplayAll Then
             ' Each row of the devices table names a device, and its first column is used as the
             ' name of that device's history table.
-            cmdstr = "SELECT * FROM [" & "devices" & "]"
+            cmdstr = "SELECT * FROM [devices]"
             Try
                 da = New OleDb.OleDbDataAdapter(cmdstr, DBConnection)
                 dt = New DataTable("devices")
@@ -200,7 +198,7 @@ Partial Public Class MainForm
                         ' The bounds are strict, so readings stamped exactly at the start or end
                         ' time are left out. The # delimiters and the yyyy/MM/dd HH:mm:ss text
                         ' form the date literals for the OLE DB query.
-                        cmdstr = "SELECT * FROM [" & dt.Rows(i)(0) & "] where [Date_time] >#" & curve_start_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & curve_end_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]"
+                        cmdstr = "SELECT * FROM [" & dt.Rows(i)(0) & "] where [Date_time] >#" & curve_start_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & curve_end_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# order by [Date_time]"
                         ' Series i gets the history of the i-th row of devices, so
                         ' history_temp_series_list must hold at least as many series, in the same
                         ' order. The points are cleared before the query, so a device whose query
@@ -241,28 +239,28 @@ Partial Public Class MainForm
                         ' The range only picks the label unit and step, aiming at about eight
                         ' labels. Integer division truncates: 20 days gives a step of 2 days, 30
                         ' hours (1 day 6 h) gives 3 hours, and 8 to 15 days all give 1 day.
-                        Dim display As TimeSpan = curve_end_time - displayHistoryFromDatetime
+                        Dim historySpan As TimeSpan = curve_end_time - displayHistoryFromDatetime
                         ' A range under 8 whole days falls through to the hour branch, and one
                         ' under 8 hours falls through further.
-                        If display.Days >= 8 Then
+                        If historySpan.Days >= 8 Then
                             Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd"
-                            Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Days
-                            Chart_temp.ChartAreas("Default").AxisX.Interval = display.Days \ 8
-                        ElseIf display.Days * 24 + display.Hours >= 8 Then
+                            Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Days
+                            Chart_temp.ChartAreas("Default").AxisX.Interval = historySpan.Days \ 8
+                        ElseIf historySpan.Days * 24 + historySpan.Hours >= 8 Then
                             Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd HH:mm"
-                            Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Hours
-                            Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Days * 24 + display.Hours) \ 8
-                        ElseIf display.Hours * 60 + display.Minutes >= 8 Then
+                            Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Hours
+                            Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Days * 24 + historySpan.Hours) \ 8
+                        ElseIf historySpan.Hours * 60 + historySpan.Minutes >= 8 Then
                             Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
-                            Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Minutes
-                            Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Hours * 60 + display.Minutes) \ 8
-                        ElseIf display.Minutes * 60 + display.Seconds >= 8 Then
+                            Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Minutes
+                            Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Hours * 60 + historySpan.Minutes) \ 8
+                        ElseIf historySpan.Minutes * 60 + historySpan.Seconds >= 8 Then
                             Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
-                            Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
-                            Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Minutes * 60 + display.Seconds) \ 8
+                            Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds
+                            Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Minutes * 60 + historySpan.Seconds) \ 8
                         Else
                             Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
-                            Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
+                            Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds
                             Chart_temp.ChartAreas("Default").AxisX.Interval = 1
                         End If
                         ' The X axis is pinned to the requested window, not to the first and last
@@ -271,16 +269,16 @@ Partial Public Class MainForm
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = curve_end_time.ToOADate()
                         ' This gives about five Y gridlines: limits 0 and 40 give a step of 40 \ 5
                         ' = 8. Ranges of 5 degrees or less use a step of 1.
-                        If t_l_h - t_l_l > 5 Then
-                            Chart_temp.ChartAreas("Default").AxisY.Interval = (t_l_h - t_l_l) \ 5
+                        If highTempLimit - lowTempLimit > 5 Then
+                            Chart_temp.ChartAreas("Default").AxisY.Interval = (highTempLimit - lowTempLimit) \ 5
                         Else
                             Chart_temp.ChartAreas("Default").AxisY.Interval = 1
                         End If
 
                         ' The Y axis is fixed to the limits the operator typed. Readings outside
                         ' them are cut off rather than widening the axis.
-                        Chart_temp.ChartAreas("Default").AxisY.Minimum = t_l_l
-                        Chart_temp.ChartAreas("Default").AxisY.Maximum = t_l_h
+                        Chart_temp.ChartAreas("Default").AxisY.Minimum = lowTempLimit
+                        Chart_temp.ChartAreas("Default").AxisY.Maximum = highTempLimit
 
                     Else
                         MessageBox.Show(devName & " has no data during this time!")
@@ -293,7 +291,7 @@ Partial Public Class MainForm
                 MessageBox.Show(devName & " has no history data!")
             End Try
         Else
-            cmdstr = "SELECT * FROM [" + devName + "] where [Date_time] >#" & curve_start_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & curve_end_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]"
+            cmdstr = "SELECT * FROM [" + devName + "] where [Date_time] >#" & curve_start_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & curve_end_time.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# order by [Date_time]"
             Try
                 da = New OleDb.OleDbDataAdapter(cmdstr, DBConnection)
                 Dim user_dt As New DataTable("users")
@@ -312,11 +310,11 @@ Partial Public Class MainForm
                     Chart_temp.Series.Clear()
                     Dim track_series As Series
                     track_series = New Series(devName)
-                    track_series.ChartType = DataVisualization.Charting.SeriesChartType.Line
+                    track_series.ChartType = SeriesChartType.Line
                     track_series.BorderWidth = 2
                     track_series.Color = Color.Blue
                     ' The X values are OLE Automation dates, so the axis formats them as times.
-                    track_series.XValueType = DataVisualization.Charting.ChartValueType.Time
+                    track_series.XValueType = ChartValueType.Time
                     track_series.IsValueShownAsLabel = False
 
                     Chart_temp.Series.Add(track_series)
@@ -328,41 +326,41 @@ Partial Public Class MainForm
                     Next
 
                     displayHistoryFromDatetime = curve_start_time
-                    Dim display As TimeSpan = curve_end_time - displayHistoryFromDatetime
+                    Dim historySpan As TimeSpan = curve_end_time - displayHistoryFromDatetime
 
                     ' The same step rules as the all-devices path apply here. 20 days gives labels
                     ' every 2 days.
-                    If display.Days >= 8 Then
+                    If historySpan.Days >= 8 Then
                         Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd"
-                        Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Days
-                        Chart_temp.ChartAreas("Default").AxisX.Interval = display.Days \ 8
-                    ElseIf display.Days * 24 + display.Hours >= 8 Then
+                        Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Days
+                        Chart_temp.ChartAreas("Default").AxisX.Interval = historySpan.Days \ 8
+                    ElseIf historySpan.Days * 24 + historySpan.Hours >= 8 Then
                         Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd HH:mm"
-                        Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Hours
-                        Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Days * 24 + display.Hours) \ 8
-                    ElseIf display.Hours * 60 + display.Minutes >= 8 Then
+                        Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Hours
+                        Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Days * 24 + historySpan.Hours) \ 8
+                    ElseIf historySpan.Hours * 60 + historySpan.Minutes >= 8 Then
                         Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
-                        Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Minutes
-                        Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Hours * 60 + display.Minutes) \ 8
-                    ElseIf display.Minutes * 60 + display.Seconds >= 8 Then
+                        Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Minutes
+                        Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Hours * 60 + historySpan.Minutes) \ 8
+                    ElseIf historySpan.Minutes * 60 + historySpan.Seconds >= 8 Then
                         Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
-                        Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
-                        Chart_temp.ChartAreas("Default").AxisX.Interval = (display.Minutes * 60 + display.Seconds) \ 8
+                        Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds
+                        Chart_temp.ChartAreas("Default").AxisX.Interval = (historySpan.Minutes * 60 + historySpan.Seconds) \ 8
                     Else
                         Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
-                        Chart_temp.ChartAreas("Default").AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds
+                        Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds
                         Chart_temp.ChartAreas("Default").AxisX.Interval = 1
                     End If
                     Chart_temp.ChartAreas("Default").AxisX.Minimum = displayHistoryFromDatetime.ToOADate()
                     Chart_temp.ChartAreas("Default").AxisX.Maximum = curve_end_time.ToOADate()
-                    If t_l_h - t_l_l > 5 Then
-                        Chart_temp.ChartAreas("Default").AxisY.Interval = (t_l_h - t_l_l) \ 5
+                    If highTempLimit - lowTempLimit > 5 Then
+                        Chart_temp.ChartAreas("Default").AxisY.Interval = (highTempLimit - lowTempLimit) \ 5
                     Else
                         Chart_temp.ChartAreas("Default").AxisY.Interval = 1
                     End If
 
-                    Chart_temp.ChartAreas("Default").AxisY.Minimum = t_l_l
-                    Chart_temp.ChartAreas("Default").AxisY.Maximum = t_l_h
+                    Chart_temp.ChartAreas("Default").AxisY.Minimum = lowTempLimit
+                    Chart_temp.ChartAreas("Default").AxisY.Maximum = highTempLimit
 
                 Else
                     MessageBox.Show("Device " + devName + " has no data during this time!")
@@ -401,7 +399,7 @@ Partial Public Class MainForm
             ' Each mode key is read with True as its fallback, and the order decides between them.
             ' Freeze wins over heat and heat over PID, and heat-and-cool is chosen only when all
             ' three read false.
-            If GetINI("Settings", "freeze_mode", CStr(True), inilocation) Then
+            If GetINI("Settings", "freeze_mode", "True", inilocation) Then
                 ' All four buttons are set explicitly so exactly one ends checked. Changing
                 ' Checked raises the CheckedChanged handlers, which update the inputs and mark
                 ' Set*.
@@ -409,12 +407,12 @@ Partial Public Class MainForm
                 RadioButton_heat.Checked = False
                 RadioButton_heatandcool.Checked = False
                 RadioButton_pid.Checked = False
-            ElseIf GetINI("Settings", "heat_mode", CStr(True), inilocation) Then
+            ElseIf GetINI("Settings", "heat_mode", "True", inilocation) Then
                 RadioButton_freeze.Checked = False
                 RadioButton_heat.Checked = True
                 RadioButton_heatandcool.Checked = False
                 RadioButton_pid.Checked = False
-            ElseIf GetINI("Settings", "pid_mode", CStr(True), inilocation) Then
+            ElseIf GetINI("Settings", "pid_mode", "True", inilocation) Then
                 RadioButton_freeze.Checked = False
                 RadioButton_heat.Checked = False
                 RadioButton_heatandcool.Checked = False

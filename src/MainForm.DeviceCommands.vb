@@ -16,19 +16,19 @@ Partial Public Class MainForm
 
         Dim cmd_data As Byte
 
-        ' status 0 means no frame is awaiting a reply. Setting it to 1 reserves the shared send
+        ' status IDLE means no frame is awaiting a reply. Setting it to BUSY reserves the shared send
         ' buffer.
-        If tSendCtl.status = 0 Then
-            tSendCtl.status = 1
+        If tSendCtl.status = COM_SEND_STATUS.IDLE Then
+            tSendCtl.status = COM_SEND_STATUS.BUSY
 
             cmd_data = &H1
-            tSendCtl.data(0) = &H7E
+            tSendCtl.data(0) = PKG_START_FLAG
 
             packinfo = New QuestHeader()
             packinfo.addr = dev_addr_list.Item(index)
-            packinfo.command = &H45
-            packinfo.dev_type = &H61
-            packinfo.version = &H21
+            packinfo.command = COMMAND_OPEN_CLOSE
+            packinfo.dev_type = PKG_DEV_TYPE
+            packinfo.version = PKG_COMMUNICATION_VERSION
             len = Marshal.SizeOf(packinfo)
             pData = Marshal.AllocHGlobal(len)
 
@@ -41,7 +41,7 @@ Partial Public Class MainForm
 
             ' The header bytes become ASCII characters, and only the first 8 are placed at data(1)
             ' to data(8).
-            list_info = byteArrayToAscList(structByte, 4)
+            list_info = byteArrayToAscList(structByte, HEADER_LENGTH)
             For idx = 0 To 7
                 tSendCtl.data(1 + idx) = list_info.Item(idx)
             Next
@@ -96,16 +96,16 @@ Partial Public Class MainForm
             tSendCtl.data(tSendCtl.count - 4) = byteToAsc(value.u8_1 And &HF)
             tSendCtl.data(tSendCtl.count - 3) = byteToAsc(value.u8_0 >> 4)
             tSendCtl.data(tSendCtl.count - 2) = byteToAsc(value.u8_0 And &HF)
-            tSendCtl.data(tSendCtl.count - 1) = &HD
+            tSendCtl.data(tSendCtl.count - 1) = PKG_END_FLAG
 
-            tSendCtl.time_out = 1000
+            tSendCtl.time_out = PKG_SEND_TIMEOUT
             tSendCtl.time_out_flag = 1
-            ' param keeps the command code of the outstanding frame next to its 1000 timeout.
-            tSendCtl.param = &H45
+            ' param keeps the command code of the outstanding frame next to its PKG_SEND_TIMEOUT timeout.
+            tSendCtl.param = COMMAND_OPEN_CLOSE
 
             comm.Write(tSendCtl.data, 0, tSendCtl.count)
         Else
-            delayOperation(2)
+            delayOperation(OPERATE_CLOSE_DEV)
         End If
     End Sub
 
@@ -162,25 +162,25 @@ Partial Public Class MainForm
     Private Sub TrackBar_temp_Scroll(sender As System.Object, e As System.EventArgs) Handles TrackBar_temp.Scroll
         Select Case TrackBar_temp.Value
             Case 1
-                Label_temp_interval.Text = CStr(1)
+                Label_temp_interval.Text = "1"
                 displayTempInterval = 1
             Case 2
-                Label_temp_interval.Text = CStr(2)
+                Label_temp_interval.Text = "2"
                 displayTempInterval = 2
             Case 3
-                Label_temp_interval.Text = CStr(5)
+                Label_temp_interval.Text = "5"
                 displayTempInterval = 5
             Case 4
-                Label_temp_interval.Text = CStr(10)
+                Label_temp_interval.Text = "10"
                 displayTempInterval = 10
             Case 5
-                Label_temp_interval.Text = CStr(20)
+                Label_temp_interval.Text = "20"
                 displayTempInterval = 20
         End Select
         ' The axis always spans five intervals: with interval 5 and displayFromTemp 0 the range is
         ' 0 to 25. TrackBar values outside 1 to 5 keep the previous interval.
         Chart_temp.ChartAreas("Default").AxisY.Interval = displayTempInterval
-        displayToTemp = displayFromTemp + displayTempInterval * 5
+        displayToTemp = displayFromTemp + displayTempInterval * displayTempIntervalCount
         Chart_temp.ChartAreas("Default").AxisY.Minimum = displayFromTemp
         Chart_temp.ChartAreas("Default").AxisY.Maximum = displayToTemp
     End Sub
@@ -197,7 +197,7 @@ Partial Public Class MainForm
         Dim len As Integer
         Dim packinfo As QuestHeader
         Dim isMinus As Boolean
-        Dim time_value As Single
+        Dim fakeTemp As Single
         Dim temp As String
         Dim cmd_data As Byte
         If comm.IsOpen = False Then
@@ -216,21 +216,21 @@ Partial Public Class MainForm
         End If
 
         ' The buffer is reserved and the button disabled before the input is checked, so every
-        ' rejection below must set status back to 0 and enable the button again.
-        If tSendCtl.status = 0 Then
-            tSendCtl.status = 1
+        ' rejection below must set status back to IDLE and enable the button again.
+        If tSendCtl.status = COM_SEND_STATUS.IDLE Then
+            tSendCtl.status = COM_SEND_STATUS.BUSY
             setButtonEnable(Button_set_fake_temp, False)
 
             cmd_data = 0
             ' Records which address the simulated temperature was sent to.
             dev_simulate_addr.Item(selectedSceneIndex) = dev_addr_list.Item(selectedSceneIndex)
-            tSendCtl.data(0) = &H7E
+            tSendCtl.data(0) = PKG_START_FLAG
 
             packinfo = New QuestHeader()
             packinfo.addr = dev_addr_list.Item(selectedSceneIndex)
-            packinfo.command = &H81
-            packinfo.dev_type = &H61
-            packinfo.version = &H21
+            packinfo.command = COMMAND_SIMULATE_TEST
+            packinfo.dev_type = PKG_DEV_TYPE
+            packinfo.version = PKG_COMMUNICATION_VERSION
             len = Marshal.SizeOf(packinfo)
             pData = Marshal.AllocHGlobal(len)
 
@@ -239,7 +239,7 @@ Partial Public Class MainForm
             Marshal.Copy(pData, structByte, 0, len)
             Marshal.FreeHGlobal(pData)
 
-            list_info = byteArrayToAscList(structByte, 4)
+            list_info = byteArrayToAscList(structByte, HEADER_LENGTH)
             For idx = 0 To 7
                 tSendCtl.data(1 + idx) = list_info.Item(idx)
             Next
@@ -247,7 +247,7 @@ Partial Public Class MainForm
             temp = TextBox_fake_temp.Text.Trim()
             If temp = "" Then
                 MessageBox.Show("Please enter the simulation temperature!", "Hint")
-                tSendCtl.status = 0
+                tSendCtl.status = COM_SEND_STATUS.IDLE
                 setButtonEnable(Button_set_fake_temp, True)
                 Return
             End If
@@ -255,24 +255,24 @@ Partial Public Class MainForm
             Dim num As Single = 0
             If Not Single.TryParse(temp, num) Then
                 MessageBox.Show("Please correct the simulation temperature!", "warning")
-                tSendCtl.status = 0
+                tSendCtl.status = COM_SEND_STATUS.IDLE
                 setButtonEnable(Button_set_fake_temp, True)
                 Return
             End If
 
-            time_value = Single.Parse(temp)
-            If time_value > 60 Or time_value < -40 Then
+            fakeTemp = Single.Parse(temp)
+            If fakeTemp > 60 Or fakeTemp < -40 Then
                 MessageBox.Show("the simulation temperature scope is -40C to 60C!", "warning")
-                tSendCtl.status = 0
+                tSendCtl.status = COM_SEND_STATUS.IDLE
                 setButtonEnable(Button_set_fake_temp, True)
                 Return
             End If
 
             ' The value is stored signed, before the sign is split off for the frame.
-            dev_simulate_temp.Item(selectedSceneIndex) = time_value
+            dev_simulate_temp.Item(selectedSceneIndex) = fakeTemp
 
-            If time_value < 0 Then
-                time_value = -time_value
+            If fakeTemp < 0 Then
+                fakeTemp = -fakeTemp
                 isMinus = True
             Else
                 isMinus = False
@@ -280,7 +280,7 @@ Partial Public Class MainForm
 
             ' The temperature is sent in tenths, e.g. 25.5 becomes 255 (&H00FF), which is swapped
             ' to &HFF00. The -40 to 60 check keeps the magnitude at most 600.
-            temp_value.value = time_value * 10
+            temp_value.value = fakeTemp * 10
             temp_value.value = temp_value.value << 8 Or temp_value.value >> 8
             ' The sign is a flag bit, not two's complement: -12.3 gives 123 = &H007B, swapped to
             ' &H7B00, flagged to &H7B80.
@@ -333,18 +333,18 @@ Partial Public Class MainForm
             tSendCtl.data(tSendCtl.count - 4) = byteToAsc(value.u8_1 And &HF)
             tSendCtl.data(tSendCtl.count - 3) = byteToAsc(value.u8_0 >> 4)
             tSendCtl.data(tSendCtl.count - 2) = byteToAsc(value.u8_0 And &HF)
-            tSendCtl.data(tSendCtl.count - 1) = &HD
+            tSendCtl.data(tSendCtl.count - 1) = PKG_END_FLAG
 
-            tSendCtl.status = 1
-            tSendCtl.time_out = 1000
+            tSendCtl.status = COM_SEND_STATUS.BUSY
+            tSendCtl.time_out = PKG_SEND_TIMEOUT
             tSendCtl.time_out_flag = 1
-            tSendCtl.param = &H81
+            tSendCtl.param = COMMAND_SIMULATE_TEST
 
             setStatusStrip("setting the simulation temperature...")
             comm.Write(tSendCtl.data, 0, tSendCtl.count)
             SetFakeTemp = True
         Else
-            delayOperation(7)
+            delayOperation(OPERATE_START_SIMULATE)
         End If
     End Sub
 

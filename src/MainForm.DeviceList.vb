@@ -7,8 +7,8 @@ Partial Public Class MainForm
     Private Sub Timer_get_data_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_get_data.Tick
         scanTimerIndex += 1
 
-        Dim i, delIndex As Integer
-        Dim isOpeningDev As Boolean
+        Dim i, devIndex As Integer
+        Dim hasSimulatingDev As Boolean
         ' Closing waits until every simulating, connected device has been stopped, one device per
         ' tick. LoginForm is closed only when none is left, or when the port is already closed.
         If CloseAllDev = True Then
@@ -18,22 +18,22 @@ Partial Public Class MainForm
             End If
             If devCount > 0 Then
                 'auto stop all Simulation
-                isOpeningDev = False
+                hasSimulatingDev = False
                 For i = 0 To devCount - 1
                     If is_dev_simulating(i) = True And is_dev_connect_ok(i) Then
-                        isOpeningDev = True
+                        hasSimulatingDev = True
                         CloseDevDialog.Label_name.Text = control_dev_list.Item(i).Text
                         CloseDevDialog.Show()
                         ' When tSendCtl.status is non-zero, the dialog stays shown and the same
                         ' device is tried again on the next tick.
-                        If tSendCtl.status = 0 Then
+                        If tSendCtl.status = COM_SEND_STATUS.IDLE Then
                             closeDevIndex = i
                             stopSimulate(i)
                             Exit For
                         End If
                     End If
                 Next
-                If isOpeningDev = False Then LoginForm.Close()
+                If hasSimulatingDev = False Then LoginForm.Close()
             Else
                 LoginForm.Close()
             End If
@@ -43,41 +43,41 @@ Partial Public Class MainForm
         If devCount > 0 Then
             ' Each tick counts down one second of a device's simulation rest time. It starts at
             ' 30:00, the first tick gives 29:59, and at 00:00 the simulation is stopped.
-            For delIndex = 0 To devCount - 1
-                If is_dev_simulating(delIndex) = True Then
+            For devIndex = 0 To devCount - 1
+                If is_dev_simulating(devIndex) = True Then
                     ' A device whose address no longer matches its simulation address is no longer
                     ' treated as simulating, and its count is reset.
-                    If dev_simulate_addr(delIndex) = dev_addr_list(delIndex) Then
-                        If is_dev_connect_ok(delIndex) Then
-                            If dev_simulate_rest_second(delIndex) = 0 Then
-                                If dev_simulate_rest_min(delIndex) = 0 Then
+                    If dev_simulate_addr(devIndex) = dev_addr_list(devIndex) Then
+                        If is_dev_connect_ok(devIndex) Then
+                            If dev_simulate_rest_second(devIndex) = 0 Then
+                                If dev_simulate_rest_min(devIndex) = 0 Then
                                     'stop simulate this dev,do only one dev one timer
-                                    If tSendCtl.status = 0 Then
-                                        stopSimulate(delIndex)
+                                    If tSendCtl.status = COM_SEND_STATUS.IDLE Then
+                                        stopSimulate(devIndex)
                                         AutoStopSimulation = True
-                                        autostopSimulateIndex = delIndex
+                                        autostopSimulateIndex = devIndex
                                     End If
                                 Else
-                                    dev_simulate_rest_min(delIndex) -= 1
-                                    dev_simulate_rest_second(delIndex) = 59
+                                    dev_simulate_rest_min(devIndex) -= 1
+                                    dev_simulate_rest_second(devIndex) = 59
                                 End If
                             Else
-                                dev_simulate_rest_second(delIndex) -= 1
+                                dev_simulate_rest_second(devIndex) -= 1
                             End If
                         Else
                             ' While the connection is down, the count is held at 30:00 rather than
                             ' running out.
-                            dev_simulate_rest_second(delIndex) = 0
-                            dev_simulate_rest_min(delIndex) = 30
+                            dev_simulate_rest_second(devIndex) = 0
+                            dev_simulate_rest_min(devIndex) = DEV_SIMULATE_MINUTE
                         End If
                     Else
-                        is_dev_simulating(delIndex) = False
-                        dev_simulate_rest_min(delIndex) = 30
-                        dev_simulate_rest_second(delIndex) = 0
+                        is_dev_simulating(devIndex) = False
+                        dev_simulate_rest_min(devIndex) = DEV_SIMULATE_MINUTE
+                        dev_simulate_rest_second(devIndex) = 0
                     End If
                 Else
-                    dev_simulate_rest_min(delIndex) = 30
-                    dev_simulate_rest_second(delIndex) = 0
+                    dev_simulate_rest_min(devIndex) = DEV_SIMULATE_MINUTE
+                    dev_simulate_rest_second(devIndex) = 0
                 End If
             Next
         End If
@@ -109,13 +109,13 @@ Partial Public Class MainForm
                 simulateStatus = False
                 Button_simulate.Text = "Start"
                 Timer_simulate.Enabled = False
-                TextBox_simulate_rest_minute.Text = 30
+                TextBox_simulate_rest_minute.Text = DEV_SIMULATE_MINUTE
                 TextBox_simulate_rest_second.Text = "00"
             Else
                 simulateStatus = True
                 Button_simulate.Text = "Stop"
                 Timer_simulate.Enabled = True
-                TextBox_simulate_rest_minute.Text = 30
+                TextBox_simulate_rest_minute.Text = DEV_SIMULATE_MINUTE
                 TextBox_simulate_rest_second.Text = "00"
             End If
         End If
@@ -138,7 +138,7 @@ Partial Public Class MainForm
             If devCount > 0 Then
                 ' Nothing is sent while tSendCtl.status is non-zero; the poll waits for a later
                 ' tick.
-                If tSendCtl.status = 0 Then
+                If tSendCtl.status = COM_SEND_STATUS.IDLE Then
                     ' Because currentScanIndex is 0 here, each scan starts at the first connected
                     ' device, and only one getData call is made per tick.
                     For i = currentScanIndex To devCount - 1
@@ -165,17 +165,17 @@ Partial Public Class MainForm
                     ' at a time until the current time is back inside it. For example, a window
                     ' starting at 0 s with a 5 s interval and the time now at 52 s moves its start
                     ' to 5, 10 and then 15, so the window ends at 55 s.
-                    While now_datetime > displayFromDatetime.AddSeconds(8 * currentInterval)
+                    While now_datetime > displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval)
                         displayFromDatetime = displayFromDatetime.AddSeconds(currentInterval)
-                        fillto_datetime = displayFromDatetime.AddSeconds(8 * currentInterval)
+                        fillto_datetime = displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval)
                         displayToDatetime = fillto_datetime
                         Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End While
 
-                    If now_datetime > displayFromDatetime.AddSeconds(8 * currentInterval) Then
+                    If now_datetime > displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval) Then
                         displayFromDatetime = displayFromDatetime.AddSeconds(currentInterval)
-                        fillto_datetime = displayFromDatetime.AddSeconds(8 * currentInterval)
+                        fillto_datetime = displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval)
                         displayToDatetime = fillto_datetime
                         Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
@@ -184,17 +184,17 @@ Partial Public Class MainForm
 
                 ElseIf currentIntervalType = DateTimeIntervalType.Minutes Then
 
-                    While now_datetime > displayFromDatetime.AddMinutes(8 * currentInterval)
+                    While now_datetime > displayFromDatetime.AddMinutes(totalIntervalCount * currentInterval)
                         displayFromDatetime = displayFromDatetime.AddMinutes(currentInterval)
-                        fillto_datetime = displayFromDatetime.AddMinutes(8 * currentInterval)
+                        fillto_datetime = displayFromDatetime.AddMinutes(totalIntervalCount * currentInterval)
                         displayToDatetime = fillto_datetime
                         Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End While
 
-                    If now_datetime > displayFromDatetime.AddMinutes(8 * currentInterval) Then
+                    If now_datetime > displayFromDatetime.AddMinutes(totalIntervalCount * currentInterval) Then
                         displayFromDatetime = displayFromDatetime.AddMinutes(currentInterval)
-                        fillto_datetime = displayFromDatetime.AddMinutes(8 * currentInterval)
+                        fillto_datetime = displayFromDatetime.AddMinutes(totalIntervalCount * currentInterval)
                         displayToDatetime = fillto_datetime
                         Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
@@ -202,17 +202,17 @@ Partial Public Class MainForm
 
                 ElseIf currentIntervalType = DateTimeIntervalType.Hours Then
 
-                    While now_datetime > displayFromDatetime.AddHours(8 * currentInterval)
+                    While now_datetime > displayFromDatetime.AddHours(totalIntervalCount * currentInterval)
                         displayFromDatetime = displayFromDatetime.AddHours(currentInterval)
-                        fillto_datetime = displayFromDatetime.AddHours(8 * currentInterval)
+                        fillto_datetime = displayFromDatetime.AddHours(totalIntervalCount * currentInterval)
                         displayToDatetime = fillto_datetime
                         Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End While
 
-                    If now_datetime > displayFromDatetime.AddHours(8 * currentInterval) Then
+                    If now_datetime > displayFromDatetime.AddHours(totalIntervalCount * currentInterval) Then
                         displayFromDatetime = displayFromDatetime.AddHours(currentInterval)
-                        fillto_datetime = displayFromDatetime.AddHours(8 * currentInterval)
+                        fillto_datetime = displayFromDatetime.AddHours(totalIntervalCount * currentInterval)
                         displayToDatetime = fillto_datetime
                         Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
@@ -221,17 +221,17 @@ Partial Public Class MainForm
 
                 ElseIf currentIntervalType = DateTimeIntervalType.Days Then
 
-                    While now_datetime > displayFromDatetime.AddDays(8 * currentInterval)
+                    While now_datetime > displayFromDatetime.AddDays(totalIntervalCount * currentInterval)
                         displayFromDatetime = displayFromDatetime.AddDays(currentInterval)
-                        fillto_datetime = displayFromDatetime.AddDays(8 * currentInterval)
+                        fillto_datetime = displayFromDatetime.AddDays(totalIntervalCount * currentInterval)
                         displayToDatetime = fillto_datetime
                         Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End While
 
-                    If now_datetime > displayFromDatetime.AddDays(8 * currentInterval) Then
+                    If now_datetime > displayFromDatetime.AddDays(totalIntervalCount * currentInterval) Then
                         displayFromDatetime = displayFromDatetime.AddDays(currentInterval)
-                        fillto_datetime = displayFromDatetime.AddDays(8 * currentInterval)
+                        fillto_datetime = displayFromDatetime.AddDays(totalIntervalCount * currentInterval)
                         displayToDatetime = fillto_datetime
                         Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
@@ -239,17 +239,17 @@ Partial Public Class MainForm
 
                 Else
 
-                    While now_datetime > displayFromDatetime.AddSeconds(8 * currentInterval)
+                    While now_datetime > displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval)
                         displayFromDatetime = displayFromDatetime.AddSeconds(currentInterval)
-                        fillto_datetime = displayFromDatetime.AddSeconds(8 * currentInterval)
+                        fillto_datetime = displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval)
                         displayToDatetime = fillto_datetime
                         Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
                     End While
 
-                    If now_datetime > displayFromDatetime.AddSeconds(8 * currentInterval) Then
+                    If now_datetime > displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval) Then
                         displayFromDatetime = displayFromDatetime.AddSeconds(currentInterval)
-                        fillto_datetime = displayFromDatetime.AddSeconds(8 * currentInterval)
+                        fillto_datetime = displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval)
                         displayToDatetime = fillto_datetime
                         Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
                         Chart_temp.ChartAreas("Default").AxisX.Maximum = fillto_datetime.ToOADate()
@@ -288,7 +288,7 @@ Partial Public Class MainForm
 
     Private Sub DelDev(ByVal index As Integer)
         Dim devName As String
-        Dim i, tlRowCnt As Integer
+        Dim i, alarmRowCount As Integer
         ' devCount is decremented first, so below it is both the new count and the column of the
         ' old last device.
         devCount -= 1
@@ -342,9 +342,9 @@ Partial Public Class MainForm
                 End If
             Next
 
-            tlRowCnt = DataGridView_alarm.RowCount
-            If tlRowCnt > 0 Then
-                i = tlRowCnt - 1
+            alarmRowCount = DataGridView_alarm.RowCount
+            If alarmRowCount > 0 Then
+                i = alarmRowCount - 1
 
                 ' Rows are walked from the bottom up, so removing a row does not shift any row
                 ' still to be checked.
@@ -503,7 +503,7 @@ Partial Public Class MainForm
     Private Sub AddHistoryDev(ByVal devName As String)
 
 
-        Dim colorCnt, i As Integer
+        Dim cellHeight, i As Integer
 
         ' Int(255 * Rnd()) gives a whole number from 0 to 254, since Rnd is below 1.
         Dim r_color As Integer = Int(255 * Rnd()) 'generate R Byte
@@ -543,13 +543,13 @@ Partial Public Class MainForm
         history_dev_color_b_list.Add(b_color)
 
         Dim displayColor As Color = System.Drawing.Color.FromArgb(r_color, g_color, b_color)
-        colorCnt = CInt(TableLayoutPanel_history.Height / TableLayoutPanel_history.RowCount)
+        cellHeight = CInt(TableLayoutPanel_history.Height / TableLayoutPanel_history.RowCount)
 
         Dim tl_label_1 As New Label
         Dim tc_color_1 As New Control_color(Me, 40, 30, displayColor)
         tc_color_1.setComponentPercent(38, 62)
         tc_color_1.setHistoryMode(True)
-        Dim cb_1 As New Control_check(Me, ControlItemWidth, colorCnt)
+        Dim cb_1 As New Control_check(Me, ControlItemWidth, cellHeight)
         cb_1.setHistoryMode(True)
 
         tl_label_1.Text = devName
@@ -565,7 +565,7 @@ Partial Public Class MainForm
         TableLayoutPanel_history.Controls.Add(cb_1, historyDevCount - 1, 2)
 
         TableLayoutPanel_history.ColumnStyles(historyDevCount - 1).SizeType = SizeType.Absolute
-        TableLayoutPanel_history.ColumnStyles(historyDevCount - 1).Width = 60
+        TableLayoutPanel_history.ColumnStyles(historyDevCount - 1).Width = ControlItemWidth
 
         Dim series1 As New Series(devName)
         series1.ChartType = SeriesChartType.Line
@@ -579,7 +579,7 @@ Partial Public Class MainForm
     End Sub
     Private Sub AddDev(ByVal devAddr As Byte, ByVal devName As String)
 
-        Dim colorCnt As Integer
+        Dim cellHeight As Integer
         devCount += 1
 
         ComboBox_choose_scene_dev.Items.Add(devName)
@@ -590,7 +590,7 @@ Partial Public Class MainForm
         ' A new device counts as connected, so it is polled from the next scan.
         is_dev_connect_ok.Add(True)
         ' The simulation count starts at 30:00, matching the reset value used in the timer.
-        dev_simulate_rest_min.Add(30)
+        dev_simulate_rest_min.Add(DEV_SIMULATE_MINUTE)
         dev_simulate_rest_second.Add(0)
         ' The simulation address starts equal to devAddr, so the timer's address check holds for a
         ' new device.
@@ -612,13 +612,13 @@ Partial Public Class MainForm
         dev_alarm_event_list.Add(New List(Of String))
         dev_alarm_time_list.Add(New List(Of String))
 
-        colorCnt = CInt(TableLayoutPanel_dev.Height / TableLayoutPanel_dev.RowCount)
+        cellHeight = CInt(TableLayoutPanel_dev.Height / TableLayoutPanel_dev.RowCount)
 
         Dim tl_label_1 As New Label
-        Dim tc_temp_1 As New Control_temp(ControlItemWidth, colorCnt)
-        Dim tc_color_1 As New Control_color(Me, ControlItemWidth, colorCnt, displayColor)
-        Dim cb_1 As New Control_check(Me, ControlItemWidth, colorCnt)
-        Dim ca_1 As New Control_alarm(ControlItemWidth, colorCnt)
+        Dim tc_temp_1 As New Control_temp(ControlItemWidth, cellHeight)
+        Dim tc_color_1 As New Control_color(Me, ControlItemWidth, cellHeight, displayColor)
+        Dim cb_1 As New Control_check(Me, ControlItemWidth, cellHeight)
+        Dim ca_1 As New Control_alarm(ControlItemWidth, cellHeight)
 
         tl_label_1.Text = devName
         tl_label_1.Width = ControlItemWidth
@@ -639,7 +639,7 @@ Partial Public Class MainForm
         TableLayoutPanel_dev.Controls.Add(cb_1, devCount - 1, 3)
         TableLayoutPanel_dev.Controls.Add(ca_1, devCount - 1, 4)
         TableLayoutPanel_dev.ColumnStyles(devCount - 1).SizeType = SizeType.Absolute
-        TableLayoutPanel_dev.ColumnStyles(devCount - 1).Width = 60
+        TableLayoutPanel_dev.ColumnStyles(devCount - 1).Width = ControlItemWidth
 
         Dim series1 As New Series(devName)
         series1.ChartType = SeriesChartType.Line

@@ -364,7 +364,7 @@ Partial Public Class MainForm
             Dim checkingDevFree As Boolean = False
             Dim i As Integer
             For i = 0 To devCount - 1
-                If tSendCtl.status <> 0 Then
+                If tSendCtl.status <> COM_SEND_STATUS.IDLE Then
                     Exit Sub
                 End If
                 If is_dev_connect_ok.Item(i) = False Then
@@ -417,11 +417,11 @@ Partial Public Class MainForm
             Exit Sub
         End If
 
-        If tSendCtl.status = 0 Then
+        If tSendCtl.status = COM_SEND_STATUS.IDLE Then
             ' status is the send lock: nonzero means a frame is in flight, and Timer_simulate_Tick
             ' also stands down while it is set. It is claimed before the frame is built, so every
             ' early exit below must reset it to 0 or sending stays blocked.
-            tSendCtl.status = 1
+            tSendCtl.status = COM_SEND_STATUS.BUSY
 
             Dim prtStatus As Byte
             If is_dev_simulating.Item(selectedSceneIndex) = True Then
@@ -432,15 +432,15 @@ Partial Public Class MainForm
 
             dev_simulate_addr.Item(selectedSceneIndex) = dev_addr_list.Item(selectedSceneIndex)
 
-            tSendCtl.data(0) = &H7E
+            tSendCtl.data(0) = PKG_START_FLAG
 
             Dim header As New QuestHeader
 
             '填充帧头
             header.addr = dev_addr_list.Item(selectedSceneIndex)
-            header.command = &H81
-            header.dev_type = &H61
-            header.version = &H21
+            header.command = COMMAND_SIMULATE_TEST
+            header.dev_type = PKG_DEV_TYPE
+            header.version = PKG_COMMUNICATION_VERSION
 
             Dim Size As Integer = Marshal.SizeOf(header)
             Dim StructPtr As IntPtr = Marshal.AllocHGlobal(Size)
@@ -451,7 +451,7 @@ Partial Public Class MainForm
 
             ' The loop below copies exactly 8 items into data(1) to data(8), directly after the
             ' &H7E start byte.
-            Dim asclist As List(Of Byte) = byteArrayToAscList(byteArray, 4)
+            Dim asclist As List(Of Byte) = byteArrayToAscList(byteArray, HEADER_LENGTH)
 
             Dim i As Integer
             For i = 0 To 7
@@ -462,14 +462,14 @@ Partial Public Class MainForm
             Dim str_fake_temp As String = TextBox_fake_temp.Text.Trim
             If str_fake_temp = "" Then
                 MessageBox.Show("Please enter the simulation temperature!", "Hint")
-                tSendCtl.status = 0
+                tSendCtl.status = COM_SEND_STATUS.IDLE
                 Exit Sub
             End If
 
             Dim num As Single = 0
             If Single.TryParse(str_fake_temp, num) = False Then
                 MessageBox.Show("Please correct the simulation temperature!", "warning")
-                tSendCtl.status = 0
+                tSendCtl.status = COM_SEND_STATUS.IDLE
                 Exit Sub
             End If
 
@@ -479,7 +479,7 @@ Partial Public Class MainForm
             ' or below.
             If fake_temp > 60 Or fake_temp < -40 Then
                 MessageBox.Show("the simulation temperature scope is -40C to 60C!", "warning")
-                tSendCtl.status = 0
+                tSendCtl.status = COM_SEND_STATUS.IDLE
                 Exit Sub
             End If
 
@@ -574,17 +574,17 @@ Partial Public Class MainForm
             tSendCtl.data(tSendCtl.count - 2) = byteToAsc((u16_crc.u8_0 And 15))
 
 
-            tSendCtl.data(tSendCtl.count - 1) = OFFSET_DATA
-            tSendCtl.status = 1
-            tSendCtl.time_out = 1000
+            tSendCtl.data(tSendCtl.count - 1) = PKG_END_FLAG
+            tSendCtl.status = COM_SEND_STATUS.BUSY
+            tSendCtl.time_out = PKG_SEND_TIMEOUT
             tSendCtl.time_out_flag = 1
-            tSendCtl.param = &H81
+            tSendCtl.param = COMMAND_SIMULATE_TEST
 
             comm.Write(tSendCtl.data, 0, tSendCtl.count)
 
         Else
             ' A frame is still in flight, so this click is not queued.
-            Call delayOperation(5)
+            delayOperation(OPERATE_SIMULATE)
             Exit Sub
         End If
 

@@ -31,17 +31,17 @@ Partial Public Class MainForm
             If currentIntervalType = DataVisualization.Charting.DateTimeIntervalType.Seconds Then
                 ' The live X window always spans 8 intervals. For example, an interval of 5 in
                 ' Minutes gives a 40-minute window starting at displayFromDatetime.
-                displayToDatetime = displayFromDatetime.AddSeconds(8 * currentInterval)
+                displayToDatetime = displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval)
             ElseIf currentIntervalType = DataVisualization.Charting.DateTimeIntervalType.Minutes Then
-                displayToDatetime = displayFromDatetime.AddMinutes(8 * currentInterval)
+                displayToDatetime = displayFromDatetime.AddMinutes(totalIntervalCount * currentInterval)
             ElseIf currentIntervalType = DataVisualization.Charting.DateTimeIntervalType.Hours Then
-                displayToDatetime = displayFromDatetime.AddHours(8 * currentInterval)
+                displayToDatetime = displayFromDatetime.AddHours(totalIntervalCount * currentInterval)
             ElseIf currentIntervalType = DataVisualization.Charting.DateTimeIntervalType.Days Then
-                displayToDatetime = displayFromDatetime.AddDays(8 * currentInterval)
+                displayToDatetime = displayFromDatetime.AddDays(totalIntervalCount * currentInterval)
             Else
                 ' Any interval type other than seconds, minutes, hours or days is treated as
                 ' minutes.
-                displayToDatetime = displayFromDatetime.AddMinutes(8 * currentInterval)
+                displayToDatetime = displayFromDatetime.AddMinutes(totalIntervalCount * currentInterval)
             End If
             Chart_temp.ChartAreas("Default").AxisX.IntervalType = currentIntervalType
             Chart_temp.ChartAreas("Default").AxisX.Interval = currentInterval
@@ -51,7 +51,7 @@ Partial Public Class MainForm
             Chart_temp.ChartAreas("Default").AxisY.Interval = displayTempInterval
             ' The Y window spans 5 steps. For example, a start of 20 with an interval of 2 gives a
             ' top of 30.
-            displayToTemp = displayFromTemp + displayTempInterval * 5
+            displayToTemp = displayFromTemp + displayTempInterval * displayTempIntervalCount
             Chart_temp.ChartAreas("Default").AxisY.Minimum = displayFromTemp
             Chart_temp.ChartAreas("Default").AxisY.Maximum = displayToTemp
 
@@ -64,8 +64,7 @@ Partial Public Class MainForm
             Dialog_history_curve.DBConnection = DBConnection
             If Dialog_history_curve.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Dim devName = Dialog_history_curve.devName
-                Dim isAll = Dialog_history_curve.CheckBox_all.Checked
-                If isAll Then
+                If Dialog_history_curve.CheckBox_all.Checked Then
                     ' Each row of [devices] holds a device name in its first column, and that name
                     ' is also the name of its history table.
                     Dim commandText As String = "SELECT * FROM [devices]"
@@ -323,14 +322,14 @@ Partial Public Class MainForm
             If ScanSpeedDialog.RadioButton_scan_interval_day.Checked Then
                 WriteINI("Settings", "scan_speed_type", "day", iniPath)
                 ' Each larger unit multiplies by one more factor. For example, "minute" with 5
-                ' stores 5 * ControlItemWidth, and "second" stores the count unchanged.
-                scanInterval = num * 24 * ControlItemWidth * ControlItemWidth
+                ' stores 5 * 60, and "second" stores the count unchanged.
+                scanInterval = num * 24 * 60 * 60
             ElseIf ScanSpeedDialog.RadioButton_scan_interval_hour.Checked Then
                 WriteINI("Settings", "scan_speed_type", "hour", iniPath)
-                scanInterval = num * ControlItemWidth * ControlItemWidth
+                scanInterval = num * 60 * 60
             ElseIf ScanSpeedDialog.RadioButton_scan_interval_minute.Checked Then
                 WriteINI("Settings", "scan_speed_type", "minute", iniPath)
-                scanInterval = num * ControlItemWidth
+                scanInterval = num * 60
             Else
                 WriteINI("Settings", "scan_speed_type", "second", iniPath)
                 scanInterval = num
@@ -432,10 +431,10 @@ Partial Public Class MainForm
             scanInterval = Integer.Parse(interval)
             ' Missing or non-positive values fall back to 2.
             If scanInterval <= 0 Then
-                scanInterval = 2
+                scanInterval = DefaultScanInterval
             End If
         Else
-            scanInterval = 2
+            scanInterval = DefaultScanInterval
         End If
         Dim scanFromDateString As String = GetINI("Settings", "scanFromTime", "", iniPath)
         Dim scanEndDateString As String = GetINI("Settings", "scanToTime", "", iniPath)

@@ -45,16 +45,16 @@ Partial Public Class MainForm
             If (currentIntervalType = DateTimeIntervalType.Seconds) Then
                 ' The live X axis spans 8 intervals of the current unit. Example: Minutes with
                 ' interval 5 ends 40 minutes after displayFromDatetime.
-                displayToDatetime = displayFromDatetime.AddSeconds(8 * currentInterval) 'refresh the last scan time based on seconds
+                displayToDatetime = displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval) 'refresh the last scan time based on seconds
             ElseIf (currentIntervalType = DateTimeIntervalType.Minutes) Then
-                displayToDatetime = displayFromDatetime.AddMinutes(8 * currentInterval) 'refresh the last scan time based on minutes
+                displayToDatetime = displayFromDatetime.AddMinutes(totalIntervalCount * currentInterval) 'refresh the last scan time based on minutes
             ElseIf (currentIntervalType = DateTimeIntervalType.Hours) Then
-                displayToDatetime = displayFromDatetime.AddHours(8 * currentInterval) 'refresh the last scan time based on hours
+                displayToDatetime = displayFromDatetime.AddHours(totalIntervalCount * currentInterval) 'refresh the last scan time based on hours
             ElseIf (currentIntervalType = DateTimeIntervalType.Days) Then
-                displayToDatetime = displayFromDatetime.AddDays(8 * currentInterval) 'refresh the last scan time based on days
+                displayToDatetime = displayFromDatetime.AddDays(totalIntervalCount * currentInterval) 'refresh the last scan time based on days
             Else
                 ' Any unit other than seconds, minutes, hours or days is treated as minutes.
-                displayToDatetime = displayFromDatetime.AddMinutes(8 * currentInterval) 'refresh the last scan time based on minutes
+                displayToDatetime = displayFromDatetime.AddMinutes(totalIntervalCount * currentInterval) 'refresh the last scan time based on minutes
             End If
 
             ' The history view writes its axis settings straight to the chart and never assigns
@@ -70,7 +70,7 @@ Partial Public Class MainForm
             Chart_temp.ChartAreas("Default").AxisY.Interval = displayTempInterval 'set temperature interval between each line
             ' The live Y axis always spans five steps above the low limit. Example: from 20 with
             ' interval 5 gives 45.
-            displayToTemp = displayFromTemp + displayTempInterval * 5       'calculate the temperature upper limit
+            displayToTemp = displayFromTemp + displayTempInterval * displayTempIntervalCount       'calculate the temperature upper limit
             Chart_temp.ChartAreas("Default").AxisY.Minimum = displayFromTemp 'set temperature lower limit of Y axis
             Chart_temp.ChartAreas("Default").AxisY.Maximum = displayToTemp   'set temperature upper limit of Y axis
 
@@ -96,10 +96,10 @@ Partial Public Class MainForm
                         Dim ra As New OleDbDataAdapter(sqlCmd, DBConnection)
                         Dim dtDevices As New DataTable("devices")           'Read Data from access table devices
                         ra.Fill(dtDevices)                                  'fill data
-                        Dim devCount As Integer = dtDevices.Rows.Count      'obtain the count of record 
+                        Dim deviceRowCount As Integer = dtDevices.Rows.Count      'obtain the count of record 
                         ' With no device rows the view does not switch and only a message is
                         ' shown.
-                        If (devCount > 0) Then
+                        If (deviceRowCount > 0) Then
                             ' Reset together with the lists below. The points loop indexes
                             ' history_temp_series_list with historyDevCount - 1, so the count and
                             ' the list must start empty and grow together.
@@ -129,14 +129,14 @@ Partial Public Class MainForm
 
                             'history browsing is enabled
                             Dim hasData As Boolean = False      'default no data in the record
-                            For devSequenceNo = 0 To devCount - 1        'read each devices
+                            For devSequenceNo = 0 To deviceRowCount - 1        'read each devices
                                 ' Must run before the points loop below. Points go into
                                 ' history_temp_series_list(historyDevCount - 1), so this call must
                                 ' leave this device's series as that entry.
                                 AddHistoryDev(dtDevices.Rows(devSequenceNo)(0)) 'add corresponding control for the history curve setting 
 
                                 'select the history data from the record for this device
-                                sqlCmd = "SELECT * FROM [" & Replace(CStr(dtDevices.Rows(devSequenceNo)(0)), "]", "]]") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]" 'Read Data from access devices table
+                                sqlCmd = "SELECT * FROM [" & Replace(CStr(dtDevices.Rows(devSequenceNo)(0)), "]", "]]") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# order by [Date_time]" 'Read Data from access devices table
 
 
                                 ' The table name has ] escaped as ]] and the dates sit in #...#
@@ -250,7 +250,7 @@ Partial Public Class MainForm
                 Else                'display only the curve of one device 
 
                     'For curve of only one device
-                    Dim sqlCmd As String = "SELECT * FROM [" & Replace(devName, "]", "]]") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "#" & " order by [Date_time]" 'Read Data from access devices table
+                    Dim sqlCmd As String = "SELECT * FROM [" & Replace(devName, "]", "]]") & "] where [Date_time] >#" & Dialog_history_curve.fromDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# AND [Date_time] <#" & Dialog_history_curve.toDateTime.ToString("yyyy/MM/dd HH:mm:ss", Globalization.DateTimeFormatInfo.InvariantInfo) & "# order by [Date_time]" 'Read Data from access devices table
                     ' Same query shape as the all-devices path: ]] escaping, #...# dates,
                     ' exclusive bounds and sorting by Date_time.
                     Try
@@ -288,10 +288,10 @@ Partial Public Class MainForm
                             tempChartSeries.XValueType = ChartValueType.Time                 'Set Value type of series as time 
                             tempChartSeries.IsValueShownAsLabel = False
                             Chart_temp.Series.Add(tempChartSeries)                           'Add series to chart
-                            For tempCount = 0 To historyTemperatureCount - 1
+                            For rowIndex = 0 To historyTemperatureCount - 1
                                 ' X is given as ToOADate so points line up with AxisX
                                 ' Minimum/Maximum, which are also set in OADate.
-                                tempChartSeries.Points.AddXY(dtHistoryTemperature.Rows(tempCount)(0).ToOADate(), dtHistoryTemperature.Rows(tempCount)(1))
+                                tempChartSeries.Points.AddXY(dtHistoryTemperature.Rows(rowIndex)(0).ToOADate(), dtHistoryTemperature.Rows(rowIndex)(1))
                             Next
 
                             displayHistoryFromDatetime = Dialog_history_curve.fromDateTime           'save the start time of history curve

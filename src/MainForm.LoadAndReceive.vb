@@ -10,7 +10,7 @@ Partial Public Class MainForm
     Protected Overrides Sub WndProc(ByRef m As Message)
         ' A press or double-click on the caption (WM_NCLBUTTONDOWN &HA1, WM_NCLBUTTONDBLCLK &HA3 with
         ' WParam HTCAPTION = 2) is dropped, so the maximized window is neither moved nor restored.
-        If (m.Msg = &HA1 Or m.Msg = &HA3) AndAlso m.WParam.ToInt32 = 2 Then
+        If (m.Msg = &HA1 Or m.Msg = &HA3) AndAlso m.WParam.ToInt32 = HTCAPTION Then
             Exit Sub
         End If
         MyBase.WndProc(m)
@@ -44,7 +44,7 @@ Partial Public Class MainForm
 
         Chart_temp.ChartAreas("Default").AxisY.Interval = displayTempInterval
         ' The Y axis always shows five intervals. Example: from 0 with interval 10 gives 0 to 50.
-        displayToTemp = displayFromTemp + displayTempInterval * 5
+        displayToTemp = displayFromTemp + displayTempInterval * displayTempIntervalCount
         Chart_temp.ChartAreas("Default").AxisY.Minimum = displayFromTemp
         Chart_temp.ChartAreas("Default").AxisY.Maximum = displayToTemp
         currentIntervalType = DateTimeIntervalType.Minutes
@@ -140,24 +140,24 @@ Partial Public Class MainForm
         AddHandler DateTimePicker_to.ValueChanged, AddressOf history_text_changed
 
         If DBConnected Then
-            Dim sqlAlarmCreateCommand As String
+            Dim sqlCreateCommand As String
 
             ' The tables are created on every start. The error raised when a table already exists
             ' is ignored, as is any other error.
-            sqlAlarmCreateCommand = "CREATE TABLE [alarm](Date_time datetime NOT NULL, Device text NOT NULL, Alarm text NOT NULL)"
+            sqlCreateCommand = "CREATE TABLE [alarm](Date_time datetime NOT NULL, Device text NOT NULL, Alarm text NOT NULL)"
 
             Dim myCmd_alarm As OleDbCommand
-            myCmd_alarm = New OleDbCommand(sqlAlarmCreateCommand, DBConnection)
+            myCmd_alarm = New OleDbCommand(sqlCreateCommand, DBConnection)
             Try
                 myCmd_alarm.ExecuteNonQuery()
             Catch ex As Exception
 
             End Try
 
-            sqlAlarmCreateCommand = "CREATE TABLE [devices](Device text NOT NULL,PRIMARY KEY (Device))"
+            sqlCreateCommand = "CREATE TABLE [devices](Device text NOT NULL,PRIMARY KEY (Device))"
 
             Dim myCmd_dev As OleDbCommand
-            myCmd_dev = New OleDbCommand(sqlAlarmCreateCommand, DBConnection)
+            myCmd_dev = New OleDbCommand(sqlCreateCommand, DBConnection)
             Try
                 myCmd_dev.ExecuteNonQuery()
             Catch ex As Exception
@@ -499,8 +499,8 @@ Partial Public Class MainForm
 
         tRevCtl.count = 0
         tRevCtl.end_count = 0
-        tRevCtl.status = 0
-        tRevCtl.time_out = 1000
+        tRevCtl.status = COM_STATUS_IDLE
+        tRevCtl.time_out = PKG_REV_TIMEOUT
         tRevCtl.time_out_flag = 0
     End Sub
 
@@ -510,11 +510,11 @@ Partial Public Class MainForm
         ' packet.
         tRevCtl.count = 0
         tRevCtl.end_count = 0
-        tRevCtl.status = 0
-        tRevCtl.time_out = 1000
+        tRevCtl.status = COM_STATUS_IDLE
+        tRevCtl.time_out = PKG_REV_TIMEOUT
         tRevCtl.time_out_flag = 0
-        tSendCtl.status = 0
-        tSendCtl.time_out = 1000
+        tSendCtl.status = COM_SEND_STATUS.IDLE
+        tSendCtl.time_out = PKG_SEND_TIMEOUT
         tSendCtl.time_out_flag = 0
         ' retryCount starts at 2 each time sending is initialised.
         tSendCtl.retryCount = 2
@@ -536,8 +536,7 @@ Partial Public Class MainForm
         Dim node As TreeNode = Nothing
         Dim index As Integer
         Dim point As Point = New Point(e.X, e.Y)
-        Dim testTreeView As TreeView = Me.TreeView_dev
-        node = testTreeView.GetNodeAt(point)
+        node = Me.TreeView_dev.GetNodeAt(point)
         ' Only device nodes count. The node's position among its siblings is used directly as the
         ' combo index, so both must list devices in the same order.
         If node Is Nothing Then
@@ -573,14 +572,14 @@ Partial Public Class MainForm
         comm.Read(data, 0, n)
 
         If tRevCtl.count = 0 Then
-            If tRevCtl.status = 0 Then
+            If tRevCtl.status = COM_STATUS_IDLE Then
                 ' A lone byte can't be checked against the second header byte, so a single 7E is
                 ' enough to start collecting.
                 If n = 1 Then
-                    If data(0) = &H7E Then
+                    If data(0) = PKG_START_FLAG Then
                         tRevCtl.data(0) = data(0)
                         tRevCtl.count = 1
-                        tRevCtl.status = 1
+                        tRevCtl.status = COM_STATUS_RCV_START
                         Return
                     Else
                         com_read_init()
@@ -593,7 +592,7 @@ Partial Public Class MainForm
                     Dim find_head As Boolean = False
                     Dim head_index As Integer = 0
                     For i As Integer = 0 To n - 2 Step 1
-                        If (data(i) = &H7E) And (data(i + 1) = &H32) Then
+                        If (data(i) = PKG_START_FLAG) And (data(i + 1) = PKG_START2_FLAG) Then
                             find_head = True
                             head_index = i
                             Exit For
@@ -610,14 +609,14 @@ Partial Public Class MainForm
                             tRevCtl.data(tRevCtl.count) = data(i)
                             tRevCtl.count += 1
                         Next
-                        tRevCtl.status = 1
+                        tRevCtl.status = COM_STATUS_RCV_START
                     Else
                         com_read_init()
                     End If
                 End If
             End If
         Else
-            If tRevCtl.status = 1 Then
+            If tRevCtl.status = COM_STATUS_RCV_START Then
                 For i As Integer = 0 To n - 1 Step 1
                     If tRevCtl.count >= tRevCtl.data.Length Then
                         Exit For
@@ -628,7 +627,7 @@ Partial Public Class MainForm
             End If
         End If
 
-        If tRevCtl.status = 1 Then
+        If tRevCtl.status = COM_STATUS_RCV_START Then
             ' After the length is known, each later chunk only checks whether the expected total
             ' has been reached.
             If tRevCtl.end_count > 0 Then
@@ -656,14 +655,14 @@ Partial Public Class MainForm
                     End If
                     ' ck3 and ck4 form one byte and ck2 the other. The U16 value built from them
                     ' is the data length.
-                    Dim high_byte As Byte = (ck3 << 4) + ck4
-                    Dim low_byte As Byte = ck2
+                    Dim low_byte As Byte = (ck3 << 4) + ck4
+                    Dim high_byte As Byte = ck2
                     Dim f As New U16
-                    f.u8_0 = high_byte
-                    f.u8_1 = low_byte
+                    f.u8_0 = low_byte
+                    f.u8_1 = high_byte
                     ' A length that would push the packet past the 2048-byte buffer is rejected
                     ' and the receiver restarts. Without this, end_count could never be reached.
-                    If f.value > PKG_ALL_SIZE OrElse CInt(f.value) + PKG_OTHER_LENGTH > tRevCtl.data.Length Then
+                    If f.value > PKG_ALL_SIZE OrElse f.value + PKG_OTHER_LENGTH > tRevCtl.data.Length Then
                         com_read_init()
                         Return
                     End If
@@ -679,9 +678,9 @@ Partial Public Class MainForm
                 End If
 
             End If
-        ElseIf tRevCtl.status = 4 Then
+        ElseIf tRevCtl.status = COM_STATUS_RCV_TIMEOUT Then
             com_read_init()
-        ElseIf tRevCtl.status = 3 Then
+        ElseIf tRevCtl.status = COM_STATUS_RCV_ERR Then
             com_read_init()
         End If
 

@@ -71,17 +71,17 @@ Partial Public Class MainForm
             ' status 0 means no request is in flight. Setting it to 1 here makes getParam and
             ' writeDevAddr defer through delayOperation, and makes getAlarm send nothing, until
             ' status is 0 again.
-            If (.status = 0) Then
-                .status = 1
+            If (.status = COM_SEND_STATUS.IDLE) Then
+                .status = COM_SEND_STATUS.BUSY
                 setButtonEnable(Button_read, False)
 
                 ' Start byte, left out of the checksum sum below.
-                .data(0) = &H7E
+                .data(0) = PKG_START_FLAG
                 Dim quest_header As New QuestHeader
                 quest_header.addr = dev_addr_list(selectedSceneIndex)
-                quest_header.command = &H47
-                quest_header.dev_type = &H61
-                quest_header.version = &H21
+                quest_header.command = COMMAND_GET_PARAM
+                quest_header.dev_type = PKG_DEV_TYPE
+                quest_header.version = PKG_COMMUNICATION_VERSION
                 Dim size As Integer = Marshal.SizeOf(quest_header)
                 Dim pointer As IntPtr = Marshal.AllocHGlobal(size)
                 Marshal.StructureToPtr(quest_header, pointer, False)
@@ -90,7 +90,7 @@ Partial Public Class MainForm
                 Marshal.FreeHGlobal(pointer)
                 ' Only the first eight entries of the converted header are copied, into data(1) to
                 ' data(8). data(0) keeps the 0x7E start byte.
-                Dim quest_header_list As List(Of Byte) = byteArrayToAscList(buffer, 4)
+                Dim quest_header_list As List(Of Byte) = byteArrayToAscList(buffer, HEADER_LENGTH)
                 For i As Integer = 0 To 7
                     .data(i + 1) = quest_header_list(i)
                 Next
@@ -147,17 +147,17 @@ Partial Public Class MainForm
                 .data(.count - 4) = byteToAsc(((value_t.u8_1) And &HF))
                 .data(.count - 3) = byteToAsc(((value_t.u8_0 >> 4) And &HF))
                 .data(.count - 2) = byteToAsc(((value_t.u8_0) And &HF))
-                ' The terminator is 13 (carriage return) because it reuses OFFSET_DATA's value.
+                ' The terminator is 13 (carriage return), taken from PKG_END_FLAG.
                 ' Changing that constant would change the terminator too.
-                .data(.count - 1) = OFFSET_DATA
+                .data(.count - 1) = PKG_END_FLAG
 
-                .time_out = 1000
+                .time_out = PKG_SEND_TIMEOUT
                 .time_out_flag = 1
                 ' param holds the same command code as the header (0x47); keep the two equal.
-                .param = &H47
+                .param = COMMAND_GET_PARAM
                 comm.Write(.data, 0, .count)
             Else
-                delayOperation(3)
+                delayOperation(OPERATE_GET_PARAM)
             End If
         End With
 
@@ -172,21 +172,21 @@ Partial Public Class MainForm
         With tSendCtl
             ' When a request is already in flight, this returns without sending or queuing
             ' anything, unlike getParam.
-            If (.status = 0) Then
-                .status = 1
-                .data(0) = &H7E
+            If (.status = COM_SEND_STATUS.IDLE) Then
+                .status = COM_SEND_STATUS.BUSY
+                .data(0) = PKG_START_FLAG
                 Dim quest_header As New QuestHeader
                 quest_header.addr = addr
-                quest_header.command = &H44
-                quest_header.dev_type = &H61
-                quest_header.version = &H21
+                quest_header.command = COMMAND_GET_ALARM
+                quest_header.dev_type = PKG_DEV_TYPE
+                quest_header.version = PKG_COMMUNICATION_VERSION
                 Dim size As Integer = Marshal.SizeOf(quest_header)
                 Dim pointer As IntPtr = Marshal.AllocHGlobal(size)
                 Marshal.StructureToPtr(quest_header, pointer, False)
                 Dim buffer(size - 1) As Byte
                 Marshal.Copy(pointer, buffer, 0, size)
                 Marshal.FreeHGlobal(pointer)
-                Dim quest_header_list As List(Of Byte) = byteArrayToAscList(buffer, 4)
+                Dim quest_header_list As List(Of Byte) = byteArrayToAscList(buffer, HEADER_LENGTH)
                 For i As Integer = 0 To 7
                     .data(i + 1) = quest_header_list(i)
                 Next
@@ -228,10 +228,10 @@ Partial Public Class MainForm
                 .data(.count - 4) = byteToAsc(((value_t.u8_1) And &HF))
                 .data(.count - 3) = byteToAsc(((value_t.u8_0 >> 4) And &HF))
                 .data(.count - 2) = byteToAsc(((value_t.u8_0) And &HF))
-                .data(.count - 1) = OFFSET_DATA
-                .time_out = 1000
+                .data(.count - 1) = PKG_END_FLAG
+                .time_out = PKG_SEND_TIMEOUT
                 .time_out_flag = 1
-                .param = &H44
+                .param = COMMAND_GET_ALARM
                 comm.Write(.data, 0, .count)
             End If
 
@@ -286,16 +286,16 @@ Partial Public Class MainForm
     End Sub
     Private Sub writeDevAddr()
         With tSendCtl
-            If (.status = 0) Then
-                .status = 1
-                .data(0) = &H7E
+            If (.status = COM_SEND_STATUS.IDLE) Then
+                .status = COM_SEND_STATUS.BUSY
+                .data(0) = PKG_START_FLAG
                 Dim quest_header As New QuestHeader
                 ' The frame is addressed to the device's current address. The new address travels
                 ' only in the payload below.
                 quest_header.addr = writeAddrOldValue
-                quest_header.command = &H80
-                quest_header.dev_type = &H61
-                quest_header.version = &H21
+                quest_header.command = COMMAND_WRITE_ADDR
+                quest_header.dev_type = PKG_DEV_TYPE
+                quest_header.version = PKG_COMMUNICATION_VERSION
 
                 Dim size As Integer = Marshal.SizeOf(quest_header)
                 Dim pointer As IntPtr = Marshal.AllocHGlobal(size)
@@ -303,7 +303,7 @@ Partial Public Class MainForm
                 Dim buffer(size - 1) As Byte
                 Marshal.Copy(pointer, buffer, 0, size)
                 Marshal.FreeHGlobal(pointer)
-                Dim quest_header_list As List(Of Byte) = byteArrayToAscList(buffer, 4)
+                Dim quest_header_list As List(Of Byte) = byteArrayToAscList(buffer, HEADER_LENGTH)
                 For i As Integer = 0 To 7
                     .data(i + 1) = quest_header_list(i)
                 Next
@@ -349,14 +349,14 @@ Partial Public Class MainForm
                 .data(.count - 4) = byteToAsc(((value_t.u8_1) And &HF))
                 .data(.count - 3) = byteToAsc(((value_t.u8_0 >> 4) And &HF))
                 .data(.count - 2) = byteToAsc(((value_t.u8_0) And &HF))
-                .data(.count - 1) = OFFSET_DATA
+                .data(.count - 1) = PKG_END_FLAG
 
-                .time_out = 1000
+                .time_out = PKG_SEND_TIMEOUT
                 .time_out_flag = 1
-                .param = &H80
+                .param = COMMAND_WRITE_ADDR
                 comm.Write(.data, 0, .count)
             Else
-                delayOperation(8)
+                delayOperation(OPERATE_WRITE_ADDR)
             End If
         End With
     End Sub
@@ -552,7 +552,7 @@ Partial Public Class MainForm
             displayFromTemp = CurveDisplayDialog.fromTemp
             ' The Y axis spans five intervals above the start: start 20 with interval 10 gives 20
             ' to 70.
-            displayToTemp = displayFromTemp + displayTempInterval * 5
+            displayToTemp = displayFromTemp + displayTempInterval * displayTempIntervalCount
             Chart_temp.ChartAreas("Default").AxisY.Minimum = displayFromTemp
             Chart_temp.ChartAreas("Default").AxisY.Maximum = displayToTemp
 
@@ -572,22 +572,22 @@ Partial Public Class MainForm
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Days
                 ' The X axis spans eight intervals from displayFromDatetime, e.g. interval 5 in
                 ' minutes gives 40 minutes.
-                toDateTime = displayFromDatetime.AddDays(8 * intervalNum)
+                toDateTime = displayFromDatetime.AddDays(totalIntervalCount * intervalNum)
             ElseIf ScanSpeedDialog.RadioButton_scan_interval_hour.Checked Then
                 currentIntervalType = DateTimeIntervalType.Hours
                 WriteINI("Settings", "scan_speed_type", "hour", iniFile)
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Hours
-                toDateTime = displayFromDatetime.AddHours(8 * intervalNum)
+                toDateTime = displayFromDatetime.AddHours(totalIntervalCount * intervalNum)
             ElseIf ScanSpeedDialog.RadioButton_scan_interval_minute.Checked Then
                 currentIntervalType = DateTimeIntervalType.Minutes
                 WriteINI("Settings", "scan_speed_type", "minute", iniFile)
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Minutes
-                toDateTime = displayFromDatetime.AddMinutes(8 * intervalNum)
+                toDateTime = displayFromDatetime.AddMinutes(totalIntervalCount * intervalNum)
             Else
                 currentIntervalType = DateTimeIntervalType.Seconds
                 WriteINI("Settings", "scan_speed_type", "second", iniFile)
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds
-                toDateTime = displayFromDatetime.AddSeconds(8 * intervalNum)
+                toDateTime = displayFromDatetime.AddSeconds(totalIntervalCount * intervalNum)
             End If
             displayToDatetime = toDateTime
             ' Chart DateTime axes take OLE Automation date values, hence ToOADate.
@@ -619,7 +619,7 @@ Partial Public Class MainForm
             End If
 
             displayFromTemp = CurveDisplayDialog.fromTemp
-            displayToTemp = displayFromTemp + displayTempInterval * 5
+            displayToTemp = displayFromTemp + displayTempInterval * displayTempIntervalCount
             Chart_temp.ChartAreas("Default").AxisY.Minimum = displayFromTemp
             Chart_temp.ChartAreas("Default").AxisY.Maximum = displayToTemp
 

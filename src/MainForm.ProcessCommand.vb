@@ -6,17 +6,16 @@ Partial Public Class MainForm
 
     Private Sub process_command()
         'receive command
-        tRevCtl.status = 2
+        tRevCtl.status = COM_STATUS_RCV_END
 
         'checksum
         Dim c As U16
         Dim checksum As UInt16 = 0
-        Dim ck = 1
 
         ' This sums everything from index 1 up to the byte before the four checksum characters.
         ' Index 0, the checksum characters and the last byte are left out. At most 257 bytes of
         ' 255 fit in the UInt16 total (257 * 255 = 65535).
-        For i = ck To tRevCtl.end_count - 6
+        For i = 1 To tRevCtl.end_count - 6
             checksum = checksum + tRevCtl.data(i)
         Next
         ' Inverting all 16 bits and adding 1 is the two's complement, so the summed bytes plus the
@@ -61,9 +60,9 @@ Partial Public Class MainForm
         resp_header = Marshal.PtrToStructure(ptr, GetType(ResponseHeader))
         Marshal.FreeHGlobal(ptr)
 
-        ' The byte before end_count must equal OFFSET_DATA. Otherwise nothing in the frame is
+        ' The byte before end_count must equal PKG_END_FLAG. Otherwise nothing in the frame is
         ' acted on.
-        If tRevCtl.data(tRevCtl.end_count - 1) <> OFFSET_DATA Then
+        If tRevCtl.data(tRevCtl.end_count - 1) <> PKG_END_FLAG Then
             setStatusStrip("End Flag Error:" + tRevCtl.data(tRevCtl.count - 1).ToString("X2"))
             com_read_init()
             Exit Sub
@@ -72,8 +71,8 @@ Partial Public Class MainForm
         Dim result As Byte = resp_header.result
         ' The reply is decoded by tSendCtl.param, the command last sent. A late reply to an
         ' earlier command would be decoded as the current one.
-        If result = 0 Then
-            If tSendCtl.param = 69 Then 'control on off
+        If result = RESULT_OK Then
+            If tSendCtl.param = COMMAND_OPEN_CLOSE Then 'control on off
                 com_read_init()
                 ' The stored flag is toggled, not read from the reply. It stays right only if the
                 ' command sent was the opposite of is_dev_open for that index.
@@ -100,7 +99,7 @@ Partial Public Class MainForm
                         stopSimulate(selectedSceneIndex)
                     End If
                 End If
-            ElseIf tSendCtl.param = 66 Then 'get data
+            ElseIf tSendCtl.param = COMMAND_GET_DATA Then 'get data
                 ' 36 is the only accepted frame length for this reply. Any other length is
                 ' reported and dropped before decoding.
                 If tRevCtl.end_count <> 36 Then 'data len error
@@ -124,7 +123,7 @@ Partial Public Class MainForm
                 Dim site_temp As U16
                 Dim intfan_speed As U16
                 Dim extfan_speed As U16
-                Dim site_high As Boolean
+                Dim site_negative As Boolean
 
                 site_temp.value = data.site_temp
                 intfan_speed.value = data.intfan_speed
@@ -133,9 +132,9 @@ Partial Public Class MainForm
                 ' Bit 7 of u8_0 is the sign flag of a sign-magnitude value. It must be cleared
                 ' before the swap, or it would end up in the magnitude.
                 If (site_temp.u8_0 And &H80) <> 0 Then
-                    site_high = True
+                    site_negative = True
                 Else
-                    site_high = False
+                    site_negative = False
                 End If
                 site_temp.u8_0 = (site_temp.u8_0 And &H7F)
 
@@ -145,18 +144,18 @@ Partial Public Class MainForm
                 ' The value is still unsigned here. The sign is added as a "-" prefix for display
                 ' and applied to the number only further down.
                 Dim real_site_temp As Single = (site_temp.value / 10.0)
-                Dim env_high As Boolean
+                Dim env_negative As Boolean
 
                 If ((env_temp And &H80)) Then
-                    env_high = True
+                    env_negative = True
                 Else
-                    env_high = False
+                    env_negative = False
                 End If
                 ' This is a one-byte sign-magnitude value in whole degrees, ranging from -127 to
                 ' 127. &H85 reads as -5.
                 env_temp = (env_temp And &H7F)
                 Dim real_env_temp As Single = env_temp
-                If env_high Then real_env_temp = -real_env_temp
+                If env_negative Then real_env_temp = -real_env_temp
                 intfan_speed.value = (intfan_speed.value << 8) Or (intfan_speed.value >> 8)
                 extfan_speed.value = (extfan_speed.value << 8) Or (extfan_speed.value >> 8)
                 ' Only the low nibble is used and 1 is added, so 0 shows as V1.0 and &HF as V16.0.
@@ -168,9 +167,9 @@ Partial Public Class MainForm
                 ' Text boxes are updated only when the replying address belongs to the selected
                 ' device. Other devices are still charted and logged below.
                 If selectedSceneIndex >= 0 AndAlso currentScanAddr = dev_addr_list(selectedSceneIndex) Then
-                    setText(TextBox_site_temperature, If(site_high = True, "-", "") + real_site_temp.ToString("f1"))
-                    setText(TextBox_real_temp, If(site_high = True, "-", "") + real_site_temp.ToString("f1"))
-                    setText(TextBox_env_temperature, If(env_high = True, "-", "") + env_temp.ToString())
+                    setText(TextBox_site_temperature, If(site_negative = True, "-", "") + real_site_temp.ToString("f1"))
+                    setText(TextBox_real_temp, If(site_negative = True, "-", "") + real_site_temp.ToString("f1"))
+                    setText(TextBox_env_temperature, If(env_negative = True, "-", "") + env_temp.ToString())
                     setText(TextBox_internal_fan_speed, intfan_speed.value.ToString())
                     setText(TextBox_external_fan_speed, extfan_speed.value.ToString())
                     setText(TextBox_hardware_version, "V" + hardware_ver.ToString() + ".0")
@@ -180,12 +179,12 @@ Partial Public Class MainForm
                 If currentScanAddr = dev_addr_list(currentScanIndex) Then
                     Dim datet As DateTime = DateTime.Now
                     'add chart point
-                    setTemp(currentScanIndex, If(site_high, "-", "") & real_site_temp.ToString("f1"))
+                    setTemp(currentScanIndex, If(site_negative, "-", "") & real_site_temp.ToString("f1"))
 
                     ' This is negated only after the text fields and setTemp have used the
                     ' unsigned value with a "-" prefix. Moving it earlier would show "--". The
                     ' chart and the database get the signed value.
-                    If site_high Then real_site_temp = -real_site_temp
+                    If site_negative Then real_site_temp = -real_site_temp
                     ' A chart failure is ignored so the database row below is still written.
                     Try
                         putChartTemp(datet.ToOADate(), real_site_temp)
@@ -230,18 +229,18 @@ Partial Public Class MainForm
                 ' The data reply chains straight into the alarm query for the same address, so
                 ' each device is polled for data and then for alarms.
                 getAlarm(currentScanAddr)
-            ElseIf tSendCtl.param = 73 Then 'set param
+            ElseIf tSendCtl.param = COMMAND_SET_PARAM Then 'set param
                 com_read_init()
                 setButtonText(Button_set_param, "Set")
                 setStatusStrip("params set sucessful!")
                 setButtonEnable(Button_set_param, True)
                 com_send_init()
-            ElseIf tSendCtl.param = 128 Then 'set address
+            ElseIf tSendCtl.param = COMMAND_WRITE_ADDR Then 'set address
                 com_read_init()
                 DevAddrChanged = True
                 setStatusStrip("write address sucessful!")
                 com_send_init()
-            ElseIf tSendCtl.param = 129 Then 'set device open or close
+            ElseIf tSendCtl.param = COMMAND_SIMULATE_TEST Then 'set device open or close
 
                 ' Code 129 is shared by several operations. The flags are tested in this order,
                 ' and only the first one set is handled.
@@ -291,7 +290,7 @@ Partial Public Class MainForm
                     com_send_init()
                 End If
 
-            ElseIf tSendCtl.param = 71 Then 'get param
+            ElseIf tSendCtl.param = COMMAND_GET_PARAM Then 'get param
                 ' Only 48-byte frames are accepted for parameters.
                 If tRevCtl.end_count <> 48 Then 'data len error
                     setStatusStrip("get param:data length error count=" + tRevCtl.count.ToString())
@@ -365,16 +364,16 @@ Partial Public Class MainForm
                     setRadio(RadioButton_pid, True)
                 End If
 
-                Dim freezet_high As Boolean
+                Dim freeze_negative As Boolean
                 Dim real_freeze_temp As Single
 
-                Dim heatt_high As Boolean
+                Dim heat_negative As Boolean
                 Dim real_heat_temp As Single
 
                 If (freeze_temp And &H80) <> 0 Then
-                    freezet_high = True
+                    freeze_negative = True
                 Else
-                    freezet_high = False
+                    freeze_negative = False
                 End If
                 ' &HFF7F clears only bit 7, the sign flag, before the swap. Example: raw &H9680
                 ' has the flag set; masking gives &H9600, the swap gives &H0096 = 150, and it
@@ -382,7 +381,7 @@ Partial Public Class MainForm
                 freeze_temp = freeze_temp And &HFF7F
                 freeze_temp = (((freeze_temp >> 8) And &HFF) Or ((freeze_temp << 8) And &HFF00))
                 real_freeze_temp = (freeze_temp) / 10.0
-                setText(TextBox_freeze_temperature, If(freezet_high = True, "-", "") + real_freeze_temp.ToString("f1"))
+                setText(TextBox_freeze_temperature, If(freeze_negative = True, "-", "") + real_freeze_temp.ToString("f1"))
                 ' Sensitivities carry no sign flag; only the bytes are swapped. They are in
                 ' tenths: &H0500 becomes 5 and shows as 0.5.
                 freeze_sensitivity = (((freeze_sensitivity >> 8) And &HFF) Or ((freeze_sensitivity << 8) And &HFF00))
@@ -390,14 +389,14 @@ Partial Public Class MainForm
                 setText(TextBox_freeze_sensitivity, real_freeze_sensitivity.ToString("f1"))
 
                 If (heat_temp And &H80) <> 0 Then
-                    heatt_high = True
+                    heat_negative = True
                 Else
-                    heatt_high = False
+                    heat_negative = False
                 End If
                 heat_temp = heat_temp And &HFF7F
                 heat_temp = (((heat_temp >> 8) And &HFF) Or ((heat_temp << 8) And &HFF00))
                 real_heat_temp = (heat_temp) / 10.0
-                setText(TextBox_heat_temperature, If(heatt_high = True, "-", "") + real_heat_temp.ToString("f1"))
+                setText(TextBox_heat_temperature, If(heat_negative = True, "-", "") + real_heat_temp.ToString("f1"))
 
                 heat_sensitivity = (((heat_sensitivity >> 8) And &HFF) Or ((heat_sensitivity << 8) And &HFF00))
                 Dim real_heat_sensitivity As Single = (heat_sensitivity) / 10.0
@@ -406,35 +405,35 @@ Partial Public Class MainForm
                 setText(TextBox_fan_work_interval, fan_work_interval.ToString())
 
 
-                Dim lowt_high As Boolean
-                Dim hight_high As Boolean
+                Dim low_alarm_negative As Boolean
+                Dim high_alarm_negative As Boolean
 
                 ' Alarm limits are single bytes in whole degrees with bit 7 as the sign, like the
                 ' ambient temperature.
                 If (high_temp_alarm And &H80) <> 0 Then
-                    hight_high = True
+                    high_alarm_negative = True
                 Else
-                    hight_high = False
+                    high_alarm_negative = False
                 End If
                 high_temp_alarm = high_temp_alarm And &H7F
 
-                setText(TextBox_high_temp_limit, If(hight_high = True, "-", "") + high_temp_alarm.ToString())
+                setText(TextBox_high_temp_limit, If(high_alarm_negative = True, "-", "") + high_temp_alarm.ToString())
 
                 If (low_temp_alarm And &H80) <> 0 Then
-                    lowt_high = True
+                    low_alarm_negative = True
                 Else
-                    lowt_high = False
+                    low_alarm_negative = False
                 End If
                 low_temp_alarm = low_temp_alarm And &H7F
 
-                setText(TextBox_low_temp_limit, If(lowt_high = True, "-", "") + low_temp_alarm.ToString())
+                setText(TextBox_low_temp_limit, If(low_alarm_negative = True, "-", "") + low_temp_alarm.ToString())
 
                 com_read_init()
                 setButtonText(Button_set_param, "Set")
                 setStatusStrip("Read Params Sucessful!")
                 setButtonEnable(Button_read, True)
                 com_send_init()
-            ElseIf tSendCtl.param = 68 Then
+            ElseIf tSendCtl.param = COMMAND_GET_ALARM Then
 
                 ' Only 24-byte frames are accepted for alarms.
                 If tRevCtl.end_count <> 24 Then 'data len error
@@ -960,19 +959,19 @@ Partial Public Class MainForm
             ' Non-zero result codes are only reported, with unknown values shown in hex. Nothing
             ' is retried here.
             Select Case result
-                Case 1
+                Case RESULT_FAIL_VER
                     setStatusStrip("Error:RESULT_FAIL_VER")
-                Case 2
+                Case RESULT_FAIL_CHKSUM
                     setStatusStrip("Error:RESULT_FAIL_CHKSUM")
-                Case 3
+                Case RESULT_FAIL_LCHKSUM
                     setStatusStrip("Error:RESULT_FAIL_LCHKSUM")
-                Case 4
+                Case RESULT_FAIL_COMMAND
                     setStatusStrip("Error:RESULT_FAIL_COMMAND")
-                Case 5
+                Case RESULT_FAIL_FORMAT
                     setStatusStrip("Error:RESULT_FAIL_FORMAT")
-                Case 6
+                Case RESULT_FAIL_DATA
                     setStatusStrip("Error:RESULT_FAIL_DATA")
-                Case 128
+                Case RESULT_FAIL_OTHER
                     setStatusStrip("Error:RESULT_FAIL_OTHER")
                 Case Else
                     setStatusStrip("Error:" + result.ToString("X2"))

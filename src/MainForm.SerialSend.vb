@@ -97,56 +97,56 @@ Partial Public Class MainForm
                 Label_scan_interval.Text = "1sec"
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds
-                toDateTime = fromDateTime.AddSeconds(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddSeconds(totalIntervalCount * currentInterval)
             Case 1
                 currentInterval = 10.0
                 currentIntervalType = DateTimeIntervalType.Seconds
                 Label_scan_interval.Text = "10sec"
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm:ss"
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Seconds
-                toDateTime = fromDateTime.AddSeconds(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddSeconds(totalIntervalCount * currentInterval)
             Case 2
                 currentInterval = 1.0
                 currentIntervalType = DateTimeIntervalType.Minutes
                 Label_scan_interval.Text = "1min"
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Minutes
-                toDateTime = fromDateTime.AddMinutes(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddMinutes(totalIntervalCount * currentInterval)
             Case 3
                 currentInterval = 5.0
                 currentIntervalType = DateTimeIntervalType.Minutes
                 Label_scan_interval.Text = "5min"
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Minutes
-                toDateTime = fromDateTime.AddMinutes(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddMinutes(totalIntervalCount * currentInterval)
             Case 4
                 currentInterval = 10.0
                 Label_scan_interval.Text = "10min"
                 currentIntervalType = DateTimeIntervalType.Minutes
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Minutes
-                toDateTime = fromDateTime.AddMinutes(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddMinutes(totalIntervalCount * currentInterval)
             Case 5
                 currentInterval = 30.0
                 Label_scan_interval.Text = "30min"
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
                 currentIntervalType = DateTimeIntervalType.Minutes
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Minutes
-                toDateTime = fromDateTime.AddMinutes(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddMinutes(totalIntervalCount * currentInterval)
             Case 6
                 currentInterval = 1.0
                 Label_scan_interval.Text = "1hour"
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
                 currentIntervalType = DateTimeIntervalType.Hours
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Hours
-                toDateTime = fromDateTime.AddHours(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddHours(totalIntervalCount * currentInterval)
             Case 7
                 currentInterval = 2.0
                 Label_scan_interval.Text = "2hour"
                 currentIntervalType = DateTimeIntervalType.Hours
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "HH:mm"
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Hours
-                toDateTime = fromDateTime.AddHours(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddHours(totalIntervalCount * currentInterval)
             Case 8
                 currentInterval = 6.0
                 Label_scan_interval.Text = "6hour"
@@ -154,21 +154,21 @@ Partial Public Class MainForm
                 ' From 6 hours up, the window spans at least 48 hours, so labels include the date.
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd HH:mm"
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Hours
-                toDateTime = fromDateTime.AddHours(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddHours(totalIntervalCount * currentInterval)
             Case 9
                 currentInterval = 12.0
                 Label_scan_interval.Text = "12hour"
                 currentIntervalType = DateTimeIntervalType.Hours
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd HH:mm"
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Hours
-                toDateTime = fromDateTime.AddHours(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddHours(totalIntervalCount * currentInterval)
             Case 10
                 currentInterval = 1.0
                 Label_scan_interval.Text = "1day"
                 currentIntervalType = DateTimeIntervalType.Days
                 Chart_temp.ChartAreas("Default").AxisX.LabelStyle.Format = "MM/dd"
                 Chart_temp.ChartAreas("Default").AxisX.IntervalType = DateTimeIntervalType.Days
-                toDateTime = fromDateTime.AddDays(8.0 * currentInterval)
+                toDateTime = fromDateTime.AddDays(totalIntervalCount * currentInterval)
         End Select
         ' Only the live view stores its end time; the history view's range is left as it was.
         If Not Me.IsDisplayHistoryCurve Then
@@ -354,14 +354,14 @@ Partial Public Class MainForm
         ' Status 0 means no request is in flight. It is set to 1 before the frame is built, so
         ' only one frame occupies tSendCtl at a time. Timer_send_Tick resends or reports timeouts
         ' based on tSendCtl.param.
-        If tSendCtl.status = 0 Then
-            tSendCtl.status = 1
-            tSendCtl.data(0) = 126
+        If tSendCtl.status = COM_SEND_STATUS.IDLE Then
+            tSendCtl.status = COM_SEND_STATUS.BUSY
+            tSendCtl.data(0) = PKG_START_FLAG
             q_header = New QuestHeader
             q_header.addr = dev_addr_list(selectedSceneIndex)
-            q_header.command = 69
-            q_header.dev_type = 97
-            q_header.version = 33
+            q_header.command = COMMAND_OPEN_CLOSE
+            q_header.dev_type = PKG_DEV_TYPE
+            q_header.version = PKG_COMMUNICATION_VERSION
             size = Marshal.SizeOf(q_header)
             ' Allocate unmanaged memory.
             ptr = Marshal.AllocHGlobal(size)
@@ -373,7 +373,7 @@ Partial Public Class MainForm
             Marshal.FreeHGlobal(ptr)
             ' The first eight entries go to data(1..8), right after the start byte 126 at index 0
             ' and before the length field at data(9).
-            list = byteArrayToAscList(header_bytes, 4)
+            list = byteArrayToAscList(header_bytes, HEADER_LENGTH)
             Dim i As Integer
             For i = 0 To 7
                 tSendCtl.data(1 + i) = list(i)
@@ -417,7 +417,7 @@ Partial Public Class MainForm
             ' field and the data characters. It leaves out the start byte at index 0 and the five
             ' bytes written after it.
             For n = 1 To tSendCtl.count - 6
-                sum = sum + CInt(tSendCtl.data(n))
+                sum = sum + tSendCtl.data(n)
             Next
             ' Xor with &HFFFF then adding 1 is the two's complement, so the byte sum plus the
             ' checksum wraps to zero in 16 bits.
@@ -438,11 +438,11 @@ Partial Public Class MainForm
             tSendCtl.data(tSendCtl.count - 4) = byteToAsc(val.u8_1 And &HF)
             tSendCtl.data(tSendCtl.count - 3) = byteToAsc(val.u8_0 >> 4)
             tSendCtl.data(tSendCtl.count - 2) = byteToAsc(val.u8_0 And &HF)
-            tSendCtl.data(tSendCtl.count - 1) = OFFSET_DATA
-            tSendCtl.status = 1
-            tSendCtl.time_out = 1000
+            tSendCtl.data(tSendCtl.count - 1) = PKG_END_FLAG
+            tSendCtl.status = COM_SEND_STATUS.BUSY
+            tSendCtl.time_out = PKG_SEND_TIMEOUT
             tSendCtl.time_out_flag = 1
-            tSendCtl.param = 69
+            tSendCtl.param = COMMAND_OPEN_CLOSE
             comm.Write(tSendCtl.data, 0, tSendCtl.count)
 
 
@@ -450,9 +450,9 @@ Partial Public Class MainForm
             ' A request is already pending, so the open or close is deferred through
             ' delayOperation instead of overwriting the send buffer.
             If Me.RadioButton_open.Checked Then
-                Me.delayOperation(1)
+                Me.delayOperation(OPERATE_OPEN_DEV)
             Else
-                Me.delayOperation(2)
+                Me.delayOperation(OPERATE_CLOSE_DEV)
             End If
 
         End If
@@ -468,7 +468,7 @@ Partial Public Class MainForm
         ' comes from the open/close handler, 66 from getData).
         If tSendCtl.retryCount = 0 Then
             Timer_send.Enabled = False
-            If tSendCtl.param = 69 Then
+            If tSendCtl.param = COMMAND_OPEN_CLOSE Then
 
                 com_send_init()
                 ' Failure handling depends on which operation set its flag: closing all devices, a
@@ -496,7 +496,7 @@ Partial Public Class MainForm
                     End If
                 End If
 
-            ElseIf tSendCtl.param = 129 Then
+            ElseIf tSendCtl.param = COMMAND_SIMULATE_TEST Then
 
                 com_send_init()
                 If Me.CloseAllDev Then
@@ -529,7 +529,7 @@ Partial Public Class MainForm
                 End If
 
 
-            ElseIf tSendCtl.param = 66 Then
+            ElseIf tSendCtl.param = COMMAND_GET_DATA Then
 
                 com_send_init()
 
@@ -539,7 +539,7 @@ Partial Public Class MainForm
                     Return
                 End If
                 Me.dev_retry_count_list(currentScanIndex) += 1
-                If Me.dev_retry_count_list(currentScanIndex) > 0 Then
+                If Me.dev_retry_count_list(currentScanIndex) > MaxRetryCount Then
                     Me.is_dev_connect_ok(currentScanIndex) = False
                     Me.Timer_send.Enabled = False
                     Dim dt As Date
@@ -581,7 +581,7 @@ Partial Public Class MainForm
                     Me.getAlarm(currentScanAddr)
                 End If
 
-            ElseIf tSendCtl.param = 68 Then
+            ElseIf tSendCtl.param = COMMAND_GET_ALARM Then
                 com_send_init()
 
 
@@ -589,7 +589,7 @@ Partial Public Class MainForm
                     Return
                 End If
                 Me.dev_retry_count_list(currentScanIndex) += 1
-                If Me.dev_retry_count_list(currentScanIndex) > 0 Then
+                If Me.dev_retry_count_list(currentScanIndex) > MaxRetryCount Then
                     Me.is_dev_connect_ok(currentScanIndex) = False
                     Me.Timer_send.Enabled = False
                     Dim dt As Date
@@ -643,18 +643,18 @@ Partial Public Class MainForm
                     currentScanIndex = 0
                 End If
 
-            ElseIf tSendCtl.param = 71 Then
+            ElseIf tSendCtl.param = COMMAND_GET_PARAM Then
                 com_send_init()
                 setStatusStrip("get parameters fail!")
                 setButtonEnable(Me.Button_read, True)
                 MessageBox.Show("get parameters fail!")
-            ElseIf tSendCtl.param = 73 Then
+            ElseIf tSendCtl.param = COMMAND_SET_PARAM Then
                 com_send_init()
 
                 setStatusStrip("set parameters fail!")
                 setButtonEnable(Me.Button_set_param, True)
                 MessageBox.Show("set parameters fail!")
-            ElseIf tSendCtl.param = 128 Then
+            ElseIf tSendCtl.param = COMMAND_WRITE_ADDR Then
                 com_send_init()
                 setStatusStrip("write address fail!")
                 MessageBox.Show("write address fail!")
@@ -690,14 +690,14 @@ Partial Public Class MainForm
         Dim size As Integer
 
         ' If a request is already pending, this poll is skipped without retrying.
-        If tSendCtl.status = 0 Then
-            tSendCtl.status = 1
-            tSendCtl.data(0) = 126
+        If tSendCtl.status = COM_SEND_STATUS.IDLE Then
+            tSendCtl.status = COM_SEND_STATUS.BUSY
+            tSendCtl.data(0) = PKG_START_FLAG
             q_header = New QuestHeader
             q_header.addr = addr
-            q_header.command = 66
-            q_header.dev_type = 97
-            q_header.version = 33
+            q_header.command = COMMAND_GET_DATA
+            q_header.dev_type = PKG_DEV_TYPE
+            q_header.version = PKG_COMMUNICATION_VERSION
             size = Marshal.SizeOf(q_header)
             ' Allocate unmanaged memory.
             ptr = Marshal.AllocHGlobal(size)
@@ -705,7 +705,7 @@ Partial Public Class MainForm
             ReDim header_bytes(size - 1)
             Marshal.Copy(ptr, header_bytes, 0, size)
             Marshal.FreeHGlobal(ptr)
-            list = byteArrayToAscList(header_bytes, 4)
+            list = byteArrayToAscList(header_bytes, HEADER_LENGTH)
             Dim i As Integer
             For i = 0 To 7
                 tSendCtl.data(1 + i) = list(i)
@@ -740,7 +740,7 @@ Partial Public Class MainForm
             sum = 0
             Dim n As Integer
             For n = 1 To tSendCtl.count - 6
-                sum = sum + CInt(tSendCtl.data(n))
+                sum = sum + tSendCtl.data(n)
             Next
             sum = sum Xor &HFFFF
             ' sum is UShort, so adding 1 to &HFFFF overflows and throws. The Catch supplies 0,
@@ -757,11 +757,11 @@ Partial Public Class MainForm
             tSendCtl.data(tSendCtl.count - 4) = (byteToAsc(val.u8_1 And &HF))
             tSendCtl.data(tSendCtl.count - 3) = (byteToAsc(val.u8_0 >> 4))
             tSendCtl.data(tSendCtl.count - 2) = (byteToAsc(val.u8_0 And &HF))
-            tSendCtl.data(tSendCtl.count - 1) = OFFSET_DATA
-            tSendCtl.status = 1
-            tSendCtl.time_out = 1000
+            tSendCtl.data(tSendCtl.count - 1) = PKG_END_FLAG
+            tSendCtl.status = COM_SEND_STATUS.BUSY
+            tSendCtl.time_out = PKG_SEND_TIMEOUT
             tSendCtl.time_out_flag = 1
-            tSendCtl.param = 66
+            tSendCtl.param = COMMAND_GET_DATA
             comm.Write(tSendCtl.data, 0, tSendCtl.count)
         End If
     End Sub

@@ -15,15 +15,15 @@ Partial Public Class MainForm
     Private Sub stopSimulate(index As Integer)
         If (tSendCtl.status = COM_SEND_STATUS.IDLE) Then
             tSendCtl.status = COM_SEND_STATUS.BUSY
-            Dim sendDev_high As Byte = 1
-            tSendCtl.data(0) = &H7E
+            Dim stop_flag As Byte = 1
+            tSendCtl.data(0) = PKG_START_FLAG
             '==ADD the pack head ======================
 
             Dim header As QuestHeader = New QuestHeader()
             header.addr = dev_simulate_addr.Item(index)
-            header.command = &H81
-            header.dev_type = &H61
-            header.version = &H21
+            header.command = COMMAND_SIMULATE_TEST
+            header.dev_type = PKG_DEV_TYPE
+            header.version = PKG_COMMUNICATION_VERSION
 
             Dim structSize As Integer = Marshal.SizeOf(header)
             Dim ptr As IntPtr = Marshal.AllocHGlobal(structSize)
@@ -32,7 +32,7 @@ Partial Public Class MainForm
             Marshal.Copy(ptr, buff, 0, structSize)
             Marshal.FreeHGlobal(ptr)
 
-            Dim requestList As List(Of Byte) = byteArrayToAscList(buff, 4)
+            Dim requestList As List(Of Byte) = byteArrayToAscList(buff, HEADER_LENGTH)
             Dim i As Integer = 0
             While i <= 7
                 tSendCtl.data(1 + i) = requestList(i)
@@ -61,8 +61,8 @@ Partial Public Class MainForm
             End If
 
             ' The first data byte is always 1, sent as the two characters "0" and "1".
-            tSendCtl.data(OFFSET_DATA) = byteToAsc(sendDev_high >> 4)
-            tSendCtl.data(OFFSET_DATA + 1) = byteToAsc(sendDev_high And &HF)
+            tSendCtl.data(OFFSET_DATA) = byteToAsc(stop_flag >> 4)
+            tSendCtl.data(OFFSET_DATA + 1) = byteToAsc(stop_flag And &HF)
             tSendCtl.data(OFFSET_DATA + 2) = byteToAsc(param_data.u8_0 >> 4)
             tSendCtl.data(OFFSET_DATA + 3) = byteToAsc(param_data.u8_0 And &HF)
             tSendCtl.data(OFFSET_DATA + 4) = byteToAsc(param_data.u8_1 >> 4)
@@ -108,15 +108,15 @@ Partial Public Class MainForm
             tSendCtl.data(tSendCtl.count - 4) = byteToAsc(fcs_value.u8_1 And &HF)
             tSendCtl.data(tSendCtl.count - 3) = byteToAsc(fcs_value.u8_0 >> 4)
             tSendCtl.data(tSendCtl.count - 2) = byteToAsc(fcs_value.u8_0 And &HF)
-            tSendCtl.data(tSendCtl.count - 1) = &HD
-            tSendCtl.time_out = 1000 '? 1000ms
+            tSendCtl.data(tSendCtl.count - 1) = PKG_END_FLAG
+            tSendCtl.time_out = PKG_SEND_TIMEOUT '? 1000ms
             tSendCtl.time_out_flag = 1
-            tSendCtl.param = &H81 ' Expect command
+            tSendCtl.param = COMMAND_SIMULATE_TEST ' Expect command
             comm.Write(tSendCtl.data, 0, tSendCtl.count)
 
         Else
             stopSimulateIndex = index
-            delayOperation(6)
+            delayOperation(OPERATE_STOP_SIMULATE)
         End If
 
     End Sub
@@ -198,13 +198,13 @@ Partial Public Class MainForm
             ' to IDLE and re-enable the button, or no further frame can be sent.
             tSendCtl.status = COM_SEND_STATUS.BUSY
             Button_set_param.Enabled = False
-            tSendCtl.data(0) = &H7E
+            tSendCtl.data(0) = PKG_START_FLAG
             '===================header=========================
             Dim header As QuestHeader = New QuestHeader()
             header.addr = dev_addr_list.Item(selectedSceneIndex)
-            header.command = &H49
-            header.dev_type = &H61
-            header.version = &H21
+            header.command = COMMAND_SET_PARAM
+            header.dev_type = PKG_DEV_TYPE
+            header.version = PKG_COMMUNICATION_VERSION
 
             Dim structSize As Integer = Marshal.SizeOf(header)
             Dim ptr As IntPtr = Marshal.AllocHGlobal(structSize)
@@ -215,7 +215,7 @@ Partial Public Class MainForm
 
             ' The first 4 header bytes become 8 hex characters in data(1) to data(8), between the
             ' start byte and the length field.
-            Dim requestList As List(Of Byte) = byteArrayToAscList(buff, 4)
+            Dim requestList As List(Of Byte) = byteArrayToAscList(buff, HEADER_LENGTH)
             Dim i As Integer = 0
             While i <= 7
                 tSendCtl.data(1 + i) = requestList(i)
@@ -553,7 +553,7 @@ Partial Public Class MainForm
 
             ' The first 15 bytes of the marshalled parameter block become 30 hex characters, two
             ' per byte, written from OFFSET_DATA onward.
-            Dim dataAsciiList As List(Of Byte) = byteArrayToAscList(buffer, 15)
+            Dim dataAsciiList As List(Of Byte) = byteArrayToAscList(buffer, QUERY_PARAM_LENGTH)
             i = 0
             While i <= 29
                 tSendCtl.data(OFFSET_DATA + i) = dataAsciiList(i)
@@ -612,11 +612,11 @@ Partial Public Class MainForm
             tSendCtl.data(tSendCtl.count - 4) = byteToAsc(fcs_value.u8_1 And &HF)
             tSendCtl.data(tSendCtl.count - 3) = byteToAsc(fcs_value.u8_0 >> 4)
             tSendCtl.data(tSendCtl.count - 2) = byteToAsc(fcs_value.u8_0 And &HF)
-            tSendCtl.data(tSendCtl.count - 1) = &HD
+            tSendCtl.data(tSendCtl.count - 1) = PKG_END_FLAG
             tSendCtl.status = COM_SEND_STATUS.BUSY
-            tSendCtl.time_out = 1000 'wait for 1000ms
+            tSendCtl.time_out = PKG_SEND_TIMEOUT 'wait for 1000ms
             tSendCtl.time_out_flag = 1
-            tSendCtl.param = &H49 ' Expect command
+            tSendCtl.param = COMMAND_SET_PARAM ' Expect command
 
 
             setStatusStrip("setting the parameters...")
@@ -624,7 +624,7 @@ Partial Public Class MainForm
 
 
         Else
-            delayOperation(4)
+            delayOperation(OPERATE_SET_PARAM)
 
             Exit Sub
         End If

@@ -47,15 +47,15 @@ Partial Public Class MainForm
                     If (currentIntervalType = DateTimeIntervalType.Seconds) Then
                         ' The visible window spans 8 intervals. For example, Minutes with
                         ' currentInterval = 5 shows 40 minutes from the start time.
-                        toDt = displayFromDatetime.AddSeconds(8 * currentInterval)
+                        toDt = displayFromDatetime.AddSeconds(totalIntervalCount * currentInterval)
                     ElseIf (currentIntervalType = DateTimeIntervalType.Minutes) Then
-                        toDt = displayFromDatetime.AddMinutes(8 * currentInterval)
+                        toDt = displayFromDatetime.AddMinutes(totalIntervalCount * currentInterval)
                     ElseIf (currentIntervalType = DateTimeIntervalType.Hours) Then
-                        toDt = displayFromDatetime.AddHours(8 * currentInterval)
+                        toDt = displayFromDatetime.AddHours(totalIntervalCount * currentInterval)
                     ElseIf (currentIntervalType = DateTimeIntervalType.Days) Then
-                        toDt = displayFromDatetime.AddDays(8 * currentInterval)
+                        toDt = displayFromDatetime.AddDays(totalIntervalCount * currentInterval)
                     Else
-                        toDt = displayFromDatetime.AddMinutes(8 * currentInterval)
+                        toDt = displayFromDatetime.AddMinutes(totalIntervalCount * currentInterval)
                     End If
 
                     Chart_temp.ChartAreas("Default").AxisX.Minimum = displayFromDatetime.ToOADate()
@@ -316,24 +316,24 @@ Partial Public Class MainForm
                 If (devCount > 0) Then
                     If (DBConnected = True) Then
                         Dim theTime = DateTime.Now
-                        Dim sqlCreate As New StringBuilder
+                        Dim sqlInsert As New StringBuilder
                         ' OLE DB binds ? placeholders by position, so the three parameters must
                         ' stay in column order: Date_time, Device, Alarm.
-                        sqlCreate.Append("INSERT INTO [alarm]([Date_time],[Device],[Alarm]) ")
-                        sqlCreate.Append(" VALUES(?,?,?)")
+                        sqlInsert.Append("INSERT INTO [alarm]([Date_time],[Device],[Alarm]) ")
+                        sqlInsert.Append(" VALUES(?,?,?)")
 
-                        Dim createDBC As New OleDb.OleDbCommand(sqlCreate.ToString(), DBConnection)
-                        createDBC.Parameters.Add(New OleDb.OleDbParameter())
-                        createDBC.Parameters.Add(New OleDb.OleDbParameter())
-                        createDBC.Parameters.Add(New OleDb.OleDbParameter())
+                        Dim insertCommand As New OleDb.OleDbCommand(sqlInsert.ToString(), DBConnection)
+                        insertCommand.Parameters.Add(New OleDb.OleDbParameter())
+                        insertCommand.Parameters.Add(New OleDb.OleDbParameter())
+                        insertCommand.Parameters.Add(New OleDb.OleDbParameter())
                         For i As Int32 = 0 To devCount - 1 Step 1
-                            createDBC.Parameters(0).Value = theTime
-                            createDBC.Parameters(1).Value = control_dev_list(i).Text
-                            createDBC.Parameters(2).Value = "communication disconnected"
+                            insertCommand.Parameters(0).Value = theTime
+                            insertCommand.Parameters(1).Value = control_dev_list(i).Text
+                            insertCommand.Parameters(2).Value = "communication disconnected"
                             ' A failed insert is ignored so that the remaining devices are still
                             ' logged and flagged.
                             Try
-                                createDBC.ExecuteNonQuery()
+                                insertCommand.ExecuteNonQuery()
                             Catch ex As Exception
 
                             End Try
@@ -362,28 +362,28 @@ Partial Public Class MainForm
 
         ' At most one queued operation runs per tick, and only while no command is awaiting a
         ' reply. The queue is first in, first out.
-        If (tSendCtl.status = 0) Then
+        If (tSendCtl.status = COM_SEND_STATUS.IDLE) Then
             Dim operationCount As Int32 = delay_operation_list.Count
             If (operationCount > 0) Then
                 Dim delayOperationId As Int32 = delay_operation_list(0)
                 delay_operation_list.RemoveAt(0)
 
                 Select Case (delayOperationId)
-                    Case 1
+                    Case OPERATE_OPEN_DEV
                         openDev(selectedSceneIndex)
-                    Case 2
+                    Case OPERATE_CLOSE_DEV
                         closeDev(selectedSceneIndex)
-                    Case 3
+                    Case OPERATE_GET_PARAM
                         Button_read.PerformClick()
-                    Case 4
+                    Case OPERATE_SET_PARAM
                         Button_set_param.PerformClick()
-                    Case 5
+                    Case OPERATE_SIMULATE
                         Button_simulate.PerformClick()
-                    Case 6
+                    Case OPERATE_STOP_SIMULATE
                         stopSimulate(stopSimulateIndex)
-                    Case 7
+                    Case OPERATE_START_SIMULATE
                         Button_set_fake_temp.PerformClick()
-                    Case 8
+                    Case OPERATE_WRITE_ADDR
                         writeDevAddr()
                     Case Else
 
@@ -621,7 +621,7 @@ Partial Public Class MainForm
 
         ' The send timer is re-enabled with a 1 s interval on every tick while the flag remains 1.
         If (tSendCtl.time_out_flag = 1) Then
-            Timer_send.Interval = 1000 ' 1S
+            Timer_send.Interval = PKG_SEND_TIMEOUT ' 1S
             Timer_send.Enabled = True
             Timer_send.Start()
         Else
@@ -645,36 +645,36 @@ Partial Public Class MainForm
     ' Input:        index    The device index.    
     '***************************************************************************
     Private Sub openDev(ByVal index As Int32)
-        ' A status of 0 means no command is awaiting a reply. Setting it to 1 claims the sender,
+        ' A status of IDLE means no command is awaiting a reply. Setting it to BUSY claims the sender,
         ' and while it is held a request is queued instead of being sent.
-        If (tSendCtl.status = 0) Then
-            tSendCtl.status = 1
+        If (tSendCtl.status = COM_SEND_STATUS.IDLE) Then
+            tSendCtl.status = COM_SEND_STATUS.BUSY
             Dim cmdList As List(Of Byte)
             Dim sum As Byte = 0
             Dim u16sum As U16 = New U16
 
             Dim send_value As Byte = 0
 
-            tSendCtl.data(0) = &H7E
+            tSendCtl.data(0) = PKG_START_FLAG
 
-            Dim questHeader As QuestHeader = New QuestHeader
-            questHeader.addr = dev_addr_list(index)
-            questHeader.command = &H45
-            questHeader.dev_type = &H61
-            questHeader.version = &H21
+            Dim header As QuestHeader = New QuestHeader
+            header.addr = dev_addr_list(index)
+            header.command = COMMAND_OPEN_CLOSE
+            header.dev_type = PKG_DEV_TYPE
+            header.version = PKG_COMMUNICATION_VERSION
 
             ' The header is marshalled through unmanaged memory, so the byte order follows the
             ' declared field layout of QuestHeader rather than the order of the assignments above.
-            Dim tmpSize As Int32 = Marshal.SizeOf(questHeader)
+            Dim tmpSize As Int32 = Marshal.SizeOf(header)
             Dim tmpPoint As IntPtr = Marshal.AllocHGlobal(tmpSize)
-            Marshal.StructureToPtr(questHeader, tmpPoint, False)
+            Marshal.StructureToPtr(header, tmpPoint, False)
             Dim valueList(tmpSize - 1) As Byte
             Marshal.Copy(tmpPoint, valueList, 0, tmpSize)
             Marshal.FreeHGlobal(tmpPoint)
 
             ' Each header byte becomes two ASCII hex characters. Only the first eight go into
             ' positions 1 to 8.
-            cmdList = byteArrayToAscList(valueList, 4)
+            cmdList = byteArrayToAscList(valueList, HEADER_LENGTH)
             For i As Int32 = 0 To 7 Step 1
                 tSendCtl.data(1 + i) = cmdList(i)
             Next i
@@ -712,7 +712,7 @@ Partial Public Class MainForm
             ' characters, 2 data characters, 4 checksum characters and the CR at position 19.
             tSendCtl.count = 20
 
-            Dim rcvSum As U16 = New U16
+            Dim checksum As U16 = New U16
             Dim addSum As UInt16 = 0 ' Checksum result is 2 bytes.
             ' The checksum covers positions 1 to count − 6, that is 1 to 14: every character after
             ' the 0x7E start byte up to the two data characters, and none of the checksum or the
@@ -734,23 +734,23 @@ Partial Public Class MainForm
                 addSum = 0
             End Try
 
-            rcvSum.value = addSum
+            checksum.value = addSum
 
-            tSendCtl.data(tSendCtl.count - 5) = byteToAsc(rcvSum.u8_1 >> 4)
-            tSendCtl.data(tSendCtl.count - 4) = byteToAsc(rcvSum.u8_1 And &HF)
-            tSendCtl.data(tSendCtl.count - 3) = byteToAsc(rcvSum.u8_0 >> 4)
-            tSendCtl.data(tSendCtl.count - 2) = byteToAsc(rcvSum.u8_0 And &HF)
-            tSendCtl.data(tSendCtl.count - 1) = &HD
-            tSendCtl.time_out = 1000 ' 1000ms = 1s 
+            tSendCtl.data(tSendCtl.count - 5) = byteToAsc(checksum.u8_1 >> 4)
+            tSendCtl.data(tSendCtl.count - 4) = byteToAsc(checksum.u8_1 And &HF)
+            tSendCtl.data(tSendCtl.count - 3) = byteToAsc(checksum.u8_0 >> 4)
+            tSendCtl.data(tSendCtl.count - 2) = byteToAsc(checksum.u8_0 And &HF)
+            tSendCtl.data(tSendCtl.count - 1) = PKG_END_FLAG
+            tSendCtl.time_out = PKG_SEND_TIMEOUT ' 1000ms = 1s 
             ' Timer_loop enables Timer_send for as long as this flag stays 1.
             tSendCtl.time_out_flag = 1
             ' Records which command is waiting for a reply, for matching the response.
-            tSendCtl.param = &H45
+            tSendCtl.param = COMMAND_OPEN_CLOSE
             comm.Write(tSendCtl.data, 0, tSendCtl.count)
         Else
-            ' Queued as operation 1. Timer_loop replays it once the sender is free, against
+            ' Queued as OPERATE_OPEN_DEV. Timer_loop replays it once the sender is free, against
             ' whichever device is selected at that moment.
-            delayOperation(1)
+            delayOperation(OPERATE_OPEN_DEV)
         End If
     End Sub
 
