@@ -57,11 +57,11 @@ Public Class Control_color
     End Sub
 
     Private Sub colorButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim ctlCos As New System.Windows.Forms.ColorDialog()
+        Dim dialog As New System.Windows.Forms.ColorDialog()
 
         ' Cancelling the dialog leaves the button colour and the chart curves unchanged.
-        If ctlCos.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            DirectCast(sender, Button).BackColor = ctlCos.Color
+        If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            DirectCast(sender, Button).BackColor = dialog.Color
 
             ' IsHistoryMode starts False, so the live chart is refreshed until
             ' setHistoryMode(True) is called.

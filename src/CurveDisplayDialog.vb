@@ -161,15 +161,15 @@ Public Class CurveDisplayDialog
 
     Private Sub CurveDisplayDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Settings.ini is read from the folder of the running executable.
-        Dim datepath As String = Application.StartupPath & "\" & "Settings.ini"
+        Dim iniPath As String = Application.StartupPath & "\" & "Settings.ini"
 
         Dim scanFromTimeStr As String
         Dim scanToTimeStr As String
         Dim scanAllTime As Boolean
 
-        scanFromTimeStr = MainForm.GetINI("Settings", "scanFromTime", "", datepath)
-        scanToTimeStr = MainForm.GetINI("Settings", "scanToTime", "", datepath)
-        scanAllTime = MainForm.GetINI("Settings", "ScanAllTime", True, datepath)
+        scanFromTimeStr = MainForm.GetINI("Settings", "scanFromTime", "", iniPath)
+        scanToTimeStr = MainForm.GetINI("Settings", "scanToTime", "", iniPath)
+        scanAllTime = MainForm.GetINI("Settings", "ScanAllTime", True, iniPath)
 
         If (scanAllTime) Then
             ' Setting Checked raises CheckedChanged, which enables or disables the six time fields

@@ -82,7 +82,7 @@ Public Class Dialog_history_curve
         Me.lowTempLimit = Integer.Parse(lowLimitStr)
 
         ' Equal limits are rejected too, so the upper limit must be strictly above the lower one.
-        If (Me.lowTempLimit >= highLimitStr) Then
+        If (Me.lowTempLimit >= Me.highTempLimit) Then
             MessageBox.Show("the upper limit temperatrue must be higher than the lower limit temperature!", "Hint")
             Return
         End If

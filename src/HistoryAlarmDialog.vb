@@ -67,16 +67,16 @@ Public Class HistoryAlarmDialog
             If MsgBox("Are you sure to delete selection?", MsgBoxStyle.OkCancel, "Hint") = MsgBoxResult.Ok Then
                 Button_del_selected.Text = "deleting.."
                 For i As Integer = 0 To num - 1
-                    Dim temp As String
-                    Dim errSql As OleDbCommand
+                    Dim deleteSql As String
+                    Dim deleteCmd As OleDbCommand
                     Try
                         ' Cells(0) is taken as Date_time and Cells(1) as Device, so the column
                         ' order of the alarm table has to stay that way.
-                        temp = "delete * from [alarm] where [Device] = ? AND [Date_time] = ?"
-                        errSql = New OleDbCommand(temp, DBConnection)
-                        errSql.Parameters.AddWithValue("@Device", DataGridView_history.SelectedRows(i).Cells(1).Value.ToString)
-                        errSql.Parameters.AddWithValue("@Date_time", DataGridView_history.SelectedRows(i).Cells(0).Value)
-                        errSql.ExecuteNonQuery()
+                        deleteSql = "delete * from [alarm] where [Device] = ? AND [Date_time] = ?"
+                        deleteCmd = New OleDbCommand(deleteSql, DBConnection)
+                        deleteCmd.Parameters.AddWithValue("@Device", DataGridView_history.SelectedRows(i).Cells(1).Value.ToString)
+                        deleteCmd.Parameters.AddWithValue("@Date_time", DataGridView_history.SelectedRows(i).Cells(0).Value)
+                        deleteCmd.ExecuteNonQuery()
                     Catch ex As Exception
                         MessageBox.Show("delete fail!")
                         Exit For
@@ -103,14 +103,14 @@ Public Class HistoryAlarmDialog
             If MsgBox("Are you sure to delete all data?", MsgBoxStyle.OkCancel, "Hint") = MsgBoxResult.Ok Then
                 Button_del_all.Text = "deleting..."
                 For i As Integer = 1 To num - 1
-                    Dim temp As String
-                    Dim errSql As OleDbCommand
+                    Dim deleteSql As String
+                    Dim deleteCmd As OleDbCommand
                     Try
-                        temp = "delete * from [alarm] where [Device] = ? AND [Date_time] = ?"
-                        errSql = New OleDbCommand(temp, DBConnection)
-                        errSql.Parameters.AddWithValue("@Device", DataGridView_history.SelectedRows(i).Cells(1).Value.ToString)
-                        errSql.Parameters.AddWithValue("@Date_time", DataGridView_history.SelectedRows(i).Cells(0).Value)
-                        errSql.ExecuteNonQuery()
+                        deleteSql = "delete * from [alarm] where [Device] = ? AND [Date_time] = ?"
+                        deleteCmd = New OleDbCommand(deleteSql, DBConnection)
+                        deleteCmd.Parameters.AddWithValue("@Device", DataGridView_history.SelectedRows(i).Cells(1).Value.ToString)
+                        deleteCmd.Parameters.AddWithValue("@Date_time", DataGridView_history.SelectedRows(i).Cells(0).Value)
+                        deleteCmd.ExecuteNonQuery()
                     Catch ex As Exception
                         MessageBox.Show("delete fail!")
                         Exit For

@@ -94,8 +94,8 @@ Public Class HistoryAlarmSourceDialog
         ' Hour and minute text is used unpadded, so "7" and "5" give a time of "7:5:00", which
         ' DateTime.Parse accepts. The "/" in the format is the current culture's date separator,
         ' and Parse reads with that same culture.
-        fromT = DateTimePicker_from.Value.Date.ToString("yyyy/MM/dd") + Chr(32) + hour_from_text + ":" + minute_from_text + ":00"
-        toT = DateTimePicker_to.Value.Date.ToString("yyyy/MM/dd") + Chr(32) + hour_to_text + ":" + minute_to_text + ":00"
+        fromT = DateTimePicker_from.Value.Date.ToString("yyyy/MM/dd") + " " + hour_from_text + ":" + minute_from_text + ":00"
+        toT = DateTimePicker_to.Value.Date.ToString("yyyy/MM/dd") + " " + hour_to_text + ":" + minute_to_text + ":00"
 
         Try
             fromDateTime = DateTime.Parse(fromT)
@@ -137,10 +137,10 @@ Public Class HistoryAlarmSourceDialog
         ' Clearing first keeps a repeated Load from adding duplicate names.
         ComboBox_name.Items.Clear()
 
-        Dim MySqlSelect_devices As String = "SELECT * FROM [devices]"
+        Dim selectDevicesSql As String = "SELECT * FROM [devices]"
         ' Any load failure leaves the list empty, and OK then asks for a device.
         Try
-            Dim da As OleDbDataAdapter = New OleDbDataAdapter(MySqlSelect_devices, DBConnection)
+            Dim da As OleDbDataAdapter = New OleDbDataAdapter(selectDevicesSql, DBConnection)
             Dim dt As DataTable = New DataTable("devices")
             da.Fill(dt)
             Dim dataCnt As Integer = dt.Rows.Count

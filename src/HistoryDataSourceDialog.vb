@@ -75,13 +75,13 @@ Public Class HistoryDataSourceDialog
             Exit Sub
         End If
         '=========================================
-        Dim fD As String = Me.DateTimePicker_from.Value.Date.ToString("yyyy/MM/dd") & " " & fromHour & ":" & fromMinute & ":00"
+        Dim fromDateStr As String = Me.DateTimePicker_from.Value.Date.ToString("yyyy/MM/dd") & " " & fromHour & ":" & fromMinute & ":00"
         ' The times are built from the trimmed text, not the parsed integers, so hour "7" and
         ' minute "5" give "7:5:00" after the date.
-        Dim tD As String = Me.DateTimePicker_to.Value.Date.ToString("yyyy/MM/dd") & " " & toHour & ":" & toMinute & ":00"
+        Dim toDateStr As String = Me.DateTimePicker_to.Value.Date.ToString("yyyy/MM/dd") & " " & toHour & ":" & toMinute & ":00"
         Try
-            Me.fromDateTime = Date.Parse(fD)
-            Me.toDateTime = Date.Parse(tD)
+            Me.fromDateTime = Date.Parse(fromDateStr)
+            Me.toDateTime = Date.Parse(toDateStr)
         Catch ex As Exception
             MessageBox.Show("date format error!", "warning")
             Exit Sub

@@ -15,10 +15,9 @@ Public Class ScanSpeedDialog
             MessageBox.Show("请输入时间间隔！", "warning")
             Return
         End If
-        Dim temp = interval_temp
         Dim temp_interval As Integer = 0
         ' Rejects non-numeric text and values beyond the Int32 range, e.g. "3x" or "9999999999".
-        If Int32.TryParse(temp, temp_interval) = False Then
+        If Int32.TryParse(interval_temp, temp_interval) = False Then
             MessageBox.Show("请输入正确的时间间隔格式！", "warning")
             Return
         End If
