@@ -1,6 +1,6 @@
 ' Device simulator: stands in for the TEC air-conditioner controllers on the RS-485 bus, which can't
 ' be had here. A console program (run with mono) on the other end of a socat pty pair; it answers the
-' protocol of PROTOCOL.md for the addresses it is given, building each reply from the device's state
+' controllers' serial protocol for the addresses it is given, building each reply from the device's state
 ' and the request, in one write, about 20 ms after the request. It opens the pty as a plain file
 ' (socat has set raw mode), so Mono's SerialPort is not needed on this side.
 '
@@ -110,7 +110,7 @@ Module DeviceSimulator
             Dim data As Byte() = {}
             If dev.rtn <> 0 Then
                 rtn = dev.rtn
-            ElseIf Sum(req.Substring(0, req.Length - 4)) <> Convert.ToInt32(req.Substring(req.Length - 4), 16) Then
+            ElseIf Checksum(req.Substring(0, req.Length - 4)) <> Convert.ToInt32(req.Substring(req.Length - 4), 16) Then
                 rtn = 2
             ElseIf LengthCheck(lenid) <> Convert.ToInt32(req.Substring(8, 1), 16) Then
                 rtn = 3
@@ -154,7 +154,7 @@ Module DeviceSimulator
             For Each b As Byte In data
                 reply &= b.ToString("X2")
             Next
-            reply &= Sum(reply).ToString("X4")
+            reply &= Checksum(reply).ToString("X4")
             Console.WriteLine("tx ~" & reply)
             Return Text.Encoding.ASCII.GetBytes(ChrW(&H7E) & reply & vbCr)
         End SyncLock
@@ -170,7 +170,7 @@ Module DeviceSimulator
     End Function
 
     ' CHKSUM: the characters and this one add up to a multiple of 65536.
-    Function Sum(ByVal s As String) As Integer
+    Function Checksum(ByVal s As String) As Integer
         Dim total As Integer = 0
         For Each c As Char In s
             total += AscW(c)

@@ -106,7 +106,7 @@ Public Class App
     End Sub
 
     ''' <summary>True once the program's UI thread has run a posted call within the time; false when it hangs.</summary>
-    Public Shared Function Answers(timeoutMs As Integer) As Boolean
+    Public Shared Function Responds(timeoutMs As Integer) As Boolean
         Return Main.BeginInvoke(New Action(Sub()
                                            End Sub)).AsyncWaitHandle.WaitOne(timeoutMs)
     End Function

@@ -15,7 +15,7 @@ Public Class CurveTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         ' A program that a failed test left hung is left so, and that failure is reported.
-        If Not App.Answers(60000) Then Return
+        If Not App.Responds(60000) Then Return
         App.Click("ToolStripButton_switch")
         App.WaitUntil(Function() CurrentTab() = 0, "the scene tab")
     End Sub

@@ -85,7 +85,7 @@ Public Class DeviceHistoryTests
         Assert.True(Query("SELECT * FROM [Dev2]").Rows.Count >= before)
     End Sub
 
-    ' Project issue "Device list slips": DelDev read the chosen alarm device one entry too far on.
+    ' DelDev read the chosen alarm device one entry too far on.
     <Fact>
     Public Sub DeletingADeviceKeepsAnotherChosenInTheAlarmList()
         Try
@@ -100,7 +100,7 @@ Public Class DeviceHistoryTests
         End Try
     End Sub
 
-    ' Project issue "Device list slips": after deleting an earlier device, the alarm list pointed
+    ' After deleting an earlier device, the alarm list pointed
     ' past the device lists.
     <Fact>
     Public Sub AlarmListFollowsDevicesAfterAnEarlierOneIsDeleted()
@@ -109,7 +109,6 @@ Public Class DeviceHistoryTests
             AddDevice(4, "Dev4")
             WaitInAlarmList("Dev3", "Dev4")
             DeleteDevice("Dev3")
-            ' The old code read past the device lists here.
             ChooseAlarmDevice("Dev4")
             Assert.Equal(Array.IndexOf(Names(), "Dev4"), App.Run(Function() CType(App.GetValue(App.Main, "alarm_dev_index_list"), List(Of Integer))(
                 CType(App.GetValue(App.Main, "ComboBox_choose_alarm_dev"), ComboBox).SelectedIndex - 1)))
@@ -118,7 +117,7 @@ Public Class DeviceHistoryTests
         End Try
     End Sub
 
-    ' Project issue "Device list slips": readdressing any device set the shown device's radios to
+    ' Readdressing any device set the shown device's radios to
     ' Close.
     <Fact>
     Public Sub ReaddressingAnotherDeviceKeepsTheSelectedOneShownOpen()
@@ -135,7 +134,7 @@ Public Class DeviceHistoryTests
         End Try
     End Sub
 
-    ' Project issue "Device list slips": a rename together with a new address left the old name in
+    ' A rename together with a new address left the old name in
     ' the alarm list.
     <Fact>
     Public Sub RenameWithNewAddressRenamesTheAlarmListEntry()

@@ -8,7 +8,7 @@ Public Class Sim
     Public ReadOnly Port As String = "/dev/ttyUSB" & Process.GetCurrentProcess().Id
     Private ReadOnly simEnd As String = Path.Combine(Path.GetTempPath(), "simport" & Process.GetCurrentProcess().Id)
     Private ReadOnly socat As Process
-    Private ReadOnly device As Process
+    Private ReadOnly simulator As Process
     Private ReadOnly log As New List(Of String)
 
     Public Sub New(ParamArray devices() As String)
@@ -22,18 +22,18 @@ Public Class Sim
         Dim info As New ProcessStartInfo("mono", $"""{exe}"" {simEnd} {String.Join(" ", devices)}") With {
             .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}
         info.EnvironmentVariables.Remove("LD_PRELOAD")
-        device = Process.Start(info)
-        AddHandler device.OutputDataReceived, Sub(s, e)
-                                                  If e.Data IsNot Nothing Then SyncLock log : log.Add(e.Data) : End SyncLock
-                                              End Sub
-        device.BeginOutputReadLine()
+        simulator = Process.Start(info)
+        AddHandler simulator.OutputDataReceived, Sub(s, e)
+                                                     If e.Data IsNot Nothing Then SyncLock log : log.Add(e.Data) : End SyncLock
+                                                 End Sub
+        simulator.BeginOutputReadLine()
         WaitLog(Function(l) l.StartsWith("listening"), "the device simulator", from:=0)
     End Sub
 
     ''' <summary>A command to the simulator: temp, env, fan, ver, alarm, param, silent, answer.</summary>
     Public Sub Send(command As String)
         Dim n = Lines().Length
-        device.StandardInput.WriteLine(command)
+        simulator.StandardInput.WriteLine(command)
         WaitLog(Function(l) l = "ok: " & command, command, from:=n)
     End Sub
 
@@ -56,7 +56,7 @@ Public Class Sim
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each p In {device, socat}
+        For Each p In {simulator, socat}
             Try
                 p.Kill()
                 p.WaitForExit(5000)
